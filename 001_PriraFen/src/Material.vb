@@ -1,0 +1,31 @@
+''' <summary>
+''' Equipment's constructor gives each item an empty Material, so Code and Name may both be Nothing.
+''' </summary>
+Public Class Material
+
+  Private _sCode As String
+  Private _sName As String
+
+  Public Sub New()
+
+  End Sub
+
+  Public Property Code() As String
+    Get
+      Return _sCode
+    End Get
+    Set(ByVal Value As String)
+      _sCode = Value
+    End Set
+  End Property
+
+  Public Property Name() As String
+    Get
+      Return _sName
+    End Get
+    Set(ByVal Value As String)
+      _sName = Value
+    End Set
+  End Property
+
+End Class

@@ -1,0 +1,50 @@
+Imports System.Globalization
+Imports PriraFen
+Imports System.Threading
+
+Module Main
+    Dim _mtx As Mutex
+
+    Private Sub _StartLorbeNor(ByVal voidSession As Guid)
+        Database.PreLoadXml(False)
+
+        Current.LoadLang()
+        ' The main window opens whether or not setup completes.
+        If Database.LastAccount().Count = 0 Then
+            Dim newSetup As New frmSetup
+            newSetup.ShowDialog()
+        End If
+
+        Dim f As New frmMain
+        Application.Run(f)
+    End Sub
+
+    <STAThread()>
+    Public Sub Main(ByVal arg() As String)
+        Dim voidSession As Guid
+        Try
+            _mtx = New Mutex(False, "LorbeNor.com")
+            GC.KeepAlive(_mtx)
+
+            ' Zero timeout returns at once; False means another process holds this named mutex, so
+            ' this copy exits.
+            If _mtx.WaitOne(0, False) Then
+                ' Set before any data loads, so culture-sensitive parsing ignores the user's
+                ' regional settings.
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
+
+                ' True skips startup entirely.
+                If Not Updater.CheckForUpdate(arg) Then
+                    _StartLorbeNor(voidSession)
+                End If
+            Else
+                MsgBox("Another instance of LorbeNor is already running.")
+            End If
+
+            GC.Collect(GC.GetGeneration(_mtx))
+        Catch ex As Exception
+            [Global].LogError("Error in application startup", ex)
+            MsgBox("Error has occur, check on http://www.guildtools.example for lastest version of the tool." & ControlChars.CrLf & ex.Message)
+        End Try
+    End Sub
+End Module

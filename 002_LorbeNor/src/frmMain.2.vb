@@ -1,0 +1,7 @@
+Imports PriraFen
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+
+End Class

@@ -1,0 +1,208 @@
+Option Strict On
+Option Explicit On 
+
+Imports System.ComponentModel
+Imports System.IO
+Imports System.Net
+Imports System.Threading
+Imports System.Xml.Serialization
+
+Public Class frmUpdaterProgressBar
+    Private Const APP_NAME As String = "LorbeNor.exe"
+    Private Const APP_COPY_NAME As String = "GWUpdate.exe"
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+    Private _bCancel As Boolean
+
+    Private iMax As Integer
+    Private iCurrent As Integer
+    Private oUpdateThread As Thread
+    Private _oUpdateThread As Thread
+
+    Public Property MaxValue() As Integer
+        Get
+            Return iMax
+        End Get
+
+        Set(ByVal Value As Integer)
+            iMax = Value
+        End Set
+    End Property
+
+    Public Property CurrentValue() As Integer
+        Get
+            Return iCurrent
+        End Get
+
+        Set(ByVal Value As Integer)
+            iCurrent = Value
+            If MaxValue = 0 Then
+                imgBackground.Height = imgStatus.Height
+            Else
+                imgBackground.Height = imgStatus.Height - CInt(Value * (imgStatus.Height / MaxValue))
+            End If
+        End Set
+    End Property
+
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        _bCancel = True
+        If Not IsNothing(oUpdateThread) Then
+            oUpdateThread.Abort()
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub frmUpdaterProgressBar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        _oUpdateThread = New Thread(AddressOf _UpdateFilesJob)
+
+        _oUpdateThread.Name = "Ws Update thread"
+        _oUpdateThread.IsBackground = True
+        _oUpdateThread.Priority = ThreadPriority.BelowNormal
+
+        _oUpdateThread.Start()
+    End Sub
+
+    Private Sub _UpdateFilesJob()
+        Try
+            Dim oWebService As ws.LorbeNorWS
+            Dim oList As ArrayList
+            Dim oDirectory As DirectoryInfo
+
+            oWebService = WebService.GetWebService()
+
+            oList = New ArrayList
+            oDirectory = New DirectoryInfo(".")
+
+            _AddFiles(oDirectory, oList)
+
+            _Download(oWebService.CurrentFiles(CType(oList.ToArray(GetType(LorbeNor.ws.FileSizeDate)), LorbeNor.ws.FileSizeDate())))
+            oWebService.Dispose()
+            oWebService = Nothing
+        Finally
+            Me.Close()
+        End Try
+    End Sub
+
+    Private Sub _AddFiles(ByVal voDirectory As DirectoryInfo, ByVal voList As ArrayList)
+        Dim oFile As FileInfo
+        Dim oFileSizeDate As ws.FileSizeDate
+
+        For Each oFile In voDirectory.GetFiles
+            oFileSizeDate = New LorbeNor.ws.FileSizeDate
+            oFileSizeDate.FileName = oFile.Name
+            oFileSizeDate.Size = oFile.Length
+            oFileSizeDate.CreatedDate = oFile.LastWriteTime
+            voList.Add(oFileSizeDate)
+        Next oFile
+
+        Dim oSubDir As DirectoryInfo
+
+        For Each oSubDir In voDirectory.GetDirectories
+            _AddFiles(oSubDir, voList)
+        Next oSubDir
+    End Sub
+
+    Private Sub _Download(ByVal vsUrl As String)
+        Dim oMemoryStream As MemoryStream
+        Dim obBuffer As Byte()
+        Dim iRead As Integer
+        Dim oWriter As BinaryWriter
+
+        obBuffer = New Byte(1023) {}
+        iRead = 1
+
+        Try
+            Dim oWebRequest As System.Net.WebRequest
+            Dim oWebResponse As WebResponse
+            Dim msReadStream As BufferedStream
+
+            If Not vsUrl.StartsWith("http://") Then
+                MsgBox(vsUrl, MsgBoxStyle.Exclamation, "Server message")
+                Return
+            End If
+
+            oWebRequest = WebRequest.Create(vsUrl)
+            oWebRequest.Timeout = 20000
+
+            oWebResponse = oWebRequest.GetResponse
+            oWebRequest = Nothing
+
+            If oWebResponse.ContentType.ToUpper.IndexOf("application/octetstream".ToUpper) <> -1 Then
+                msReadStream = New BufferedStream(oWebResponse.GetResponseStream)
+                Me.MaxValue = CType(oWebResponse.ContentLength, Integer)
+
+                oMemoryStream = New MemoryStream
+
+                Do While iRead > 0
+                    iRead = msReadStream.Read(obBuffer, 0, obBuffer.Length)
+                    oMemoryStream.Write(obBuffer, 0, iRead)
+
+                    Me.CurrentValue += iRead
+
+                    Application.DoEvents()
+
+                    If _bCancel = True Then
+                        Me.Close()
+                    End If
+                Loop
+            End If
+
+            Dim oDeserializer As XmlSerializer
+            Dim oResults As FileSizeDate()
+
+            oDeserializer = New XmlSerializer(GetType(FileSizeDate()))
+            oMemoryStream.Seek(0, SeekOrigin.Begin)
+
+            oResults = CType(oDeserializer.Deserialize(oMemoryStream), FileSizeDate())
+
+            If Me.Visible = True Then
+                Dim oFile As FileSizeDate
+                Dim osFilePath As String
+
+                For Each oFile In oResults
+                    osFilePath = Application.StartupPath & oFile.FolderAndFileName
+
+                    Try
+                        If oFile.Folder.Length > 0 AndAlso Not Directory.Exists(Application.StartupPath & oFile.Folder) Then
+                            System.IO.Directory.CreateDirectory(Application.StartupPath & oFile.Folder)
+                        End If
+
+                        If File.Exists(osFilePath) Then
+                            File.SetAttributes(osFilePath, FileAttributes.Normal)
+                        End If
+
+                        oWriter = New BinaryWriter(File.Open(osFilePath, FileMode.Create))
+                        oWriter.Write(oFile.GetData)
+
+                    Catch oEx As UnauthorizedAccessException
+                    Catch oEx As Exception
+                        MsgBox(oEx.Message)
+                        Me.Close()
+                    Finally
+                        If Not IsNothing(oWriter) Then
+                            oWriter.Close()
+                        End If
+                    End Try
+
+                    File.SetLastWriteTime(osFilePath, oFile.CreatedDate)
+                Next
+            End If
+
+        Catch oEx As Exception
+            If MsgBox(oEx.Message, MsgBoxStyle.OkCancel, "Cannot download files from updater") = MsgBoxResult.Cancel Then
+                Me.Close()
+            End If
+        Finally
+            If Not IsNothing(oMemoryStream) Then
+                oMemoryStream.Close()
+            End If
+        End Try
+    End Sub
+End Class
