@@ -28,6 +28,7 @@ Public Class Config
     Private _bDisplayNameOnMap As Boolean = True
     Private _bSkillAllClass As Boolean = False
     Private _bMapKeepLoaded As Boolean = False
+    Private _bSaveTemplateInGuildWars As Boolean = False
     ''' <summary>
     ''' Starts as Nothing. Setting "English" stores an empty string instead, so both Nothing and ""
     ''' can appear here.
@@ -207,6 +208,14 @@ Public Class Config
         End Get
         Set(ByVal value As Boolean)
             _bMapKeepLoaded = value
+        End Set
+    End Property
+    Public Property SaveTemplateInGuildWars() As Boolean
+        Get
+            Return _bSaveTemplateInGuildWars
+        End Get
+        Set(ByVal value As Boolean)
+            _bSaveTemplateInGuildWars = value
         End Set
     End Property
     Public Property IsMaximised() As Boolean

@@ -182,6 +182,7 @@ Public Class Database
                                         Case "DisplayNameOnMap" : oConfig.DisplayNameOnMap = CBool(loReader.ReadElementString)
                                         Case "SkillAllClass" : oConfig.SkillAllClass = CBool(loReader.ReadElementString)
                                         Case "MapKeepLoaded" : oConfig.MapKeepLoaded = CBool(loReader.ReadElementString)
+                                        Case "SaveTemplateInGuildWars" : oConfig.SaveTemplateInGuildWars = CBool(loReader.ReadElementString)
                                         Case Else : loReader.Read()
                                     End Select
                                 Case Else : loReader.Read()
@@ -235,6 +236,7 @@ Public Class Database
             loXmlWriter.WriteElementString("DisplayNameOnMap", CurrentConfig.DisplayNameOnMap.ToString)
             loXmlWriter.WriteElementString("SkillAllClass", CurrentConfig.SkillAllClass.ToString)
             loXmlWriter.WriteElementString("MapKeepLoaded", CurrentConfig.MapKeepLoaded.ToString)
+            loXmlWriter.WriteElementString("SaveTemplateInGuildWars", CurrentConfig.SaveTemplateInGuildWars.ToString)
 
             ' When no language is set the element is left out, and loading keeps the default.
             If CurrentConfig.Language <> String.Empty Then
@@ -306,6 +308,7 @@ Public Class Database
                             ' Type must follow the PlayerClass element it belongs to.
                             loPlayerClass.Type = CType([Enum].Parse(GetType(PlayerClassType), loReader.ReadElementString), PlayerClassType)
                             oPlayerClassList.Add(loPlayerClass.Type, loPlayerClass)
+                        Case "AbbreviatedGWBBCode" : loPlayerClass.AbbreviatedGWBBCode = loReader.ReadElementString
                     End Select
             End Select
         End While
@@ -431,6 +434,7 @@ Public Class Database
                                 End If
                             Case "IsPrimary" : loPlayerAttribute.IsPrimary = CBool(loReader.ReadElementString)
                             Case "IsSpecable" : loPlayerAttribute.IsSpecable = CBool(loReader.ReadElementString)
+                            Case "GWBBCode" : loPlayerAttribute.GWBBCode = loReader.ReadElementString
                             Case "Type"
                                 ' The attribute is indexed at Type, and fields read after it
                                 ' still reach the same object. A repeated Type makes Add
@@ -566,8 +570,10 @@ Public Class Database
                         Select Case loReader.Name
                             Case "Skill"
                                 loSkill = New Skill
+                                If loReader.GetAttribute("ID") IsNot Nothing Then loSkill.Id = CInt(loReader.GetAttribute("ID"))
                                 loReader.Read()
                             Case "Adrenaline" : loSkill.Adrenaline = CInt(loReader.ReadElementString)
+                            Case "Campaign" : loSkill.Campaign = CType([Enum].Parse(GetType(Campaign), loReader.ReadElementString), Campaign)
                             Case "CastTime" : loSkill.CastTime = CSng(loReader.ReadElementString)
                             Case "Code"
                                 loSkill.Code = loReader.ReadElementString
@@ -1157,6 +1163,7 @@ Public Class Database
                         Case "Y" : loPlace.Y = CInt(loReader.ReadElementString)
                         Case "NameX" : loPlace.NameX = CInt(loReader.ReadElementString)
                         Case "NameY" : loPlace.NameY = CInt(loReader.ReadElementString)
+                        Case "MapName" : loPlace.MapName = CType([Enum].Parse(GetType(MapName), loReader.ReadElementString), MapName)
 
                         Case "Type"
                             Dim lsType As String = loReader.ReadElementString

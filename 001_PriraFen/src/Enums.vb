@@ -36,6 +36,7 @@ Public Enum RaretyType
     Purple = 2
     Gold = 3
     Green = 4
+    Customized = 5
 End Enum
 Public Enum PlaceType
     MajorTown = 0
@@ -118,10 +119,13 @@ End Enum
     Necromancer = 32
     Assassin = 64
     Ritualist = 128
+    Dervish = 256
+    Paragon = 512
+    Cursed = 1024
     ''' <summary>
-    ''' 255 sets all eight class bits, 1 through 128.
+    ''' 2047 sets all eleven class bits, 1 through 1024.
     ''' </summary>
-    All = 255
+    All = 2047
 End Enum
 Public Enum PlayerSex
     Male = 0
@@ -218,6 +222,19 @@ Public Enum ModifierType
     LifeStealing
     QuickRecovery
     ReduceProtection
+    BonusChancePercent
+    BonusChanceDamage
+    DamageBonusForced
+    Conditional
+    CraftedByGoodCondition
+    FasterCastReq
+    EnergyForced
+    DecrMinArmor
+    IncrCritDmg
+    IncrEnergy
+    Stacking
+    BonusChanceDamageForced
+    Minus1EnergyIfBonus
 End Enum
 Public Enum EffectValueType
     EnergyGain
@@ -249,4 +266,18 @@ Public Enum EquipmentType
     Rune
     Upgrade1
     Upgrade2
+    Focus
+End Enum
+Public Enum Genus
+    Unknown
+    Helmet
+    Chestplate
+    Boots
+    Gauntlets
+    Leggings
+    Focus
+    Shield
+End Enum
+Public Enum ImageSize
+    ImageSmall = 16
 End Enum

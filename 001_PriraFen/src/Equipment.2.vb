@@ -6,7 +6,7 @@ Imports System.Collections.Generic
 ''' An item with modifiers, at most one sub part per type (upgrades, rune), requirements and
 ''' crafting cost.
 ''' </summary>
-Public Class Equipment
+Partial Public Class Equipment
 	Implements ICloneable, ISearchable
 #Region "Init"
 	Public Sub New()

@@ -14,23 +14,9 @@ Partial Public Class Equipment
 
 #Region " Constructor & Init "
 
-  ''' <summary>
-  ''' Every item starts with exactly two upgrade slots and an empty Material. GetUpgradeModifiers
-  ''' and Clone index slots 0 and 1 directly.
-  ''' </summary>
-  Public Sub New(ByVal viEquipmentType As EquipmentType)
-    _Init()
-    _oModifiers = New ArrayList
-    _iEquipmentType = viEquipmentType
-    ' ReDim with bound 1 gives indices 0 and 1, which is two slots.
-    ReDim _oUpgrades(1)
-    _oUpgrades(0) = New Upgrade
-    _oUpgrades(1) = New Upgrade
-    _oMaterial = New Material()
-  End Sub
 
   Private Sub _Init()
-    _iRarety = Rarety.Unknown
+    _iRarety = RaretyType.White
     _iModifiedCount = 0
   End Sub
 
@@ -68,23 +54,6 @@ Partial Public Class Equipment
 
 #End Region
 
-  ''' <summary>
-  ''' Fields are assigned directly, so no change events fire and the Type setter's _Init reset is
-  ''' not triggered. Material is shared by reference while upgrades are cloned.
-  ''' </summary>
-  Public Function Clone() As Equipment
-    Dim loEq As New Equipment(Me.Type)
-
-    loEq._Name = Me._Name
-    loEq._iEquipmentType = Me._iEquipmentType
-    loEq._sDescription = Me._sDescription
-    loEq._iRarety = Me._iRarety
-    loEq._oMaterial = Me._oMaterial
-    loEq._oUpgrades(0) = Me._oUpgrades(0).Clone
-    loEq._oUpgrades(1) = Me._oUpgrades(1).Clone
-
-    Return loEq
-  End Function
 
 #Region " Modifiers "
 
@@ -100,33 +69,7 @@ Partial Public Class Equipment
 
 #Region " Properties "
 
-  Public Property Name() As String
-    Get
-      Return _Name
-    End Get
-    Set(ByVal Value As String)
-      ' The change event fires only when the value actually differs.
-      If _Name <> Value Then
-        _Name = Value
-        RaiseEventChanged()
-      End If
-    End Set
-  End Property
 
-  Public Property Type() As EquipmentType
-    Get
-      Return _iEquipmentType
-    End Get
-    Set(ByVal Value As EquipmentType)
-      ' Changing the kind resets rarity to Unknown and the modified count before the event is
-      ' raised.
-      If _iEquipmentType <> Value Then
-        _iEquipmentType = Value
-        _Init()
-        RaiseEventChanged()
-      End If
-    End Set
-  End Property
 
   Public ReadOnly Property FullName() As String
     Get
@@ -167,7 +110,7 @@ Partial Public Class Equipment
     Set(ByVal Value As String)
       If _sDescription <> Value Then
         _sDescription = Value
-        RaiseEventChanged()
+        RaiseEventEquipmentChanged()
       End If
     End Set
   End Property
@@ -181,48 +124,20 @@ Partial Public Class Equipment
       ' change event.
       If _oMaterial IsNot Value Then
         _oMaterial = Value
-        RaiseEventChanged()
+        RaiseEventEquipmentChanged()
       End If
     End Set
   End Property
 
-  Public Property RaretyType() As Rarety
-    Get
-      Return _iRarety
-    End Get
-    Set(ByVal Value As Rarety)
-      If _iRarety <> Value Then
-        _iRarety = Value
-        RaiseEventChanged()
-      End If
-    End Set
-  End Property
 
-  Public ReadOnly Property IsArmor() As Boolean
-    Get
-      Return EquipmentTypeInfo.IsArmor(_iEquipmentType)
-    End Get
-  End Property
 
-  Public ReadOnly Property IsWeapon() As Boolean
-    Get
-      Return EquipmentTypeInfo.IsWeapon(_iEquipmentType)
-    End Get
-  End Property
 
-  Public ReadOnly Property IsShield() As Boolean
-    Get
-      Return EquipmentTypeInfo.IsShield(_iEquipmentType)
-    End Get
-  End Property
 
 
 #End Region
 
 #Region " IXmlDatos "
 
-  Public Sub Write(ByVal writer As XmlWriter)
-  End Sub
 
   Public Sub Read(ByVal reader As XmlReader)
   End Sub

@@ -64,6 +64,19 @@ Public Enum CharacterStateType As Long
 	HealthAbove50 = 2147483648L
 	HealthBelow50 = 4294967296L
 	Stance = 8589934592L
+	Block = 17179869184L
+	Bow = 34359738368L
+	Hammer = 68719476736L
+	HexEpidemic = 137438953472L
+	Deepfreeze = 274877906944L
+	SpearProof = 549755813888L
+	AxeProof = 1099511627776L
+	ScytheProof = 2199023255552L
+	SwordProof = 4398046511104L
+	StaffProof = 8796093022208L
+	WandProof = 17592186044416L
+	MartialWeaponProtection = 35184372088832L
+	OnUnconscious = 70368744177664L
 End Enum
 
 Public Class DamageTypeInfo
@@ -110,6 +123,8 @@ Public Enum ConfigExportStyle
 	Html
 	phpBB
 	PunBB
+	NoColorPhpBb
+	gwBBCode
 End Enum
 
 Public Enum AreaOfEffect

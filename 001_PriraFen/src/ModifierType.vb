@@ -6,32 +6,7 @@ End Enum
 
 '--------------------------------------------------
 
-Public Class ModifierTypeInfo
-
-  ''' <summary>
-  ''' Database.ModifierTypeInfo looks entries up by this enum value, not by searching for Type.
-  ''' </summary>
-  Public Property Type() As ModifierType
-    Get
-      Return _iModifierype
-    End Get
-    Set(ByVal Value As ModifierType)
-      _iModifierype = Value
-    End Set
-  End Property
-
-  Private _iModifierype As ModifierType
-
-  '- Name
-  Private _sName As String
-  Public Property Name() As String
-    Get
-      Return _sName
-    End Get
-    Set(ByVal Value As String)
-      _sName = Value
-    End Set
-  End Property
+Partial Public Class ModifierTypeInfo
 
   '- UseDamageType
   Private _bUseDamageType As Boolean

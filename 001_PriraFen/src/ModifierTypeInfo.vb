@@ -1,4 +1,4 @@
-Public Class ModifierTypeInfo
+Partial Public Class ModifierTypeInfo
     Public Sub New()
         MyBase.New()
     End Sub

@@ -27,6 +27,7 @@ Public Class Place
     Private _iNameX As Integer
     Private _iNameY As Integer
     Private _iType As PlaceType
+    Private _iMapName As MapName
     Private _sParentPlace As String
     Private _sName As String = String.Empty
     Private _sFolder As String
@@ -119,6 +120,15 @@ Public Class Place
         End Get
     End Property
 
+
+    Public Property MapName() As MapName
+        Get
+            Return Me._iMapName
+        End Get
+        Set(ByVal Value As MapName)
+            Me._iMapName = Value
+        End Set
+    End Property
 
     Public Property Type() As PlaceType
         Get

@@ -73,6 +73,15 @@ Public Class PlayerAttribute
          _bIsSpecable = Value
       End Set
    End Property
+   Private _sGWBBCode As String
+   Public Property GWBBCode() As String
+      Get
+         Return _sGWBBCode
+      End Get
+      Set(ByVal Value As String)
+         _sGWBBCode = Value
+      End Set
+   End Property
    <XmlIgnore()> Public Property Name() As String
       Get
          Return _sName

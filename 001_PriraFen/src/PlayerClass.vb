@@ -50,6 +50,15 @@ Public Class PlayerClass
          _sName = Value
       End Set
    End Property
+   Private _sAbbreviatedGWBBCode As String
+   Public Property AbbreviatedGWBBCode() As String
+      Get
+         Return _sAbbreviatedGWBBCode
+      End Get
+      Set(ByVal Value As String)
+         _sAbbreviatedGWBBCode = Value
+      End Set
+   End Property
    Public ReadOnly Property Abbreviated() As String
       Get
          ' The text key is "classAbbreviated" plus the PlayerClassType member name.

@@ -22,6 +22,7 @@ Public Class Skill
 
 #Region "Fields"
     Private _sCode As String
+    Private _iId As Integer
     Private _sName As String = String.Empty
     Private _sDescription As String = String.Empty
     Private _iEnergyCost As Single
@@ -32,6 +33,7 @@ Public Class Skill
     Private _iLinkedAttribute As PlayerAttributeType = PlayerAttributeType.None
     Private _iSkillType As SkillType = SkillType.Spell
     Private _bElite As Boolean
+    Private _iCampaign As Campaign = Campaign.Core
 
     Private _oEffects As New ArrayList
     Private _oNpcs As ArrayList
@@ -252,6 +254,24 @@ Public Class Skill
         End Get
         Set(ByVal Value As Boolean)
             _bElite = Value
+        End Set
+    End Property
+
+    <Xml.Serialization.XmlAttribute("ID")> Public Property Id() As Integer
+        Get
+            Return _iId
+        End Get
+        Set(ByVal Value As Integer)
+            _iId = Value
+        End Set
+    End Property
+
+    Public Property Campaign() As Campaign
+        Get
+            Return _iCampaign
+        End Get
+        Set(ByVal Value As Campaign)
+            _iCampaign = Value
         End Set
     End Property
 

@@ -510,7 +510,7 @@ Public Class GPSControl
                     If CurrentMap.Map(oPoint.X, oPoint.Y) Is Nothing Then
                         ' Do not use the image object because the default way of loading will handle all threads
                         ' operation. This can occur only if the thread have been created with the image itself. 
-                        CurrentMap.Map(oPoint.X, oPoint.Y) = New Bitmap(String.Format(Application.StartupPath & "\map\{2}{0}{1}.jpg", oPoint.X.ToString.PadLeft(2, "0"c), oPoint.Y.ToString.PadLeft(2, "0"c), CurrentMap.FilePrefix))
+                        CurrentMap.Map(oPoint.X, oPoint.Y) = New Bitmap(String.Format(Path.Combine(Application.StartupPath, "map", "{2}{0}{1}.jpg"), oPoint.X.ToString.PadLeft(2, "0"c), oPoint.Y.ToString.PadLeft(2, "0"c), CurrentMap.FilePrefix))
                     End If
                 Loop While oImageToLoad.Count > 0
                 ' One repaint follows each drained batch, so the newly loaded blocks replace
@@ -599,7 +599,7 @@ Public Class GPSControl
     ''' </summary>
     Public Sub SetMarks(ByVal voSkill As Skill)
         For Each oNpc As Npc In voSkill.Npcs
-            If oNpc.Type = NpcType.Traineur Then
+            If oNpc.Type = NpcType.SkillTrainer Then
                 SetMarks(voSkill, oNpc.Places(0).Place)
                 Return
             End If
@@ -622,8 +622,8 @@ Public Class GPSControl
                         If voPlace Is Nothing OrElse voPlace.Code = oLocation.Code Then
                             Dim p As Point = oLocation.Position
                             If p.IsEmpty Then
-                                If oNpc.Type = NpcType.Quetes OrElse _
-                                   oNpc.Type = NpcType.Traineur Then
+                                If oNpc.Type = NpcType.Quest OrElse _
+                                   oNpc.Type = NpcType.SkillTrainer Then
                                     p = PlaceListing(oLocation.Code).Position
                                     Me.CenteredPosition = p
                                     Me.AddUnknownMark(p)

@@ -7,7 +7,11 @@ Imports System.Windows.Forms
 ''' MouseUp events for the left button.
 ''' </summary>
 Public Class MouseHook
+    Implements IMessageFilter
     ' See WinUser.h
+
+    Private Const WM_LBUTTONDOWN As Integer = &H201
+    Private Const WM_LBUTTONUP As Integer = &H202
 
     Public Const WH_MOUSE As Integer = 7
 
@@ -88,7 +92,26 @@ Public Class MouseHook
         End If
     End Sub
 
+    ''' <summary>
+    ''' Where user32 is missing (Mono on Linux), a message filter on the application's loop raises
+    ''' the same events from the left button messages.
+    ''' </summary>
     Public Sub New()
-        Me._Hook()
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Me._Hook()
+        Else
+            Application.AddMessageFilter(Me)
+        End If
     End Sub
+
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        If m.Msg = WM_LBUTTONDOWN AndAlso Not _bButtonDown Then
+            _bButtonDown = True
+            RaiseEvent MouseDown(Nothing, New EventArgs)
+        ElseIf m.Msg = WM_LBUTTONUP AndAlso _bButtonDown Then
+            _bButtonDown = False
+            RaiseEvent MouseUp(Nothing, New EventArgs)
+        End If
+        Return False
+    End Function
 End Class

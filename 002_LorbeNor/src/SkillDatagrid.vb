@@ -99,7 +99,7 @@ Public Class SkillDatagrid
   ''' </summary>
   Public Property Account() As Account
     Get
-      If Current.Mode = AppMode.User Then
+      If Current.Mode = AppMode.Account Then
         Return Current.Account(False)
       Else
         Return Nothing

@@ -66,7 +66,7 @@ Public Class frmExport
 				Me.radVNBoard.Select()
 			' Two stored styles share one radio button. If ExportStyle matches no case, no format
 			' button is selected and _OptionChanged leaves ExportStyle as it was.
-			Case ConfigExportStyle.NoColorVBCode, ConfigExportStyle.NoColorPhpBb
+			Case ConfigExportStyle.vBCodeNoColor, ConfigExportStyle.NoColorPhpBb
 				Me.radVbNoColor.Select()
             Case ConfigExportStyle.PunBB
                 Me.radPunBB.Select()
@@ -114,7 +114,7 @@ Public Class frmExport
 			ElseIf Me.radVbNoColor.Checked Then
 				' Both no-color styles load into radVbNoColor, but only NoColorVBCode is saved, so
 				' a stored NoColorPhpBb becomes NoColorVBCode on the next change.
-				Database.CurrentConfig.ExportStyle = ConfigExportStyle.NoColorVBCode
+				Database.CurrentConfig.ExportStyle = ConfigExportStyle.vBCodeNoColor
             ElseIf Me.radPunBB.Checked Then
                 Database.CurrentConfig.ExportStyle = ConfigExportStyle.PunBB
             ElseIf Me.radgwBBCode.Checked Then

@@ -58,7 +58,7 @@ Partial Public Class frmMain
             Current.Mode = PriraFen.Database.CurrentConfig.Mode
 
             ' -- Load PLayer --
-            If Current.Mode = PriraFen.AppMode.eAccountMode Then
+            If Current.Mode = PriraFen.AppMode.Account Then
                 If Current.Account(False).Players.Length > 0 Then
                     ' The last-opened character is restored only if the loaded account has a
                     ' player with that name. Otherwise the account's first player is used.
@@ -171,31 +171,31 @@ Partial Public Class frmMain
     Private Sub _CheckForUpdates()
         Try
             Select Case PriraFen.Database.CurrentConfig.CheckForUpdate
-                Case PriraFen.UpdateType.eOnEveryStartup
+                Case PriraFen.UpdateType.Always
                     ' The update handler is called with Nothing for sender and arguments, so it
                     ' must not rely on either.
                     oMenuToolsUpdates_Click(Nothing, Nothing)
-                Case PriraFen.UpdateType.eOnEveryDay
+                Case PriraFen.UpdateType.OnceDay
                     ' This compares against today at midnight, so any LastUpdate that differs from
                     ' that value triggers a check. A LastUpdate carrying a time of day would
                     ' therefore trigger one on every start.
                     If PriraFen.Database.CurrentConfig.LastUpdate <> Date.Now.Date Then
                         oMenuToolsUpdates_Click(Nothing, Nothing)
                     End If
-                Case PriraFen.UpdateType.eOnEveryWeek
+                Case PriraFen.UpdateType.OnceWeek
                     ' This fires once LastUpdate plus 7 days is not later than today. For example,
                     ' an update on day 1 is due again from day 8.
                     If Not PriraFen.Database.CurrentConfig.LastUpdate.AddDays(7) > Date.Now.Date Then
                         oMenuToolsUpdates_Click(Nothing, Nothing)
                     End If
-                Case PriraFen.UpdateType.eOnEveryMonth
+                Case PriraFen.UpdateType.OnceMonth
                     ' AddMonths keeps the day of month where possible and otherwise clamps it to
                     ' the last day of the target month. A check made on the 31st is due again on
                     ' the last day of a shorter month.
                     If Not PriraFen.Database.CurrentConfig.LastUpdate.AddMonths(1) > Date.Now.Date Then
                         oMenuToolsUpdates_Click(Nothing, Nothing)
                     End If
-                Case PriraFen.UpdateType.eNever
+                Case PriraFen.UpdateType.Never
             End Select
         Catch moEx As Exception
             LogError("_CheckForUpdates", moEx)
@@ -376,8 +376,8 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub _OpenAccountWithName(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Not Current.Mode = PriraFen.AppMode.eAccountMode Then
-            Current.Mode = PriraFen.AppMode.eAccountMode
+        If Not Current.Mode = PriraFen.AppMode.Account Then
+            Current.Mode = PriraFen.AppMode.Account
         End If
         ' The mode switches before the account is replaced. That way the mode-change handler saves
         ' and rebinds while the previously loaded account is still current.
@@ -385,8 +385,8 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub _OpenTeamWithName(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Not Current.Mode = PriraFen.AppMode.eTeamMode Then
-            Current.Mode = PriraFen.AppMode.eTeamMode
+        If Not Current.Mode = PriraFen.AppMode.Teams Then
+            Current.Mode = PriraFen.AppMode.Teams
         End If
         ' As with accounts, the mode switches first so the save runs before the team is replaced.
         Current.Team(False) = PriraFen.Database.LoadTeam(CType(sender, MenuItem).Text)
@@ -487,12 +487,12 @@ Partial Public Class frmMain
         Try
             ' Nothing is saved when leaving eNotSet, because there was no previous mode's data to
             ' store.
-            If Not voModeOld = AppMode.eNotSet Then
+            If Not voModeOld = AppMode.None Then
 
                 SaveAll()
             End If
 
-            If Current.Mode = AppMode.eAccountMode Then
+            If Current.Mode = AppMode.Account Then
                 Me.oMenuModeTeam.Checked = False
                 Me.oMenuModeAccount.Checked = True
 
@@ -538,7 +538,7 @@ Partial Public Class frmMain
     Private Function _GetTabsPictureBox(ByVal viTabs As Tabs) As PictureBox
         Select Case viTabs
             Case Tabs.Account
-                If Current.Mode = AppMode.eAccountMode Then
+                If Current.Mode = AppMode.Account Then
                     Return oTabAccount
                 Else
                     Return oTabTeam
@@ -557,7 +557,7 @@ Partial Public Class frmMain
 
         Select Case viTabs
             Case Tabs.Account
-                If Current.Mode = AppMode.eAccountMode Then
+                If Current.Mode = AppMode.Account Then
                     oTabAccount.Image = PriraFen.ImageManager.GetImage("btn_account" & vsSelected)
                     ' Each box takes its image's width so that _OrderTabs can place the buttons
                     ' edge to edge.
@@ -619,12 +619,12 @@ Partial Public Class frmMain
 
             ' The account and team boxes share the Account slot, so exactly one of them is shown,
             ' chosen by mode.
-            Me.oTabAccount.Visible = (voTabs.Contains(Tabs.Account) AndAlso Current.Mode = AppMode.eAccountMode)
+            Me.oTabAccount.Visible = (voTabs.Contains(Tabs.Account) AndAlso Current.Mode = AppMode.Account)
             Me.oTabCharacter.Visible = voTabs.Contains(Tabs.Character)
             Me.oTabEquipments.Visible = voTabs.Contains(Tabs.Equipments)
             Me.oTabSkills.Visible = voTabs.Contains(Tabs.Skills)
             Me.oTabMap.Visible = voTabs.Contains(Tabs.Map)
-            Me.oTabTeam.Visible = (voTabs.Contains(Tabs.Account) AndAlso Current.Mode = AppMode.eTeamMode)
+            Me.oTabTeam.Visible = (voTabs.Contains(Tabs.Account) AndAlso Current.Mode = AppMode.Teams)
 
         Catch ex As Exception
             LogError("_BindTabs", ex)
@@ -657,7 +657,7 @@ Partial Public Class frmMain
         If IsNothing(voSkillCode) OrElse voSkillCode.Length = 0 Then
             Me.Cursor = Cursors.Default
         Else
-            If Current.Mode = AppMode.eAccountMode Then
+            If Current.Mode = AppMode.Account Then
                 ' Only account mode passes the account to GetCursor. Team mode calls it with the
                 ' code alone.
                 Me.Cursor = PriraFen.ImageManager.GetCursor(voSkillCode, Current.Account(False))

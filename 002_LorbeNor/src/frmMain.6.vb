@@ -184,7 +184,7 @@ Partial Public Class frmMain
         Dim oAccount As Account
 
         ' Reauthentification
-        If Current.Mode = AppMode.DirectPlay Then
+        If Current.Mode = AppMode.Account Then
             oAccount = Current.Account
         End If
 
@@ -210,7 +210,7 @@ Partial Public Class frmMain
         Dim oAccount As Account
 
         ' Reauthentification
-        If Current.Mode = AppMode.DirectPlay Then
+        If Current.Mode = AppMode.Account Then
             oAccount = Current.Account
         End If
 
@@ -354,8 +354,8 @@ Partial Public Class frmMain
 
     Public Sub _NewAccount()
         Try
-            If Current.Mode <> AppMode.DirectPlay Then
-                Current.Mode = AppMode.DirectPlay
+            If Current.Mode <> AppMode.Account Then
+                Current.Mode = AppMode.Account
             End If
 
             Current.Account = New Account
@@ -367,8 +367,8 @@ Partial Public Class frmMain
 
     Public Sub _NewTeam()
         Try
-            If Current.Mode <> AppMode.TeamBuild Then
-                Current.Mode = AppMode.TeamBuild
+            If Current.Mode <> AppMode.Teams Then
+                Current.Mode = AppMode.Teams
             End If
 
             Current.Team = New Team

@@ -85,8 +85,8 @@ Partial Public Class frmMain
         Try
             Dim oTeam As Team = OpenTeam()
             If Not oTeam Is Nothing Then
-                If Current.Mode <> AppMode.Team Then
-                    Current.Mode = AppMode.Team
+                If Current.Mode <> AppMode.Teams Then
+                    Current.Mode = AppMode.Teams
                 Else
                     ' save current team if needed
                     SaveAll()
@@ -221,8 +221,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub oMenuModeTeam_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuModeTeam.Click
-        If Current.Mode <> AppMode.Team Then
-            Current.Mode = AppMode.Team
+        If Current.Mode <> AppMode.Teams Then
+            Current.Mode = AppMode.Teams
             Current.Tab = Tabs.Account
         End If
     End Sub

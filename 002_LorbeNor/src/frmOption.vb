@@ -79,11 +79,11 @@ Partial Public Class frmOption
             Select Case oConfig.CheckForUpdate
                 Case PriraFen.UpdateType.Always
                     oRadAlways.Checked = True
-                Case PriraFen.UpdateType.Daily
+                Case PriraFen.UpdateType.OnceDay
                     oRadDay.Checked = True
-                Case PriraFen.UpdateType.Weekly
+                Case PriraFen.UpdateType.OnceWeek
                     oRadWeekly.Checked = True
-                Case PriraFen.UpdateType.Montly
+                Case PriraFen.UpdateType.OnceMonth
                     oRadMontly.Checked = True
                 ' Any value other than the four listed, Never included, shows as Never, matching
                 ' the fallback used when saving.
@@ -111,11 +111,11 @@ Partial Public Class frmOption
             If oRadAlways.Checked Then
                 oConfig.CheckForUpdate = PriraFen.UpdateType.Always
             ElseIf oRadDay.Checked Then
-                oConfig.CheckForUpdate = PriraFen.UpdateType.Daily
+                oConfig.CheckForUpdate = PriraFen.UpdateType.OnceDay
             ElseIf oRadWeekly.Checked Then
-                oConfig.CheckForUpdate = PriraFen.UpdateType.Weekly
+                oConfig.CheckForUpdate = PriraFen.UpdateType.OnceWeek
             ElseIf oRadMontly.Checked Then
-                oConfig.CheckForUpdate = PriraFen.UpdateType.Montly
+                oConfig.CheckForUpdate = PriraFen.UpdateType.OnceMonth
             Else
                 ' Reached when none of the other four radio buttons is checked, so an empty
                 ' selection is saved as Never.

@@ -79,11 +79,11 @@ Public Class frmSetup
             ' EveryStartup is not kept. Any other value, Never included, checks Never.
             Select Case oConfig.CheckForUpdate
 
-                Case UpdateType.EveryDay, UpdateType.EveryStartup
+                Case UpdateType.OnceDay, UpdateType.Always
                     oRadDay.Checked = True
-                Case UpdateType.EveryWeek
+                Case UpdateType.OnceWeek
                     oRadWeekly.Checked = True
-                Case UpdateType.EveryMonth
+                Case UpdateType.OnceMonth
                     oRadMontly.Checked = True
                 Case Else
                     oRadNever.Checked = True
@@ -129,11 +129,11 @@ Public Class frmSetup
 
             ' If no button is checked, Never is stored.
             If oRadDay.Checked Then
-                oConfig.CheckForUpdate = UpdateType.EveryDay
+                oConfig.CheckForUpdate = UpdateType.OnceDay
             ElseIf oRadWeekly.Checked Then
-                oConfig.CheckForUpdate = UpdateType.EveryWeek
+                oConfig.CheckForUpdate = UpdateType.OnceWeek
             ElseIf oRadMontly.Checked Then
-                oConfig.CheckForUpdate = UpdateType.EveryMonth
+                oConfig.CheckForUpdate = UpdateType.OnceMonth
             Else
                 oConfig.CheckForUpdate = UpdateType.Never
             End If

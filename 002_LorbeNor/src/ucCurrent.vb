@@ -286,7 +286,7 @@ Public Class ucCurrent
             ' one. cmdSwitchMode_Click relies on this value.
             If Current.Mode = AppMode.Account Then
                 cmdSwitchMode.Text = Language.GetText("globalTeam")
-                cmdSwitchMode.Tag = AppMode.Team
+                cmdSwitchMode.Tag = AppMode.Teams
                 _BindAccount()
                 ' Only the active mode's change events drive the list; the other mode's handlers
                 ' are removed.

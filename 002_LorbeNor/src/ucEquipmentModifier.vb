@@ -39,11 +39,11 @@ Public Class ucEquipmentModifier
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.DamageBonusForced))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.Conditional))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.CraftedByGoodCondition))
-            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.FasterCast))
+            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.ImproveCastTime))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.FasterCastReq))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.EnergyForced))
-            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.EnergyRegen))
-            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.HealthRegen))
+            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.EnergyRegeneration))
+            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.HealthRegeneration))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.DecrMinArmor))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.DoubleAdrenaline))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.IncrCritDmg))
@@ -51,7 +51,7 @@ Public Class ucEquipmentModifier
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.Stacking))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.Energy))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.BonusChanceDamageForced))
-            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.DamageAbs))
+            lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.Absorption))
             lstModifierType.Items.Add(Database.ModifierTypeInfo(ModifierType.Minus1EnergyIfBonus))
 
             lstModifierType.DisplayMember = "Description"
@@ -126,7 +126,7 @@ Public Class ucEquipmentModifier
                 ' _SetVisibilityRangeAndPosition narrows it again afterwards.
                 txtValue.Maximum = Decimal.MaxValue
                 txtValue.Minimum = Decimal.MinValue
-                If _oModifier.Type = ModifierType.DamageAbs Then
+                If _oModifier.Type = ModifierType.Absorption Then
                     ' DamageAbs values are shown negated. A stored 2 appears as -2, and the -3 to
                     ' -1 range set later means stored values of 1 to 3.
                     txtValue.Text = (-_oModifier.Value).ToString()
@@ -194,7 +194,7 @@ Public Class ucEquipmentModifier
 
 
         Select Case Modifier.Type
-            Case ModifierType.DamageAbs
+            Case ModifierType.Absorption
                 Me._AddControl(txtValue, lblValue, "Abs.")
                 txtValue.Minimum = -3
                 txtValue.Maximum = -1
@@ -309,7 +309,7 @@ Public Class ucEquipmentModifier
                 ' A zero chance defaults to 10.
                 If Modifier.Value2 = 0 Then Modifier.Value2 = 10
 
-            Case ModifierType.FasterCast
+            Case ModifierType.ImproveCastTime
 
                 Me._AddControl(txtValue, lblValue, "% longer")
                 txtValue.Minimum = 1
@@ -335,7 +335,7 @@ Public Class ucEquipmentModifier
                 Me._AddState(CharacterStateType.Blind, oCharacterStateType)
                 Me._AddState(CharacterStateType.Dazed, oCharacterStateType)
 
-            Case ModifierType.EnergyRegen
+            Case ModifierType.EnergyRegeneration
 
                 Me._AddControl(txtValue, lblValue, "Energy regen")
                 txtValue.Minimum = -3
@@ -353,7 +353,7 @@ Public Class ucEquipmentModifier
                     Modifier.Value = 1
                 End If
 
-            Case ModifierType.HealthRegen
+            Case ModifierType.HealthRegeneration
 
                 Me._AddControl(txtValue, lblValue, "Health")
                 txtValue.Minimum = -50
@@ -495,7 +495,7 @@ Public Class ucEquipmentModifier
     Private Sub txtValue_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValue.TextChanged
         Try
             '------handle digit overflow (this should not happen!)-----------------------
-            If Modifier.Type = ModifierType.DamageAbs Then
+            If Modifier.Type = ModifierType.Absorption Then
                 ' This undoes the display negation for DamageAbs. A box showing -3 stores 3.
                 _oModifier.Value = -Convert.ToInt32(txtValue.Value)
             Else

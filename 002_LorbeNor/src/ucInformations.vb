@@ -71,10 +71,10 @@ Public Class ucInformations
           Dim iEnergyAttributePoints As Int32
           ' When the skill's own attribute is Energy, the spinner value is used so a chosen level
           ' applies; otherwise the player's base plus item points are used.
-          If Current.Skill.LinkedAttribute = PlayerAttributeType.Energy Then
+          If Current.Skill.LinkedAttribute = PlayerAttributeType.EnergyStorage Then
             iEnergyAttributePoints = iAttrValue
           Else
-            iEnergyAttributePoints = Current.Player.Attribute(PlayerAttributeType.Energy) + Current.Player.ItemsAttribute(PlayerAttributeType.Energy)
+            iEnergyAttributePoints = Current.Player.Attribute(PlayerAttributeType.EnergyStorage) + Current.Player.ItemsAttribute(PlayerAttributeType.EnergyStorage)
           End If
 
           ' An adjusted cost is shown with the base in brackets, as in "12.5 (15)"; an equal cost

@@ -478,7 +478,7 @@ Public Class ucMiniPlayer
     Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
         Dim oPlayer As New Player
         ' Unlike Open, a new character is stored in the slot but not made the current player.
-        Global.LorbeNor.InitPlayerQuests(oPlayer)
+        [Global].InitPlayerQuests(oPlayer)
 
         If Current.Mode = PriraFen.AppMode.Account Then
             Current.Account.Player(_iPlayerIndex) = oPlayer

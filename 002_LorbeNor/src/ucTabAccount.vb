@@ -201,7 +201,7 @@ Public Class ucTabAccount
     Private Sub _TabLoading(ByVal viTabOld As LorbeNor.Tabs, ByVal viTabNew As LorbeNor.Tabs)
         Try
             ' Binding and registration happen only in Run mode.
-            If viTabNew = Tabs.Account AndAlso Current.Mode = AppMode.Run Then
+            If viTabNew = Tabs.Account AndAlso Current.Mode = AppMode.Account Then
                 Me._RegisterEvents()
                 Me._BindAccount()
                 _BindMiniPlayer()

@@ -124,9 +124,9 @@ Public Class ucTabEquipments
         Me.cmdChest.Text = Database.EquipmentTypeInfo(EquipmentType.Chest).Name
         Me.cmdLegs.Text = Database.EquipmentTypeInfo(EquipmentType.Legs).Name
         Me.cmdHands.Text = Database.EquipmentTypeInfo(EquipmentType.Hands).Name
-        Me.cmdFeet.Text = Database.EquipmentTypeInfo(EquipmentType.Feets).Name
-        Me.cmdWeapon1.Text = Database.EquipmentTypeInfo(EquipmentType.Weapon1).Name
-        Me.cmdShield1.Text = Database.EquipmentTypeInfo(EquipmentType.Shield1).Name
+        Me.cmdFeet.Text = Database.EquipmentTypeInfo(EquipmentType.Feet).Name
+        Me.cmdWeapon1.Text = Database.EquipmentTypeInfo(EquipmentType.Weapon).Name
+        Me.cmdShield1.Text = Database.EquipmentTypeInfo(EquipmentType.Shield).Name
 
         Me.cmdAdd.Text = Language.GetText("globalAdd")
         Me.cmdModify.Text = Language.GetText("globalModify")
@@ -174,7 +174,7 @@ Public Class ucTabEquipments
     ' FEETS
     '-------------
     Private Sub cmdFeet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFeet.Click
-        _iEquipmentType = EquipmentType.Feets
+        _iEquipmentType = EquipmentType.Feet
         _BindEquipments()
     End Sub
 
@@ -182,7 +182,7 @@ Public Class ucTabEquipments
     ' WEAPON 1
     '-------------
     Private Sub cmdWeapon1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdWeapon1.Click
-        _iEquipmentType = EquipmentType.Weapon1
+        _iEquipmentType = EquipmentType.Weapon
         _BindEquipments()
     End Sub
 
@@ -190,7 +190,7 @@ Public Class ucTabEquipments
     ' SHIELD 1
     '-------------
     Private Sub cmdShield1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdShield1.Click
-        _iEquipmentType = EquipmentType.Shield1
+        _iEquipmentType = EquipmentType.Shield
         _BindEquipments()
     End Sub
 
@@ -304,7 +304,7 @@ Public Class ucTabEquipments
         ' re-enables the button but does not restore the previous off-hand item.
         If _oEquipment.IsWeapon AndAlso _oEquipment.IsTwoHand Then
             Me.cmdShield1.Enabled = False
-            Current.Player.Equipment(EquipmentType.Shield1) = New Equipment(EquipmentType.Shield1)
+            Current.Player.Equipment(EquipmentType.Shield) = New Equipment(EquipmentType.Shield)
         Else
             Me.cmdShield1.Enabled = True
         End If
@@ -400,7 +400,7 @@ Public Class ucTabEquipments
                     Dim bLock As Boolean
                     ' Lock state is looked up only in ReadWrite mode. Otherwise bLock stays False
                     ' and the normal icon is drawn.
-                    If Current.Mode = AppMode.ReadWrite Then
+                    If Current.Mode = AppMode.Account Then
                         ' Armor items use the account's rune locks. Other items use upgrade locks.
                         If _oEquipment.IsArmor Then
                             bLock = Current.Account.IsRuneLock(oEquipment.Code)
@@ -545,7 +545,7 @@ Public Class ucTabEquipments
     Private Sub ucTabEquipments_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstUpgrade1.MouseDown
         ' The menu appears only for a right-click in ReadWrite mode, and only when the click lands
         ' on an entry.
-        If e.Button = MouseButtons.Right AndAlso Current.Mode = AppMode.ReadWrite Then
+        If e.Button = MouseButtons.Right AndAlso Current.Mode = AppMode.Account Then
             Dim oMenuItem As MenuItem
             Dim iIndex As Integer = Me.lstUpgrade1.IndexFromPoint(e.X, e.Y)
             If iIndex >= 0 Then

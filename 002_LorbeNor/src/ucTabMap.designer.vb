@@ -42,7 +42,7 @@ Partial Class ucTabMap
         Me.oGpsControl.CenteredPosition = New System.Drawing.Point(232, 196)
         Me.oGpsControl.DisplayName = True
         Me.oGpsControl.Location = New System.Drawing.Point(216, 0)
-        Me.oGpsControl.MapName = PriraFen.MapName.Shing_Jea_Monastery
+        Me.oGpsControl.MapName = PriraFen.MapName.Cantha
         Me.oGpsControl.Name = "oGpsControl"
         Me.oGpsControl.Position = New System.Drawing.Point(0, 0)
         Me.oGpsControl.Size = New System.Drawing.Size(464, 393)

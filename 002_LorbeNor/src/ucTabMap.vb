@@ -36,7 +36,7 @@ Public Class ucTabMap
     Private Sub _BindResources()
         Try
             Call SetFormBaseColor(Controls)
-            Me.BackColor = Global.LorbeNor.BackColorBox
+            Me.BackColor = [Global].BackColorBox
             ' The tab stays hidden until TabLoading reports the Map tab, which sets it visible.
             Me.Visible = False
             _BindTranslatedRessource()

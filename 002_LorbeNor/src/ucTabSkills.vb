@@ -142,9 +142,9 @@ Public Class ucTabSkills
             lstIconSize.Items.Clear()
             Dim oListItem As ListItem = New ListItem(Language.GetText("globalSmall"), 20, Config.GridIconSize.Small)
             lstIconSize.Items.Add(oListItem)
-            oListItem = New ListItem(Language.GetText("globalMedium"), 40, Config.GridIconSize.Normal)
+            oListItem = New ListItem(Language.GetText("globalMedium"), 40, Config.GridIconSize.Medium)
             lstIconSize.Items.Add(oListItem)
-            oListItem = New ListItem(Language.GetText("globalLarge"), 60, Config.GridIconSize.Big)
+            oListItem = New ListItem(Language.GetText("globalLarge"), 60, Config.GridIconSize.Large)
             lstIconSize.Items.Add(oListItem)
 
             lstIconSize.DisplayMember = "Name"
@@ -210,7 +210,7 @@ Public Class ucTabSkills
     ''' </summary>
     Private Sub _BindSearchControls()
         Try
-            If Current.Mode = AppMode.Game Then
+            If Current.Mode = AppMode.Account Then
                 chkSkillsLocked.Visible = True
                 chkSkillsUnlocked.Visible = True
             Else
@@ -482,7 +482,7 @@ Public Class ucTabSkills
 
         Try
             ' Lock state is only known in Game mode; in other modes the grid gets no account.
-            If Current.Mode = AppMode.Game Then
+            If Current.Mode = AppMode.Account Then
                 oAccount = Current.Account(False)
             End If
 
@@ -490,7 +490,7 @@ Public Class ucTabSkills
             ' The pixel size is the second ListItem argument: 20, 40 or 60.
             oSkillDatagrid.PixelPerSkill = DirectCast(lstIconSize.SelectedItem, ListItem).Size
             ' Filtering Lock/unlocked skills
-            If Current.Mode = AppMode.Skills OrElse _
+            If Current.Mode = AppMode.Teams OrElse _
                     (Me.chkSkillsLocked.Checked AndAlso Me.chkSkillsUnlocked.Checked) Then
                 oSkills = Database.SkillListing.Values
             ElseIf Me.chkSkillsLocked.Checked = False AndAlso _
@@ -609,7 +609,7 @@ Public Class ucTabSkills
         Try
             ' The menu is rebuilt only in Game mode, where an account with lock state is
             ' available.
-            If Current.Mode = AppMode.Game Then
+            If Current.Mode = AppMode.Account Then
                 oContextMenu.MenuItems.Clear()
                 Current.Skill = oSkillDatagrid.SelectedSkill
                 Dim oMenu As MenuItem

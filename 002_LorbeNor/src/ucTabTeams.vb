@@ -103,7 +103,7 @@ Public Class ucTabTeams
       Try
          ' Cards are wired up and shown only when the Account tab opens in local mode; on any
          ' other tab or mode the control stays hidden.
-         If viTabNew = Tabs.Account AndAlso Current.Mode = AppMode.ModeLocal Then
+         If viTabNew = Tabs.Account AndAlso Current.Mode = AppMode.Teams Then
             Me._RegisterEvents()
             Me._BindMiniPlayer()
             Me.Visible = True

@@ -1,7 +1,0 @@
-Imports PriraFen
-
-Partial Public Class frmMain
-    Inherits System.Windows.Forms.Form
-
-
-End Class

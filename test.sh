@@ -1,0 +1,11 @@
+#!/bin/bash
+# Installs what is missing (mono, xvfb), builds both parts and the tests, and runs the tests.
+set -euo pipefail
+cd "$(dirname "$0")"
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null; then
+    apt-get update
+    DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete xvfb xauth
+fi
+dotnet build tests/Tests.vbproj -nologo -v q
+cd tests/bin/Debug/net48
+MONO_IOMAP=all xvfb-run -a mono xunit.console.exe Tests.dll -parallel none
