@@ -1,12 +1,4 @@
 ' Stand-in for the update web service (ws.LorbeNorWS): SOAP 1.1 UpdateNote and CurrentFiles on 127.0.0.1, and the changed files at the URL CurrentFiles answers.
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Linq
-Imports System.Net
-Imports System.Text
-Imports System.Threading
-Imports System.Xml
-Imports System.Xml.Serialization
 
 ''' <summary>
 ''' The shape that frmUpdaterProgressBar._Download reads with XmlSerializer as LorbeNor.FileSizeDate().
@@ -22,17 +14,15 @@ End Class
 Module UpdateStub
     Private Const WS_NAMESPACE As String = "http://update.lorbenor.example"
     Private Const SOAP_NAMESPACE As String = "http://schemas.xmlsoap.org/soap/envelope/"
-    Private Const DEFAULT_PORT As Integer = 8731
 
     Private _sDataFolder As String
-    Private ReadOnly _oDownloads As New Dictionary(Of String, List(Of String))
 
     ''' <summary>
     ''' UpdateStub.exe [port] [data folder]: the data folder holds notes.xml and release/ and is the
     ''' program's own folder by default (the build copies them there).
     ''' </summary>
     Public Sub Main(ByVal vsArgs() As String)
-        Dim iPort As Integer = If(vsArgs.Length > 0, Integer.Parse(vsArgs(0)), DEFAULT_PORT)
+        Dim iPort As Integer = If(vsArgs.Length > 0, Integer.Parse(vsArgs(0)), 8731)
         _sDataFolder = Path.GetFullPath(If(vsArgs.Length > 1, vsArgs(1), AppDomain.CurrentDomain.BaseDirectory))
 
         Dim oListener As New HttpListener
@@ -40,56 +30,47 @@ Module UpdateStub
         oListener.Start()
         Console.WriteLine("Update service stand-in at http://127.0.0.1:{0}/ws.asmx, data in {1}", iPort, _sDataFolder)
         Do
-            ThreadPool.QueueUserWorkItem(AddressOf _Handle, oListener.GetContext())
+            Dim oContext As HttpListenerContext = oListener.GetContext()
+            Try
+                If oContext.Request.HttpMethod = "POST" Then
+                    _AnswerSoap(oContext)
+                Else
+                    _AnswerFiles(oContext)
+                End If
+            Catch ex As Exception
+                Console.WriteLine(ex)
+                oContext.Response.Abort()
+            End Try
         Loop
     End Sub
 
-    Private Sub _Handle(ByVal voState As Object)
-        Dim oContext As HttpListenerContext = DirectCast(voState, HttpListenerContext)
-        Dim sPath As String = oContext.Request.Url.AbsolutePath
-        Try
-            Console.WriteLine("{0} {1}", oContext.Request.HttpMethod, sPath)
-            If oContext.Request.HttpMethod = "POST" Then
-                _AnswerSoap(oContext)
-            ElseIf sPath.StartsWith("/files/") Then
-                _AnswerFiles(oContext, sPath.Substring("/files/".Length))
-            Else
-                _Write(oContext, 404, "text/plain", Encoding.UTF8.GetBytes("Not found"))
-            End If
-        Catch ex As Exception
-            Console.WriteLine(ex)
-            oContext.Response.Abort()
-        End Try
-    End Sub
-
 #Region " SOAP "
+    ''' <summary>
+    ''' Answers a UpdateNote or CurrentFiles call, or a soap:Fault with the error's message.
+    ''' </summary>
     Private Sub _AnswerSoap(ByVal voContext As HttpListenerContext)
         Dim oNs As New XmlNamespaceManager(New NameTable)
         oNs.AddNamespace("soap", SOAP_NAMESPACE)
         oNs.AddNamespace("u", WS_NAMESPACE)
-        Dim sMethod As String = "Unknown"
+        Dim sMethod As String = Nothing
         Dim sResult As String
         Try
             Dim oDoc As New XmlDocument
             oDoc.Load(voContext.Request.InputStream)
             Dim oCall As XmlElement = DirectCast(oDoc.SelectSingleNode("/soap:Envelope/soap:Body/u:*", oNs), XmlElement)
-            If oCall Is Nothing Then Throw New ArgumentException("The SOAP body holds no call in " & WS_NAMESPACE & ".")
-            sMethod = oCall.LocalName
-            Select Case sMethod
+            Select Case oCall.LocalName
                 Case "UpdateNote"
-                    sResult = _UpdateNote(XmlConvert.ToDateTime(oCall.SelectSingleNode("u:vdtDateLastUpdate", oNs).InnerText, XmlDateTimeSerializationMode.Local),
-                                          oCall.SelectSingleNode("u:vsLanguage", oNs)?.InnerText)
+                    sResult = _UpdateNote(XmlConvert.ToDateTime(oCall("vdtDateLastUpdate", WS_NAMESPACE).InnerText, XmlDateTimeSerializationMode.Local), oCall("vsLanguage", WS_NAMESPACE).InnerText)
                 Case "CurrentFiles"
-                    sResult = _CurrentFiles(oCall.SelectNodes("u:oFileSizeDates/u:FileSizeDate", oNs), oNs, "http://" & voContext.Request.Url.Authority)
+                    sResult = _CurrentFiles(oCall.SelectNodes("u:oFileSizeDates/u:FileSizeDate", oNs), "http://" & voContext.Request.Url.Authority)
                 Case Else
-                    Throw New NotSupportedException(sMethod & " is not served by this stand-in.")
+                    Throw New NotSupportedException(oCall.LocalName & " is not served by this stand-in.")
             End Select
+            sMethod = oCall.LocalName
         Catch ex As Exception
-            Console.WriteLine(ex)
-            _Write(voContext, 500, "text/xml; charset=utf-8", _Envelope(Nothing, ex.Message))
-            Return
+            sResult = ex.Message
         End Try
-        _Write(voContext, 200, "text/xml; charset=utf-8", _Envelope(sMethod, sResult))
+        _Write(voContext, If(sMethod Is Nothing, 500, 200), "text/xml; charset=utf-8", _Envelope(sMethod, sResult))
     End Sub
 
     ''' <summary>
@@ -118,18 +99,13 @@ Module UpdateStub
 
 #Region " Members "
     ''' <summary>
-    ''' The notes of notes.xml dated after vdtSince in the language, newest first; English when the
-    ''' file has no note at all in that language.
+    ''' The notes of notes.xml in the language dated after vdtSince, newest first.
     ''' </summary>
     Private Function _UpdateNote(ByVal vdtSince As Date, ByVal vsLanguage As String) As String
         Dim oDoc As New XmlDocument
         oDoc.Load(Path.Combine(_sDataFolder, "notes.xml"))
-        Dim oNotes As List(Of XmlElement) = oDoc.SelectNodes("/Notes/Note").Cast(Of XmlElement)().ToList()
-        Dim sLanguage As String = If(vsLanguage, "en")
-        If Not oNotes.Any(Function(o) String.Equals(o.GetAttribute("language"), sLanguage, StringComparison.OrdinalIgnoreCase)) Then sLanguage = "en"
-
         Dim oText As New StringBuilder
-        For Each oNote As XmlElement In oNotes.Where(Function(o) String.Equals(o.GetAttribute("language"), sLanguage, StringComparison.OrdinalIgnoreCase) AndAlso _NoteDate(o) > vdtSince).OrderByDescending(AddressOf _NoteDate)
+        For Each oNote As XmlElement In oDoc.SelectNodes("/Notes/Note").Cast(Of XmlElement)().Where(Function(o) o.GetAttribute("language") = vsLanguage AndAlso _NoteDate(o) > vdtSince).OrderByDescending(AddressOf _NoteDate)
             If oText.Length > 0 Then oText.Append(vbCrLf)
             oText.Append(_NoteDate(oNote).ToString("yyyy-MM-dd")).Append(vbCrLf)
             For Each sLine As String In oNote.InnerText.Split(ControlChars.Lf)
@@ -145,69 +121,36 @@ Module UpdateStub
     End Function
 
     ''' <summary>
-    ''' A release file is unchanged when the client lists it with the same name, size and date (to
-    ''' 2 seconds). The client may leave Folder out; such an entry then matches by name in any folder.
+    ''' A release file is unchanged when the client lists its name with the same size and date (to
+    ''' 2 seconds; the client sends no folder). The URL of the others names them in its query.
     ''' </summary>
-    Private Function _CurrentFiles(ByVal voClientFiles As XmlNodeList, ByVal voNs As XmlNamespaceManager, ByVal vsBaseUrl As String) As String
+    Private Function _CurrentFiles(ByVal voClientFiles As XmlNodeList, ByVal vsBaseUrl As String) As String
         Dim sRelease As String = Path.Combine(_sDataFolder, "release")
         Dim oChanged As New List(Of String)
-        For Each sFile As String In Directory.GetFiles(sRelease, "*", SearchOption.AllDirectories)
-            Dim oInfo As New FileInfo(sFile)
-            Dim bSame As Boolean = False
-            For Each oClient As XmlElement In voClientFiles
-                Dim sFolder As String = _NormalFolder(oClient.SelectSingleNode("u:Folder", voNs)?.InnerText)
-                If String.Equals(oClient.SelectSingleNode("u:FileName", voNs)?.InnerText, oInfo.Name, StringComparison.OrdinalIgnoreCase) _
-                    AndAlso (sFolder.Length = 0 OrElse String.Equals(sFolder, _Folder(sRelease, oInfo), StringComparison.OrdinalIgnoreCase)) _
-                    AndAlso Long.Parse(oClient.SelectSingleNode("u:Size", voNs).InnerText) = oInfo.Length _
-                    AndAlso Math.Abs((XmlConvert.ToDateTime(oClient.SelectSingleNode("u:CreatedDate", voNs).InnerText, XmlDateTimeSerializationMode.Utc) - oInfo.LastWriteTimeUtc).TotalSeconds) < 2 Then
-                    bSame = True
-                    Exit For
-                End If
-            Next
-            If Not bSame Then oChanged.Add(sFile)
+        For Each oInfo As FileInfo In New DirectoryInfo(sRelease).GetFiles("*", SearchOption.AllDirectories)
+            If Not voClientFiles.Cast(Of XmlElement)().Any(Function(o) o("FileName", WS_NAMESPACE).InnerText = oInfo.Name _
+                AndAlso Long.Parse(o("Size", WS_NAMESPACE).InnerText) = oInfo.Length _
+                AndAlso Math.Abs((XmlConvert.ToDateTime(o("CreatedDate", WS_NAMESPACE).InnerText, XmlDateTimeSerializationMode.Utc) - oInfo.LastWriteTimeUtc).TotalSeconds) < 2) Then
+                oChanged.Add("f=" & Uri.EscapeDataString(oInfo.FullName.Substring(sRelease.Length + 1)))
+            End If
         Next
         If oChanged.Count = 0 Then Return "Your version is up to date: no file has changed."
-
-        Dim sToken As String = Guid.NewGuid().ToString("N")
-        SyncLock _oDownloads
-            _oDownloads(sToken) = oChanged
-        End SyncLock
-        Return vsBaseUrl & "/files/" & sToken
+        Return vsBaseUrl & "/files?" & String.Join("&", oChanged)
     End Function
 
     ''' <summary>
-    ''' The files of one CurrentFiles answer as an XmlSerializer array of FileSizeDate.
+    ''' The release files named in the query as an XmlSerializer array of FileSizeDate, the folder
+    ''' as the client joins it to its own: "" or "\sub".
     ''' </summary>
-    Private Sub _AnswerFiles(ByVal voContext As HttpListenerContext, ByVal vsToken As String)
-        Dim oFiles As List(Of String) = Nothing
-        SyncLock _oDownloads
-            _oDownloads.TryGetValue(vsToken, oFiles)
-        End SyncLock
-        If oFiles Is Nothing Then
-            _Write(voContext, 404, "text/plain", Encoding.UTF8.GetBytes("No such download"))
-            Return
-        End If
-
+    Private Sub _AnswerFiles(ByVal voContext As HttpListenerContext)
         Dim sRelease As String = Path.Combine(_sDataFolder, "release")
-        Dim oResults As FileSizeDate() = oFiles.Select(Function(s) New FileInfo(s)).Select(Function(o) New FileSizeDate With {
-            .FileName = o.Name, .Folder = _Folder(sRelease, o), .Size = o.Length, .CreatedDate = o.LastWriteTime,
+        Dim oResults As FileSizeDate() = voContext.Request.QueryString.GetValues("f").Select(Function(s) New FileInfo(Path.Combine(sRelease, s))).Select(Function(o) New FileSizeDate With {
+            .FileName = o.Name, .Folder = o.DirectoryName.Substring(sRelease.Length).Replace("/"c, "\"c), .Size = o.Length, .CreatedDate = o.LastWriteTime,
             .Base64Data = Convert.ToBase64String(File.ReadAllBytes(o.FullName))}).ToArray()
         Dim oStream As New MemoryStream
         Call New XmlSerializer(GetType(FileSizeDate())).Serialize(oStream, oResults)
         _Write(voContext, 200, "application/octetstream", oStream.ToArray())
     End Sub
-
-    ''' <summary>
-    ''' The folder of a release file as the client joins it to its own folder: "" or "\sub\dir".
-    ''' </summary>
-    Private Function _Folder(ByVal vsRelease As String, ByVal voInfo As FileInfo) As String
-        Return _NormalFolder(voInfo.DirectoryName.Substring(vsRelease.Length))
-    End Function
-
-    Private Function _NormalFolder(ByVal vsFolder As String) As String
-        Dim sFolder As String = If(vsFolder, "").Replace("/"c, "\"c).Trim("\"c)
-        Return If(sFolder.Length = 0, "", "\" & sFolder)
-    End Function
 #End Region
 
     Private Sub _Write(ByVal voContext As HttpListenerContext, ByVal viStatus As Integer, ByVal vsContentType As String, ByVal voData() As Byte)

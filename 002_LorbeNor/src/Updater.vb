@@ -35,7 +35,7 @@ Public Class Updater
             End Try
 
             ' The main executable is relaunched even when the update dialog failed.
-            Process.Start(System.Windows.Forms.Application.StartupPath & "\" & APP_NAME)
+            Process.Start(Path.Combine(System.Windows.Forms.Application.StartupPath, APP_NAME))
 
             Return True
         End If

@@ -9,9 +9,9 @@ Public Class frmUpdate
     End Sub
 
     Private Sub frmOption_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Opening this window counts as an update check: the time is saved before the notes are
+        ' Opening this window counts as an update check: the date is saved before the notes are
         ' fetched, so a failed download still records it.
-        PriraFen.Database.CurrentConfig.LastUpdate = Now
+        PriraFen.Database.CurrentConfig.LastUpdate = Now.Date
         PriraFen.Database.SaveConfig()
         Me.imgTopLeft.Image = PriraFen.ImageManager.GetImage("box_information_title")
         Me.imgTopCenter.BackgroundImage = PriraFen.ImageManager.GetImage("box_information_title_top")
