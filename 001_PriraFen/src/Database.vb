@@ -803,8 +803,8 @@ Public Class Database
     End Function
 
     ''' <summary>
-    ''' Files whose full path starts with folder\prefix, ignoring case, are scanned, and the
-    ''' rest of each name is parsed as an integer; names where it is not an integer are skipped.
+    ''' Files whose name starts with the prefix, ignoring case, are scanned, and the rest of
+    ''' each name is parsed as an integer; names where it is not an integer are skipped.
     ''' With My Character3 and My Character10 present the result is My Character11; with none it
     ''' is My Character1.
     ''' </summary>
@@ -816,11 +816,11 @@ Public Class Database
             Dim liTemp As Integer
             lsFiles = Directory.GetFiles(vsFolder, "*.xml")
             For Each lsFileName In lsFiles
-                ' GetFiles returns paths built from vsFolder, so comparing against vsFolder
-                ' plus the prefix tests the file-name part.
-                If lsFileName.ToUpper.IndexOf((vsFolder + "\" + vsPrefix).ToUpper) = 0 Then
+                ' Only the file-name part is tested: under Mono GetFiles joins it to vsFolder
+                ' with another separator than the one vsFolder uses.
+                If Path.GetFileName(lsFileName).ToUpper.IndexOf(vsPrefix.ToUpper) = 0 Then
                     Try
-                        liTemp = Integer.Parse(Common.RemoveDotXml(lsFileName.Substring((vsFolder + "\" + vsPrefix).Length)))
+                        liTemp = Integer.Parse(Common.RemoveDotXml(Path.GetFileName(lsFileName).Substring(vsPrefix.Length)))
                         If liTemp > liStart Then liStart = liTemp
                     Catch ex As Exception
                     End Try

@@ -382,6 +382,7 @@ Partial Public Class frmMain
         ' The mode switches before the account is replaced. That way the mode-change handler saves
         ' and rebinds while the previously loaded account is still current.
         Current.Account(False) = PriraFen.Database.LoadAccount(CType(sender, MenuItem).Text)
+        Current.Tab = Tabs.Account
     End Sub
 
     Public Sub _OpenTeamWithName(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -390,6 +391,7 @@ Partial Public Class frmMain
         End If
         ' As with accounts, the mode switches first so the save runs before the team is replaced.
         Current.Team(False) = PriraFen.Database.LoadTeam(CType(sender, MenuItem).Text)
+        Current.Tab = Tabs.Account
     End Sub
 
 #End Region

@@ -399,6 +399,7 @@ Public Class ucCurrent
     Private Sub _CurrentModeChanged(ByVal voModeOld As AppMode, ByVal voModeNew As AppMode)
         Try
             _BindMode()
+            _BindLockCount()
         Catch ex As Exception
             LogError("_CurrentAccountChanged", ex)
         End Try
