@@ -549,6 +549,13 @@ Partial Public Class Equipment
 				oRune.Read(reader, "Rune")
 				' The Rune setter clones the item it is given.
 				Me.Rune = oRune
+			ElseIf (reader.Name = "Upgrade1" OrElse reader.Name = "Upgrade2") AndAlso reader.NodeType = XmlNodeType.Element Then
+				Dim oUpgrade As New Equipment(CType([Enum].Parse(GetType(EquipmentType), reader.Name), EquipmentType))
+				reader.Read()
+				oUpgrade.Read(reader, oUpgrade.Type.ToString)
+				SubEquipment(oUpgrade.Type) = oUpgrade
+			ElseIf reader.Name = "Class" AndAlso reader.NodeType = XmlNodeType.Element Then
+				Me.[Class] = reader.ReadElementString
 			ElseIf reader.Name = "Requirement" AndAlso reader.NodeType = XmlNodeType.Element Then
 				Dim oRequirement As New Requirement
 				oRequirement.Read(reader)
@@ -603,6 +610,7 @@ Partial Public Class Equipment
 			If Name IsNot Nothing AndAlso Name.Length > 0 Then
 				writer.WriteElementString("Name", Name)
 			End If
+			If [Class] <> String.Empty Then writer.WriteElementString("Class", [Class])
 			' Type is written only for weapons whose value is a defined WeaponType.
 			If IsWeapon AndAlso [Enum].IsDefined(GetType(WeaponType), Me.WeaponType) Then
 				writer.WriteElementString("Type", Me.WeaponType.ToString)

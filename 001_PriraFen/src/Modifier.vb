@@ -459,6 +459,9 @@ Public Class Modifier
               .WriteEndElement()
             End If
             .WriteElementString("Chance", Me.Value2.ToString)
+          Case Else
+            .WriteElementString("Value", Me.Value.ToString())
+            .WriteElementString("Chance", Me.Value2.ToString())
         End Select
         ' For ReduceProtection the Damage element already carries the requirement's damage type.
         ' Its other requirement fields are not saved.

@@ -129,9 +129,9 @@ Public Class ucEquipmentModifier
                 If _oModifier.Type = ModifierType.Absorption Then
                     ' DamageAbs values are shown negated. A stored 2 appears as -2, and the -3 to
                     ' -1 range set later means stored values of 1 to 3.
-                    txtValue.Text = (-_oModifier.Value).ToString()
+                    txtValue.Value = -_oModifier.Value
                 Else
-                    txtValue.Text = (_oModifier.Value).ToString()
+                    txtValue.Value = _oModifier.Value
                 End If
                 AddHandler txtValue.TextChanged, AddressOf Me.txtValue_ValueChanged
 
@@ -139,7 +139,7 @@ Public Class ucEquipmentModifier
                 RemoveHandler txtValue2.TextChanged, AddressOf Me.txtValue2_ValueChanged
                 txtValue2.Maximum = Decimal.MaxValue
                 txtValue2.Minimum = Decimal.MinValue
-                txtValue2.Text = (_oModifier.Value2).ToString()
+                txtValue2.Value = _oModifier.Value2
                 AddHandler txtValue2.TextChanged, AddressOf Me.txtValue2_ValueChanged
 
                 '--------REQUIRED LEVEL--------------------
@@ -497,9 +497,9 @@ Public Class ucEquipmentModifier
             '------handle digit overflow (this should not happen!)-----------------------
             If Modifier.Type = ModifierType.Absorption Then
                 ' This undoes the display negation for DamageAbs. A box showing -3 stores 3.
-                _oModifier.Value = -Convert.ToInt32(txtValue.Value)
+                _oModifier.Value = -Convert.ToInt32(Val(txtValue.Text))
             Else
-                _oModifier.Value = Convert.ToInt32(txtValue.Value)
+                _oModifier.Value = Convert.ToInt32(Val(txtValue.Text))
             End If
         Catch ex As Exception
             ' Convert.ToInt32 throws when the value is beyond the Int32 range. The box is then
@@ -511,7 +511,7 @@ Public Class ucEquipmentModifier
     Private Sub txtValue2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValue2.TextChanged
         Try
             '------handle digit overflow (this should not happen!)-----------------------
-            _oModifier.Value2 = Convert.ToInt32(txtValue2.Value)
+            _oModifier.Value2 = Convert.ToInt32(Val(txtValue2.Text))
         Catch ex As Exception
             ' The same overflow reset to 0 applies to the second value.
             txtValue2.Value = 0
