@@ -30,6 +30,7 @@ Partial Class GPSControl
         Me.lstMap.Name = "lstMap"
         Me.lstMap.Size = New System.Drawing.Size(96, 21)
         Me.lstMap.TabIndex = 0
+        Me.lstMap.TabStop = False
         '
         'GPSControl
         '

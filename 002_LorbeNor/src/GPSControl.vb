@@ -615,11 +615,13 @@ Public Class GPSControl
     Public Sub SetMarks(ByVal voSkill As Skill, ByVal voPlace As Place)
         Dim bFirst As Boolean = True
         Me.ClearMarks()
+        Me.Invalidate()
         If voSkill IsNot Nothing AndAlso voSkill.Npcs IsNot Nothing Then
             For Each oNpc As Npc In voSkill.Npcs
                 If oNpc.Places Is Nothing = False Then
                     For Each oLocation As PlaceLocation In oNpc.Places
                         If voPlace Is Nothing OrElse voPlace.Code = oLocation.Code Then
+                            If bFirst Then Me.MapName = PlaceListing(oLocation.Code).MapName
                             Dim p As Point = oLocation.Position
                             If p.IsEmpty Then
                                 If oNpc.Type = NpcType.Quest OrElse _
