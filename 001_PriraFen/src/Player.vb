@@ -696,10 +696,13 @@ Public Class Player
       End Set
    End Property
 
+   ''' <summary>
+   ''' A class with no attributes in the data (Dervish, Paragon) is unknown here, like a missing id.
+   ''' </summary>
    Private Shared Function _ClassType(ByVal viId As Integer) As PlayerClassType
       If viId <> 0 Then
          For Each loClass As PlayerClass In Database.PlayerClassListing.Values
-            If loClass.Id = viId Then Return loClass.Type
+            If loClass.Id = viId AndAlso loClass.PrimaryAttribute <> PlayerAttributeType.None Then Return loClass.Type
          Next
       End If
       Return 0

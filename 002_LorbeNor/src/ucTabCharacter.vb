@@ -108,9 +108,9 @@ Public Class ucTabCharacter
             'Combobox
             lstPrimary.Items.Clear()
             ' The item list is rebuilt from the full class listing on every bind, so the primary
-            ' and secondary combos always offer the same classes.
+            ' and secondary combos always offer the same classes: those with attributes in the data.
             For Each oPC As PlayerClass In Database.PlayerClassListing.Values
-                lstPrimary.Items.Add(oPC)
+                If oPC.PrimaryAttribute <> PlayerAttributeType.None Then lstPrimary.Items.Add(oPC)
             Next
             lstPrimary.DisplayMember = "Name"
             lstPrimary.SelectedItem = Database.PlayerClass(Current.Player.PrimaryClass)
@@ -274,7 +274,7 @@ Public Class ucTabCharacter
             'Combo
             lstSecondary.Items.Clear()
             For Each oPC As PlayerClass In Database.PlayerClassListing.Values
-                lstSecondary.Items.Add(oPC)
+                If oPC.PrimaryAttribute <> PlayerAttributeType.None Then lstSecondary.Items.Add(oPC)
             Next
             lstSecondary.DisplayMember = "Name"
             lstSecondary.SelectedItem = Database.PlayerClass(Current.Player.SecondaryClass)
