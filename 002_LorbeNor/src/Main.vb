@@ -4,6 +4,7 @@ Imports System.Threading
 
 Module Main
     Dim _mtx As Mutex
+    Dim _oLock As IO.FileStream
 
     Private Sub _StartLorbeNor(ByVal voidSession As Guid)
         Database.PreLoadXml(False)
@@ -19,6 +20,16 @@ Module Main
         Application.Run(f)
     End Sub
 
+    Private Function _LockInstance() As Boolean
+        Try
+            _oLock = New IO.FileStream(Application.StartupPath & "\LorbeNor.lock", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            _oLock.Lock(0, 1)
+            Return True
+        Catch ex As IO.IOException
+            Return False
+        End Try
+    End Function
+
     <STAThread()>
     Public Sub Main(ByVal arg() As String)
         Dim voidSession As Guid
@@ -27,8 +38,9 @@ Module Main
             GC.KeepAlive(_mtx)
 
             ' Zero timeout returns at once; False means another process holds this named mutex, so
-            ' this copy exits.
-            If _mtx.WaitOne(0, False) Then
+            ' this copy exits. Mono keeps a named mutex inside its process, so a lock on a file
+            ' beside the exe, which another process cannot take, is held as well.
+            If _mtx.WaitOne(0, False) AndAlso _LockInstance() Then
                 ' Set before any data loads, so culture-sensitive parsing ignores the user's
                 ' regional settings.
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
