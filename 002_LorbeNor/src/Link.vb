@@ -16,8 +16,8 @@ Public Class Link
     End Sub
 
     Public Sub _OpenLink()
-        ' The shell picks the program registered for the URL.
-        Process.Start(sUrl)
+        ' The shell picks the program registered for the URL; under Linux xdg-open does.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", sUrl) Else Process.Start(sUrl)
     End Sub
 
     Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Long, ByVal lpOperation As String, _

@@ -38,7 +38,7 @@ Public Class frmReport
     Private Sub lnkEmail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEmail.LinkClicked
         ' The address is fixed here, not read from lnkEmail.Text, so changing the label text does
         ' not change where mail goes.
-        Diagnostics.Process.Start("mailto:support@fansite.example")
+        Dim oLnk As New Link("mailto:support@fansite.example")
     End Sub
 
     Private Sub cmdCheckVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCheckVersion.Click
