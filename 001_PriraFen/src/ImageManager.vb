@@ -126,6 +126,13 @@ Public Class ImageManager
         oCurserImage = CType(GetImage(voSkillName, voAccount), Bitmap)
         hCursor = oCurserImage.GetHicon
 
+        ' Under Mono an icon handle is no X cursor; the cursor is read back from the icon's bytes.
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+            Dim loStream As New MemoryStream
+            Icon.FromHandle(hCursor).Save(loStream)
+            loStream.Position = 0
+            Return New Cursor(loStream)
+        End If
         Return New Cursor(hCursor)
     End Function
 #End Region  ' Public Function - Get

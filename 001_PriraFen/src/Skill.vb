@@ -158,7 +158,7 @@ Public Class Skill
         Get
             ' Level 0 returns the "min..max" range text, not the plain level-0 values.
             If (viAttributeLevel = 0) Then
-                Return DescriptionWithValue
+                Return Me.DescriptionWithValue
             End If
 
             ' A FormatException here means the braces in Description do not fit the values from

@@ -69,12 +69,12 @@ Public Class ucInformations
         Else
           Me.imgEnergy.Image = ImageManager.GetImage("Energy")
           Dim iEnergyAttributePoints As Int32
-          ' When the skill's own attribute is Energy, the spinner value is used so a chosen level
+          ' When the skill's own attribute is Expertise, the spinner value is used so a chosen level
           ' applies; otherwise the player's base plus item points are used.
-          If Current.Skill.LinkedAttribute = PlayerAttributeType.EnergyStorage Then
+          If Current.Skill.LinkedAttribute = PlayerAttributeType.Expertise Then
             iEnergyAttributePoints = iAttrValue
           Else
-            iEnergyAttributePoints = Current.Player.Attribute(PlayerAttributeType.EnergyStorage) + Current.Player.ItemsAttribute(PlayerAttributeType.EnergyStorage)
+            iEnergyAttributePoints = Current.Player.Attribute(PlayerAttributeType.Expertise) + Current.Player.ItemsAttribute(PlayerAttributeType.Expertise)
           End If
 
           ' An adjusted cost is shown with the base in brackets, as in "12.5 (15)"; an equal cost

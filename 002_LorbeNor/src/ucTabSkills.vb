@@ -554,10 +554,10 @@ Public Class ucTabSkills
                 If chkParagon.Checked = True Then oTmpHashTable.Add(PlayerClassType.Paragon, Nothing)
                 If chkDervish.Checked = True Then oTmpHashTable.Add(PlayerClassType.Dervish, Nothing)
                 ' Passive skills are always displayed
-                oTmpHashTable.Add(PlayerClassType.Cursed, Nothing)
+                oTmpHashTable.Add(PlayerClassType.All, Nothing)
 
-                ' Collects the attribute types of every checked class plus Cursed. For example,
-                ' with only Monk checked the filter holds the Monk attribute types and the Cursed
+                ' Collects the attribute types of every checked class plus All. For example,
+                ' with only Monk checked the filter holds the Monk attribute types and the All
                 ' ones.
                 For Each oAttribute In Database.PlayerAttributeListing.Values
                     If oTmpHashTable.ContainsKey(oAttribute.PlayerClassType) Then

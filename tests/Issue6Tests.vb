@@ -1,0 +1,126 @@
+Public Class Issue6Tests
+    ' One Skills tab for the class: its handlers stay on the shared events after a test.
+    Private Shared _oTabSkills As LorbeNor.ucTabSkills
+
+    Private Shared Function _Find(ByVal voParent As System.Windows.Forms.Control, ByVal vsName As String) As Object
+        Return voParent.Controls.Find(vsName, True)(0)
+    End Function
+
+    Private Shared Function _Show(ByVal voControl As System.Windows.Forms.Control) As System.Windows.Forms.Control
+        Dim loForm As New System.Windows.Forms.Form
+        loForm.Controls.Add(voControl)
+        loForm.Show()
+        Return voControl
+    End Function
+
+    ''' <summary>
+    ''' The Skills tab in "all classes" mode with both lock boxes checked, as the tab load leaves them.
+    ''' </summary>
+    Private Shared Function _SkillsTabCodes(ByVal voChange As Action) As String()
+        If _oTabSkills Is Nothing Then
+            Database.PreLoadXml()
+            LorbeNor.Current.Player = New Player
+            _oTabSkills = CType(_Show(New LorbeNor.ucTabSkills), LorbeNor.ucTabSkills)
+            _Find(_oTabSkills, "chkSkillsLocked").Checked = True
+            _Find(_oTabSkills, "chkSkillsUnlocked").Checked = True
+            _Find(_oTabSkills, "radAllClasses").Checked = True
+        End If
+        voChange()
+        Dim loCodes As New ArrayList
+        For Each loSkill As Skill In _Find(_oTabSkills, "oSkillDatagrid").DataSource
+            loCodes.Add(loSkill.Code)
+        Next
+        Return CType(loCodes.ToArray(GetType(String)), String())
+    End Function
+
+    <Fact>
+    Public Sub KeywordsFindSkillsByNpcOrPlaceName()
+        Database.PreLoadXml()
+        Assert.Equal(8, Search.FilterEx(Database.SkillListing.Values, "orin vale").Count)
+        Assert.Contains(Database.Skill("MendingLight"), Search.FilterEx(Database.SkillListing.Values, "Brightwater").ToArray)
+        ' All tokens must fit the skill, one NPC or one place: an NPC word and a place word find nothing.
+        Assert.Empty(Search.FilterEx(Database.SkillListing.Values, "orin harbor"))
+    End Sub
+
+    <Fact>
+    Public Sub AllClassesKeepsSkillsWithoutAttribute()
+        Dim lsCodes As String() = _SkillsTabCodes(Sub() _Find(_oTabSkills, "chkMonk").Checked = False)
+        _SkillsTabCodes(Sub() _Find(_oTabSkills, "chkMonk").Checked = True)
+        Assert.Contains("FieldRecovery", lsCodes)
+        Assert.DoesNotContain("MendingLight", lsCodes)
+        Assert.Equal(Database.SkillListing.Count - 4, lsCodes.Length)
+    End Sub
+
+    <Fact>
+    Public Sub CampaignMenuRefiltersSkillsTab()
+        Dim lsCodes As String() = _SkillsTabCodes(Sub() CurrentCampaign.Selected(Campaign.Prophecies) = False)
+        Dim lsAll As String() = _SkillsTabCodes(Sub() CurrentCampaign.Selected(Campaign.Prophecies) = True)
+        Assert.DoesNotContain("EmberLance", lsCodes)
+        Assert.Contains("StaticVeil", lsCodes)
+        Assert.Equal(Database.SkillListing.Count - 9, lsCodes.Length)
+        Assert.Equal(Database.SkillListing.Count, lsAll.Length)
+    End Sub
+
+    <Fact>
+    Public Sub GridSortsByColumnAndDescribesAtLevelZero()
+        Database.PreLoadXml()
+        Dim loGrid As New LorbeNor.SkillDatagrid
+        loGrid.DataSource = New ArrayList(Database.SkillListing.Values)
+        loGrid.SortedColumn = LorbeNor.ColumnSelected.Campaign
+        Assert.Equal(Campaign.Core, CType(loGrid.DataSource(0), Skill).Campaign)
+        loGrid.SortingAscending = False
+        Assert.Equal(Campaign.Nightfall, CType(loGrid.DataSource(0), Skill).Campaign)
+        loGrid.SortedColumn = LorbeNor.ColumnSelected.Name
+        Assert.Equal("Withering Curse", CType(loGrid.DataSource(0), Skill).Name)
+        ' A fresh character has 0 in every attribute: the row shows the range of values.
+        Assert.StartsWith("Send a lance of embers at target foe. It strikes for 15..", Database.Skill("EmberLance").DescriptionWithValue(New Player))
+    End Sub
+
+    <Fact>
+    Public Sub BarDropAndSwapChangeThePlayerAndAreSaved()
+        Database.PreLoadXml()
+        Dim loPlayer As New Player
+        Dim liChanged As Integer
+        AddHandler loPlayer.PlayerChanged, Sub(s, e) liChanged += 1
+        loPlayer.ToolBarSkill(0, 2) = "EmberLance"
+        loPlayer.ToolBarSkill(1, 7) = "StaticVeil"
+        loPlayer.ToolBarSkill(0, 2) = "StaticVeil"
+        loPlayer.ToolBarSkill(1, 7) = "EmberLance"
+        loPlayer.ToolBarSkill(1, 7) = "EmberLance"
+        Assert.Equal(4, liChanged)
+        Database.SaveCharacter(loPlayer)
+        Dim loLoaded As Player = Database.LoadCharacter(loPlayer.Name)
+        Assert.Equal("StaticVeil", loLoaded.ToolBarSkill(0, 2))
+        Assert.Equal("EmberLance", loLoaded.ToolBarSkill(1, 7))
+        ' The drag cursor is made from the skill's picture.
+        Assert.False(ImageManager.GetCursor("EmberLance").Size.IsEmpty)
+    End Sub
+
+    <Fact>
+    Public Sub LockAndUnlockAreSavedInTheAccount()
+        Database.PreLoadXml()
+        Dim loAccount As New Account
+        loAccount.Name = "Issue6Locks"
+        loAccount("VeilStep") = False
+        Assert.False(Database.LoadAccount("Issue6Locks")("VeilStep"))
+        Assert.NotEqual(CType(ImageManager.GetImage("VeilStep", loAccount), System.Drawing.Bitmap).GetPixel(5, 5), CType(ImageManager.GetImage("StaticVeil", loAccount), System.Drawing.Bitmap).GetPixel(5, 5))
+        loAccount.SetSkillUnlock(Database.SkillListing.Keys)
+        Database.SaveAccount(loAccount)
+        Assert.Equal(Database.SkillListing.Count, Database.LoadAccount("Issue6Locks").SkillUnlockCount)
+        loAccount.SkillLockAll()
+        Assert.True(Database.LoadAccount("Issue6Locks")("VeilStep"))
+    End Sub
+
+    <Fact>
+    Public Sub InformationPanelAdjustsEnergyForExpertise()
+        Database.PreLoadXml()
+        Dim loPlayer As New Player
+        loPlayer.PrimaryClass = PlayerClassType.Ranger
+        loPlayer.Attribute(PlayerAttributeType.Expertise) = 10
+        LorbeNor.Current.Player = loPlayer
+        Dim loPanel As System.Windows.Forms.Control = _Show(New LorbeNor.ucInformations)
+        LorbeNor.Current.Skill = Database.Skill("PiercingVolley")
+        Assert.Equal("3 (5)", _Find(loPanel, "lblEnergyValue").Text)
+        Assert.Equal(Database.Skill("PiercingVolley").PlaceNpc.Length, _Find(loPanel, "lstPlace").Items.Count)
+    End Sub
+End Class
