@@ -91,8 +91,9 @@ Public Class ImageManager
                 ' dispose or draw on it.
                 If oImage.GetType Is GetType(String) Then
                     ' If the image has not yet been loaded then 
-                    ' load the image into memory now
-                    oImage = New Bitmap(CType(oImage, String))
+                    ' load the image into memory now, as a 32 bpp copy: Mono draws no 24 bpp image
+                    ' cut by a smaller picture box
+                    oImage = New Bitmap(Image.FromFile(CType(oImage, String)))
                     ' FYI the value inside a hashtable can be replace like any
                     ' other without any problem
                     _oImages(vsImageCode) = oImage
@@ -217,8 +218,9 @@ Public Class ImageManager
 
             If oImage.GetType Is GetType(String) Then
                 ' If the image has not yet been loaded then 
-                ' load the image into memory now
-                oImage = New Bitmap(CType(oImage, String))
+                ' load the image into memory now, as a 32 bpp copy: Mono draws no 24 bpp image
+                ' cut by a smaller picture box
+                oImage = New Bitmap(Image.FromFile(CType(oImage, String)))
                 ' FYI the value inside a hashtable can be replace like any
                 ' other without any problem
                 _oImages(sKey) = oImage
