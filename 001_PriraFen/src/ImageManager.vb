@@ -91,8 +91,9 @@ Public Class ImageManager
                 ' dispose or draw on it.
                 If oImage.GetType Is GetType(String) Then
                     ' If the image has not yet been loaded then 
-                    ' load the image into memory now
-                    oImage = New Bitmap(CType(oImage, String))
+                    ' load the image into memory now, as a 32 bpp copy: Mono draws no 24 bpp image
+                    ' cut by a smaller picture box
+                    oImage = New Bitmap(Image.FromFile(CType(oImage, String)))
                     ' FYI the value inside a hashtable can be replace like any
                     ' other without any problem
                     _oImages(vsImageCode) = oImage
@@ -126,6 +127,13 @@ Public Class ImageManager
         oCurserImage = CType(GetImage(voSkillName, voAccount), Bitmap)
         hCursor = oCurserImage.GetHicon
 
+        ' Under Mono an icon handle is no X cursor; the cursor is read back from the icon's bytes.
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+            Dim loStream As New MemoryStream
+            Icon.FromHandle(hCursor).Save(loStream)
+            loStream.Position = 0
+            Return New Cursor(loStream)
+        End If
         Return New Cursor(hCursor)
     End Function
 #End Region  ' Public Function - Get
@@ -210,8 +218,9 @@ Public Class ImageManager
 
             If oImage.GetType Is GetType(String) Then
                 ' If the image has not yet been loaded then 
-                ' load the image into memory now
-                oImage = New Bitmap(CType(oImage, String))
+                ' load the image into memory now, as a 32 bpp copy: Mono draws no 24 bpp image
+                ' cut by a smaller picture box
+                oImage = New Bitmap(Image.FromFile(CType(oImage, String)))
                 ' FYI the value inside a hashtable can be replace like any
                 ' other without any problem
                 _oImages(sKey) = oImage
