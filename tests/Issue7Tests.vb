@@ -53,12 +53,15 @@ Public Class Issue7Tests
         For liIndex As Integer = 0 To loList.Items.Count - 1
             If DirectCast(loList.Items(liIndex), Equipment).Code = "ReedwhisperBow" Then loList.SelectedIndex = liIndex
         Next
-        Current.Tab = Tabs.None
-        loForm.Hide()
         Assert.Equal("ReedwhisperBow", loPlayer.Equipment(EquipmentType.Weapon).Code)
         Assert.False(loPlayer.Equipment(EquipmentType.Shield).IsDefine)
         Assert.False(_Find(loTab, "cmdShield1").Enabled)
         Assert.Equal(liHealth - 30, loPlayer.MaxHealth)
+        ' The blank "None" weapon is no two-handed weapon.
+        loList.SelectedIndex = 0
+        Assert.True(_Find(loTab, "cmdShield1").Enabled)
+        Current.Tab = Tabs.None
+        loForm.Hide()
     End Sub
 
     <Fact>

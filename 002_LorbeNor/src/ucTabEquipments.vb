@@ -300,9 +300,10 @@ Public Class ucTabEquipments
             _oEquipment.Rune = DirectCast(Me.lstUpgrade1.SelectedItem, Equipment)
         End If
 
-        ' A two-handed weapon empties the off-hand slot and disables its button. Any other choice
-        ' re-enables the button but does not restore the previous off-hand item.
-        If _oEquipment.IsWeapon AndAlso _oEquipment.IsTwoHand Then
+        ' A two-handed weapon empties the off-hand slot and disables its button. Any other choice,
+        ' the blank "None" entry too (its weapon type is the enum's first, Hammer), re-enables the
+        ' button but does not restore the previous off-hand item.
+        If _oEquipment.IsWeapon AndAlso _oEquipment.IsDefine AndAlso _oEquipment.IsTwoHand Then
             Me.cmdShield1.Enabled = False
             Current.Player.Equipment(EquipmentType.Shield) = New Equipment(EquipmentType.Shield)
         Else
