@@ -594,8 +594,8 @@ Public Class GPSControl
     Private Shared BrushWhite As Brush = New SolidBrush(Color.White)
 
     ''' <summary>
-    ''' Uses the first Traineur's first place as the filter, so that NPC must have at least one
-    ''' place. Without a Traineur, every place is marked. Npcs must not be Nothing here.
+    ''' Uses the first SkillTrainer's first place as the filter, so that NPC must have at least one
+    ''' place. Without a SkillTrainer, every place is marked. Npcs must not be Nothing here.
     ''' </summary>
     Public Sub SetMarks(ByVal voSkill As Skill)
         For Each oNpc As Npc In voSkill.Npcs
@@ -609,7 +609,7 @@ Public Class GPSControl
 
     ''' <summary>
     ''' Clears old marks, marks every matching location and centres on the first one. A location
-    ''' without coordinates falls back to its place position; for Quetes or Traineur, that
+    ''' without coordinates falls back to its place position; for Quest or SkillTrainer, that
     ''' position becomes the only mark, an unknown one, and the search stops.
     ''' </summary>
     Public Sub SetMarks(ByVal voSkill As Skill, ByVal voPlace As Place)

@@ -112,8 +112,8 @@ Public Class frmExport
 			ElseIf Me.radVNBoard.Checked Then
 				Database.CurrentConfig.ExportStyle = ConfigExportStyle.VNBoard
 			ElseIf Me.radVbNoColor.Checked Then
-				' Both no-color styles load into radVbNoColor, but only NoColorVBCode is saved, so
-				' a stored NoColorPhpBb becomes NoColorVBCode on the next change.
+				' Both no-color styles load into radVbNoColor, but only vBCodeNoColor is saved, so
+				' a stored NoColorPhpBb becomes vBCodeNoColor on the next change.
 				Database.CurrentConfig.ExportStyle = ConfigExportStyle.vBCodeNoColor
             ElseIf Me.radPunBB.Checked Then
                 Database.CurrentConfig.ExportStyle = ConfigExportStyle.PunBB

@@ -487,7 +487,7 @@ Partial Public Class frmMain
     ''' <param name="voModeNew">New Mode used</param>
     Private Sub _CurrentModeChanged(ByVal voModeOld As AppMode, ByVal voModeNew As AppMode)
         Try
-            ' Nothing is saved when leaving eNotSet, because there was no previous mode's data to
+            ' Nothing is saved when leaving None, because there was no previous mode's data to
             ' store.
             If Not voModeOld = AppMode.None Then
 

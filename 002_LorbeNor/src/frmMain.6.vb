@@ -180,7 +180,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub _BindToolBarSkill1()
-        ' This stays Nothing outside DirectPlay mode and is passed to GetImage as such.
+        ' This stays Nothing outside account mode and is passed to GetImage as such.
         Dim oAccount As Account
 
         ' Reauthentification

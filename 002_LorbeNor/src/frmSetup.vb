@@ -75,8 +75,8 @@ Public Class frmSetup
             oConfig = PriraFen.Database.CurrentConfig
 
 
-            ' EveryStartup is shown as Daily, so saving afterwards stores EveryDay and
-            ' EveryStartup is not kept. Any other value, Never included, checks Never.
+            ' Always is shown as Daily, so saving afterwards stores OnceDay and
+            ' Always is not kept. Any other value, Never included, checks Never.
             Select Case oConfig.CheckForUpdate
 
                 Case UpdateType.OnceDay, UpdateType.Always

@@ -7,7 +7,7 @@ Imports PriraFen.Common
 Imports System.Data.OleDb
 
 ''' <summary>
-''' Account tab. It stays hidden until its tab is loaded in Run mode, and it listens to account
+''' Account tab. It stays hidden until its tab is loaded in account mode, and it listens to account
 ''' events only while that tab is active.
 ''' </summary>
 Public Class ucTabAccount
@@ -200,7 +200,7 @@ Public Class ucTabAccount
 #Region "_TabLoading"
     Private Sub _TabLoading(ByVal viTabOld As LorbeNor.Tabs, ByVal viTabNew As LorbeNor.Tabs)
         Try
-            ' Binding and registration happen only in Run mode.
+            ' Binding and registration happen only in account mode.
             If viTabNew = Tabs.Account AndAlso Current.Mode = AppMode.Account Then
                 Me._RegisterEvents()
                 Me._BindAccount()

@@ -399,7 +399,7 @@ Public Class ucTabEquipments
                 Dim sKey As String = oEquipment.ImageCode
                 If sKey IsNot Nothing AndAlso sKey.Length > 0 Then
                     Dim bLock As Boolean
-                    ' Lock state is looked up only in ReadWrite mode. Otherwise bLock stays False
+                    ' Lock state is looked up only in account mode. Otherwise bLock stays False
                     ' and the normal icon is drawn.
                     If Current.Mode = AppMode.Account Then
                         ' Armor items use the account's rune locks. Other items use upgrade locks.
@@ -544,7 +544,7 @@ Public Class ucTabEquipments
     End Sub
 
     Private Sub ucTabEquipments_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstUpgrade1.MouseDown
-        ' The menu appears only for a right-click in ReadWrite mode, and only when the click lands
+        ' The menu appears only for a right-click in account mode, and only when the click lands
         ' on an entry.
         If e.Button = MouseButtons.Right AndAlso Current.Mode = AppMode.Account Then
             Dim oMenuItem As MenuItem

@@ -205,7 +205,7 @@ Public Class ucTabSkills
     End Sub
 
     ''' <summary>
-    ''' The lock boxes are shown only in Game mode, matching _Search, which ignores them in other
+    ''' The lock boxes are shown only in account mode, matching _Search, which ignores them in other
     ''' modes.
     ''' </summary>
     Private Sub _BindSearchControls()
@@ -481,7 +481,7 @@ Public Class ucTabSkills
         Dim oAccount As Account
 
         Try
-            ' Lock state is only known in Game mode; in other modes the grid gets no account.
+            ' Lock state is only known in account mode; in other modes the grid gets no account.
             If Current.Mode = AppMode.Account Then
                 oAccount = Current.Account(False)
             End If
@@ -607,7 +607,7 @@ Public Class ucTabSkills
 #Region "Contextmenu"
     Private Sub oContextMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles oContextMenu.Popup
         Try
-            ' The menu is rebuilt only in Game mode, where an account with lock state is
+            ' The menu is rebuilt only in account mode, where an account with lock state is
             ' available.
             If Current.Mode = AppMode.Account Then
                 oContextMenu.MenuItems.Clear()

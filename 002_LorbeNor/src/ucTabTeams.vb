@@ -101,7 +101,7 @@ Public Class ucTabTeams
 
    Private Sub _TabLoading(ByVal viTabOld As Tabs, ByVal viTabNew As Tabs)
       Try
-         ' Cards are wired up and shown only when the Account tab opens in local mode; on any
+         ' Cards are wired up and shown only when the Account tab opens in team mode; on any
          ' other tab or mode the control stays hidden.
          If viTabNew = Tabs.Account AndAlso Current.Mode = AppMode.Teams Then
             Me._RegisterEvents()
