@@ -612,7 +612,8 @@ Public Class Player
 
          liBits = 8
          For liSlot As Integer = 0 To NUMBER_SKILL_PER_TOOLBAR - 1
-            If ToolBarSkill(0, liSlot).Length > 0 Then liSkillId(liSlot) = _SkillId(Database.Skill(ToolBarSkill(0, liSlot)))
+            Dim loSkill As Skill = Database.Skill(ToolBarSkill(0, liSlot))
+            If loSkill IsNot Nothing Then liSkillId(liSlot) = loSkill.Id
             liBits = Math.Max(liBits, _BitLength(liSkillId(liSlot)))
          Next
          _WriteBits(loBits, liBits - 8, 4)
@@ -708,18 +709,13 @@ Public Class Player
       Return 0
    End Function
 
-   Private Shared Function _SkillId(ByVal voSkill As Skill) As Integer
-      If voSkill Is Nothing Then Return 0
-      Return voSkill.Id
-   End Function
-
    ''' <summary>
    ''' An id that no skill has gives an empty slot.
    ''' </summary>
    Private Shared Function _SkillCode(ByVal viId As Integer) As String
       If viId <> 0 Then
          For Each loSkill As Skill In Database.SkillListing.Values
-            If _SkillId(loSkill) = viId Then Return loSkill.Code
+            If loSkill.Id = viId Then Return loSkill.Code
          Next
       End If
       Return String.Empty
