@@ -1,6 +1,6 @@
 ''' <summary>
-''' Character jobs: save and load alone and inside a team, attribute points, the template code, and
-''' the empty team character removed on close.
+''' Character jobs: save and load alone and inside a team, attribute points, the template code, typing
+''' in the Character tab, and the empty team character removed on close.
 ''' </summary>
 Public Class Issue3Tests
 
@@ -131,5 +131,34 @@ Public Class Issue3Tests
       Assert.False(File.Exists(Database.FolderCharacter() & "\" & loEmpty.FileName))
       Assert.True(File.Exists(Database.FolderCharacter() & "\" & loBuilt.FileName))
       Database.DeleteCharacter(loBuilt)
+   End Sub
+
+   <Fact>
+   Public Sub TypedLevelRankAndBonusSetThePlayerAndAreSaved()
+      Dim loPlayer As Player = _NewPlayer("Issue3 Typed")
+      Dim loForm As New System.Windows.Forms.Form
+      Dim loTab As New LorbeNor.ucTabCharacter
+      LorbeNor.Current.Player = loPlayer
+      loForm.Controls.Add(loTab)
+      loForm.Show()
+      LorbeNor.Current.Tab = LorbeNor.Tabs.Character
+      ' Each key adds a digit to the box's text, as typing does.
+      Dim lType As Action(Of String, String) = Sub(vsBox As String, vsText As String)
+                                                  For liLength As Integer = 1 To vsText.Length
+                                                     loTab.Controls.Find(vsBox, True)(0).Text = vsText.Substring(0, liLength)
+                                                  Next
+                                               End Sub
+      lType("txtLevel", "15")
+      lType("txtPrimaryAttributeScore1", "10")
+      lType("txtItemAttributeScore1", "2")
+      Assert.Equal(15, loPlayer.Level)
+      Assert.Equal(10, loPlayer.Attribute(PlayerAttributeType.Strength))
+      Assert.Equal(2, loPlayer.ItemsAttribute(PlayerAttributeType.Strength))
+      Assert.Equal(61 + 48 + 37, loPlayer.AttributePoints)
+      Database.SaveCharacter(loPlayer)
+      Assert.Equal(15, Database.LoadCharacter("Issue3 Typed").Level)
+      LorbeNor.Current.Tab = LorbeNor.Tabs.None
+      loForm.Close()
+      Database.DeleteCharacter(loPlayer)
    End Sub
 End Class

@@ -381,9 +381,9 @@ Public Class ucTabCharacter
     Private Sub _ValidateAttribute(ByVal voNumericUpDown As NumericUpDown, ByVal viMax As Integer)
         Try
             If Not Current.Player Is Nothing Then
-                If voNumericUpDown.Value <= 0 Then
+                If Val(voNumericUpDown.Text) <= 0 Then
                     voNumericUpDown.Value = 0
-                ElseIf voNumericUpDown.Value > viMax Then
+                ElseIf Val(voNumericUpDown.Text) > viMax Then
                     voNumericUpDown.Value = viMax
                 End If
             End If
@@ -406,9 +406,9 @@ Public Class ucTabCharacter
     Private Sub _ValidateLevel()
         Try
             If Not Current.Player Is Nothing Then
-                If txtLevel.Value < 1 Then
+                If Val(txtLevel.Text) < 1 Then
                     txtLevel.Value = 1
-                ElseIf txtLevel.Value > 20 Then
+                ElseIf Val(txtLevel.Text) > 20 Then
                     txtLevel.Value = 20
                 End If
             End If
@@ -562,7 +562,7 @@ Public Class ucTabCharacter
         Try
             _ValidateLevel()
             If Not Current.Player Is Nothing Then
-                Current.Player.Level = txtLevel.Value
+                Current.Player.Level = CInt(Val(txtLevel.Text))
             End If
         Catch exc As Exception
             LogError("chkQuest1_CheckedChanged", exc)
@@ -597,7 +597,7 @@ Public Class ucTabCharacter
             ' The upper bound of 12 applies to both primary and secondary scores.
             _ValidateAttribute(oNumeric, 12)
             If Not oNumeric.Tag Is Nothing Then
-                Current.Player.Attribute(CType(oNumeric.Tag, PlayerAttribute).Type) = oNumeric.Value
+                Current.Player.Attribute(CType(oNumeric.Tag, PlayerAttribute).Type) = CInt(Val(oNumeric.Text))
             End If
         Catch exc As Exception
             LogError("txtPrimaryAttribute_ValueChanged", exc)
@@ -625,7 +625,7 @@ Public Class ucTabCharacter
                 ' designer Maximum of those boxes.
                 _ValidateAttribute(oNumeric, 4)
                 If Not oNumeric.Tag Is Nothing Then
-                    Current.Player.ItemsAttribute(CType(oNumeric.Tag, PlayerAttribute).Type) = oNumeric.Value
+                    Current.Player.ItemsAttribute(CType(oNumeric.Tag, PlayerAttribute).Type) = CInt(Val(oNumeric.Text))
                 End If
 
                 ' The primary panel is rebound so that every displayed score and next cost matches
