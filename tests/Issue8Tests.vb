@@ -78,4 +78,29 @@ Public Class Issue8Tests
         Assert.Equal(AppMode.Teams, Database.CurrentConfig.Mode)
         Current.Mode = AppMode.Account
     End Sub
+
+    <Fact>
+    Public Sub NewOnTwoCardsGivesTwoSavedCharacters()
+        Dim loForm As New System.Windows.Forms.Form
+        Current.Mode = AppMode.Account
+        Current.Account = New Account
+        For liIndex As Integer = 0 To 1
+            Dim loCard As New LorbeNor.ucMiniPlayer
+            loForm.Controls.Add(loCard)
+            loCard.PlayerIndex = liIndex
+        Next
+        loForm.Show()
+        For Each loCard As System.Windows.Forms.Control In loForm.Controls
+            CType(loCard.Controls.Find("cmdNew", True)(0), System.Windows.Forms.Button).PerformClick()
+        Next
+        For liIndex As Integer = 0 To 1
+            Assert.True(File.Exists(Database.FolderCharacter() & "\" & Current.Account.Player(liIndex).FileName))
+        Next
+        Dim loLoaded As Account = Database.LoadAccount(Current.Account.Name)
+        Assert.NotEqual(loLoaded.Player(0).Name, loLoaded.Player(1).Name)
+        Database.DeleteCharacter(loLoaded.Player(0))
+        Database.DeleteCharacter(loLoaded.Player(1))
+        Database.DeleteAccount(Current.Account)
+        loForm.Close()
+    End Sub
 End Class
