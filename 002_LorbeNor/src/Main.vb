@@ -23,8 +23,17 @@ Module Main
     Private Function _LockInstance() As Boolean
         Try
             _oLock = New IO.FileStream(Application.StartupPath & "\LorbeNor.lock", IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
-            _oLock.Lock(0, 1)
-            Return True
+            ' A copy that is closing, such as the updater that starts the program again, may still
+            ' hold the lock: it is asked for again for five seconds before this copy gives up.
+            For liTry As Integer = 1 To 20
+                Try
+                    _oLock.Lock(0, 1)
+                    Return True
+                Catch ex As IO.IOException
+                    Thread.Sleep(250)
+                End Try
+            Next
+            Return False
         Catch ex As IO.IOException
             Return False
         End Try

@@ -44,17 +44,24 @@ Public Class frmUpdate
 
     Private Sub _DownloadPatchNote()
         Try
-            Me.txtPathNotes.Text = "Downloading patch note..."
+            _ShowPatchNote("Downloading patch note...")
             Dim oWs As ws.LorbeNorWS = WebService.GetWebService
 
             ' Asks for notes from one month back; AddMonths clamps the day, so on 31 March the
             ' start date is the last day of February.
-            Me.txtPathNotes.Text = oWs.UpdateNote(Date.Now.AddMonths(-1), "en", "2.3")
+            _ShowPatchNote(oWs.UpdateNote(Date.Now.AddMonths(-1), "en", "2.3"))
             oWs.Dispose()
             oWs = Nothing
         Catch ex As Exception
-            Me.txtPathNotes.Text = "Error while downloading patch note" & vbNewLine & ex.Message
+            _ShowPatchNote("Error while downloading patch note" & vbNewLine & ex.Message)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The download thread hands the text to the window's own thread; a window already closed takes none.
+    ''' </summary>
+    Private Sub _ShowPatchNote(ByVal vsText As String)
+        If Me.IsHandleCreated Then Me.BeginInvoke(New Action(Of String)(Sub(vs As String) Me.txtPathNotes.Text = vs), vsText)
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
