@@ -142,10 +142,12 @@ Public Class Issue3Tests
       loForm.Controls.Add(loTab)
       loForm.Show()
       LorbeNor.Current.Tab = LorbeNor.Tabs.Character
-      ' Each key adds a digit to the box's text, as typing does.
+      ' The box's text field is emptied, as Backspace leaves it, and each key adds a digit to it, as typing does.
       Dim lType As Action(Of String, String) = Sub(vsBox As String, vsText As String)
-                                                  For liLength As Integer = 1 To vsText.Length
-                                                     loTab.Controls.Find(vsBox, True)(0).Text = vsText.Substring(0, liLength)
+                                                  Dim loBox As System.Windows.Forms.Control = loTab.Controls.Find(vsBox, True)(0).Controls.OfType(Of System.Windows.Forms.TextBox)().First()
+                                                  loBox.Text = ""
+                                                  For Each lcDigit As Char In vsText
+                                                     loBox.Text &= lcDigit
                                                   Next
                                                End Sub
       lType("txtLevel", "15")

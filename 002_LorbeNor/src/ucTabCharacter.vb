@@ -560,6 +560,8 @@ Public Class ucTabCharacter
 
     Private Sub txtLevel_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLevel.TextChanged
         Try
+            ' A box emptied with Backspace changes nothing; the next digit typed sets the level.
+            If txtLevel.Text = "" Then Exit Sub
             _ValidateLevel()
             If Not Current.Player Is Nothing Then
                 Current.Player.Level = CInt(Val(txtLevel.Text))
@@ -593,6 +595,7 @@ Public Class ucTabCharacter
         Try
             Dim oNumeric As NumericUpDown
             oNumeric = CType(sender, NumericUpDown)
+            If oNumeric.Text = "" Then Exit Sub
 
             ' The upper bound of 12 applies to both primary and secondary scores.
             _ValidateAttribute(oNumeric, 12)
@@ -610,6 +613,7 @@ Public Class ucTabCharacter
             Dim bCheck As Boolean
 
             oNumeric = CType(sender, NumericUpDown)
+            If oNumeric.Text = "" Then Exit Sub
 
             bCheck = False
             ' With custom equipment, changing an item score needs confirmation because it may
