@@ -477,12 +477,12 @@ Public Class ucMiniPlayer
 
     Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
         Dim oPlayer As New Player
-        ' Unlike Open, a new character is stored in the slot but not made the current player. In an
-        ' account it is saved first, so its file exists and the next New takes the next name.
+        ' Unlike Open, a new character is stored in the slot but not made the current player. It is
+        ' saved first, so its file exists and the next New takes the next name.
         [Global].InitPlayerQuests(oPlayer)
+        Database.SaveCharacter(oPlayer)
 
         If Current.Mode = PriraFen.AppMode.Account Then
-            Database.SaveCharacter(oPlayer)
             Current.Account.Player(_iPlayerIndex) = oPlayer
         Else
             ' team mode
