@@ -14,7 +14,7 @@ Public Class GPSControl
         ' This raises SelectedIndexChanged, which sets MapName to Tyria. That equals the
         ' current map, so nothing else happens.
         lstMap.SelectedIndex = 0
-        Me.SetStyle(ControlStyles.AllPaintingInWmPaint And ControlStyles.DoubleBuffer, True)
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.DoubleBuffer, True)
         ' Tiles are read off the UI thread. GetImage queues requests during paint and this
         ' thread fills them.
         _LoadingThread = New Threading.Thread(AddressOf _ThreadLoading)
@@ -56,9 +56,9 @@ Public Class GPSControl
     Private _LoadingThread As System.Threading.Thread
     ''' <summary>
     ''' Holds block indices as Points. It is filled by GetImage during paint and drained by
-    ''' _ThreadLoading.
+    ''' _ThreadLoading, so each call on it is locked.
     ''' </summary>
-    Private oImageToLoad As New Queue
+    Private oImageToLoad As Queue = Queue.Synchronized(New Queue)
     ''' <summary>
     ''' Blank block drawn for blocks outside the grid or not loaded yet.
     ''' </summary>
@@ -295,7 +295,7 @@ Public Class GPSControl
         ' In the designer only a black surface is drawn, so no tiles or place data are
         ' touched.
         If Me.DesignMode Then
-            e.Graphics.FillRectangle(New SolidBrush(Color.Black), 0, 0, Me.Width, Me.Height)
+            e.Graphics.FillRectangle(Brushes.Black, 0, 0, Me.Width, Me.Height)
             Return
         End If
         If IsNothing(e.Graphics) = False Then
@@ -308,7 +308,7 @@ Public Class GPSControl
                     oBackBuffer = New Bitmap(Me.Width, Me.Height)
                 End If
                 Dim oBackBufferGraphics As Graphics = Graphics.FromImage(oBackBuffer)
-                oBackBufferGraphics.FillRectangle(New SolidBrush(Color.Black), 0, 0, Me.Width, Me.Height)
+                oBackBufferGraphics.FillRectangle(Brushes.Black, 0, 0, Me.Width, Me.Height)
 
                 Dim oPoint As Point
                 'Get the first and the last row and column in function of zoom, position and width and height of user control
@@ -427,6 +427,7 @@ Public Class GPSControl
                         End If
                     Next
                 End If
+                oBackBufferGraphics.Dispose()
                 ' The finished frame is copied in one call, so partial drawing is never seen
                 ' on screen.
                 e.Graphics.DrawImageUnscaled(oBackBuffer, 0, 0)
@@ -503,14 +504,18 @@ Public Class GPSControl
                 ' and the invalidation of the code.
                 Do
                     Dim oPoint As Point = CType(oImageToLoad.Dequeue, Point)
+                    ' The map is read once, as the user may switch continent meanwhile; a block
+                    ' queued for a larger map that lies past this one's grid is dropped.
+                    Dim oMap As GWMap = CurrentMap
                     ' A block can be queued by several paints before it loads, so blocks
                     ' already loaded are skipped. Files are read from StartupPath\map\ as the
                     ' prefix plus two-digit x and y; for example, Cantha block (3,12) is
-                    ' map\Cantha0312.jpg.
-                    If CurrentMap.Map(oPoint.X, oPoint.Y) Is Nothing Then
+                    ' map\Cantha0312.jpg. A missing file gives the blank block.
+                    If oPoint.X <= oMap.NbBlockX AndAlso oPoint.Y <= oMap.NbBlockY AndAlso oMap.Map(oPoint.X, oPoint.Y) Is Nothing Then
+                        Dim lsFile As String = String.Format(Path.Combine(Application.StartupPath, "map", "{2}{0}{1}.jpg"), oPoint.X.ToString.PadLeft(2, "0"c), oPoint.Y.ToString.PadLeft(2, "0"c), oMap.FilePrefix)
                         ' Do not use the image object because the default way of loading will handle all threads
                         ' operation. This can occur only if the thread have been created with the image itself. 
-                        CurrentMap.Map(oPoint.X, oPoint.Y) = New Bitmap(String.Format(Path.Combine(Application.StartupPath, "map", "{2}{0}{1}.jpg"), oPoint.X.ToString.PadLeft(2, "0"c), oPoint.Y.ToString.PadLeft(2, "0"c), CurrentMap.FilePrefix))
+                        oMap.Map(oPoint.X, oPoint.Y) = If(File.Exists(lsFile), New Bitmap(lsFile), oEmptyImage)
                     End If
                 Loop While oImageToLoad.Count > 0
                 ' One repaint follows each drained batch, so the newly loaded blocks replace
@@ -560,7 +565,7 @@ Public Class GPSControl
         ' carries map-pixel coordinates.
         If Not (_ixStart <> e.X OrElse _iyStart <> e.Y) Then
             'User did not moved the mouse...
-            RaiseEvent ClickGps(Me, New MouseEventArgs(Control.MouseButtons, 1, CType(Me.X + (e.X * Me.Zoom), Int32), CType(Me.Y + (e.Y * Me.Zoom), Int32), 0))
+            RaiseEvent ClickGps(Me, New MouseEventArgs(e.Button, 1, CType(Me.X + (e.X * Me.Zoom), Int32), CType(Me.Y + (e.Y * Me.Zoom), Int32), 0))
         End If
         _ixStart = 0
         _iyStart = 0
@@ -574,6 +579,7 @@ Public Class GPSControl
             ' (If MinimizeBox isn't gray, then Garbage collector will be able to handle it properly)
             GC.Collect()
         End If
+        MyBase.OnResize(e)
     End Sub
 
     Private Sub GPS_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel

@@ -53,6 +53,7 @@ Public Class ucTabMap
     Private Sub _RegisterEvents()
         Try
             AddHandler Current.TabUnloading, AddressOf _TabUnloading
+            RemoveHandler Current.CurrentSkillChanged, AddressOf _CurrentSkillChanged
             AddHandler Current.CurrentSkillChanged, AddressOf _CurrentSkillChanged
         Catch ex As Exception
             LogError("_RegisterEvents", ex)
@@ -210,7 +211,9 @@ Public Class ucTabMap
 
                 rc = e.Bounds
 
-                Call e.Graphics.FillRectangle(New SolidBrush(TextBoxColor), e.Bounds)
+                Using oBrush As New SolidBrush(TextBoxColor)
+                    Call e.Graphics.FillRectangle(oBrush, e.Bounds)
+                End Using
 
                 oRc = e.Bounds
                 ' Text starts at 18, just past the 16-pixel icon drawn at X_POS_ICON (2).
@@ -226,6 +229,7 @@ Public Class ucTabMap
                 If lstPlace.SelectedIndex = e.Index Then
                     oPen = New Pen(Color.White, 1)
                     Call e.Graphics.DrawRectangle(oPen, rc)
+                    oPen.Dispose()
                 End If
 
                 If oPlaceNpcSkill.Place IsNot Nothing Then
