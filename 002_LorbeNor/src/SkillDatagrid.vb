@@ -53,7 +53,7 @@ Public Class SkillDatagrid
   Private iPixelPerSkill As Integer = 60
   Private fontSkillInfo As Font = [Global].LabelTitleFont
   Private fontSkillDescription As Font = [Global].LabelTextFont
-  Private fontSkillInfoBold As Font = [Global].LabelTitleFont
+  Private fontSkillInfoBold As Font = New Font([Global].LabelTitleFont, FontStyle.Bold Or FontStyle.Underline)
 
   Private iCursorPosition As ColumnSelected = ColumnSelected.None
 
@@ -255,7 +255,7 @@ Public Class SkillDatagrid
   ''' </summary>
   Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
     If IsNothing(Me.DataSource) Then
-      pevent.Graphics.FillRegion(BrushDarkGrey, New Region(pevent.ClipRectangle))
+      pevent.Graphics.FillRectangle(BrushDarkGrey, pevent.ClipRectangle)
       pevent.Graphics.DrawString("Loading skill database...", fontSkillInfoBold, Brushes.WhiteSmoke, 50, 50)
     End If
   End Sub
@@ -277,8 +277,8 @@ Public Class SkillDatagrid
         If IsNothing(offScreenBmp) OrElse offScreenBmp.Width < Me.Width OrElse offScreenBmp.Height < Me.Height Then
           offScreenBmp = New Bitmap(Me.Width, Me.Height)
         End If
-        Dim g As Graphics = Graphics.FromImage(offScreenBmp)
-        g.FillRegion(BrushDarkGrey, New Region(e.ClipRectangle))
+        Using g As Graphics = Graphics.FromImage(offScreenBmp)
+        g.FillRectangle(BrushDarkGrey, e.ClipRectangle)
 
 #Region "Draw selected skill image as background"
         ' The selected skill's image is drawn as a background only while a fade is in progress
@@ -434,6 +434,7 @@ Public Class SkillDatagrid
           If (i - _oScrollBar.Value) * Me.PixelPerSkill > Me.Height Then Exit For
         Next
 #End Region
+        End Using
         'draw image in screen
         e.Graphics.DrawImage(offScreenBmp, 0, 0)
         RaiseEvent OnPainted(Me, New EventArgs)

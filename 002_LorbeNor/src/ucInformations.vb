@@ -215,12 +215,13 @@ Public Class ucInformations
   End Sub
 
   ''' <summary>
-  ''' The handler is attached to the new player, and the direct call syncs the level with that
-  ''' player.
+  ''' The handler moves from the old player to the new one, and the direct call syncs the level
+  ''' with that player.
   ''' </summary>
   Private Sub _CurrentPlayerChanged(ByVal voPlayerOld As PriraFen.Player, ByVal voPlayerNew As PriraFen.Player)
     Try
       ' --- Fire the AttributeChanged-event to bind the 'AttributeTotal'-value of the current skill
+      If voPlayerOld IsNot Nothing Then RemoveHandler voPlayerOld.AttributeChanged, AddressOf _AttributeChanged
       AddHandler Current.Player.AttributeChanged, AddressOf _AttributeChanged
       _AttributeChanged(Nothing, Nothing)
     Catch oEx As Exception
@@ -229,12 +230,15 @@ Public Class ucInformations
   End Sub
 
   ''' <summary>
-  ''' Changing the spinner value raises ValueChanged, which rebinds the panel.
+  ''' Changing the spinner value raises ValueChanged, which rebinds the panel. A change of Expertise
+  ''' or Fast Casting leaves the spinner of another attribute as it is, so the panel is rebound here
+  ''' too.
   ''' </summary>
   Private Sub _AttributeChanged(ByVal source As Object, ByVal e As EventArgs)
     Try
       If Current.Skill IsNot Nothing Then
         Me.txtAttributeLevel.Value = CType(Current.Player.AttributeTotal(Current.Skill.LinkedAttribute), Decimal)
+        _BindInformation()
       End If
     Catch oEx As Exception
       LogError("_CurrentSkillChanged", oEx)
@@ -281,7 +285,9 @@ Public Class ucInformations
         Dim oPen As Pen = Pens.White
         Dim oRect As Rectangle = e.Bounds
 
-        e.Graphics.FillRectangle(New SolidBrush(LorbeNor.Global.TextBoxColor), CType(e.Bounds, RectangleF))
+        Using oBrush As New SolidBrush(LorbeNor.Global.TextBoxColor)
+          e.Graphics.FillRectangle(oBrush, CType(e.Bounds, RectangleF))
+        End Using
         Dim oRectNotScaled As RectangleF = e.Bounds
         ' Text starts 18 pixels in so it clears the icon drawn at X_POS_ICON.
         oRectNotScaled.X += 18
@@ -294,6 +300,7 @@ Public Class ucInformations
         If Me.lstPlace.SelectedIndex = e.Index Then
           oPen = New Pen(Color.White, 1)
           e.Graphics.DrawRectangle(oPen, oRect)
+          oPen.Dispose()
         End If
 
         Dim sNpcText As String = oPlaceNpc.Npc.Name

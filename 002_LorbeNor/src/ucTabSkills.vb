@@ -237,11 +237,15 @@ Public Class ucTabSkills
     Private Sub _RegisterEvents()
         Try
             AddHandler Current.TabUnloading, AddressOf _TabUnloading
+            ' The mode and lock handlers stay attached while the tab is hidden, so they are removed
+            ' first rather than added again on each load.
+            RemoveHandler Current.CurrentModeChanged, AddressOf _CurrentModeChanged
             AddHandler Current.CurrentModeChanged, AddressOf _CurrentModeChanged
 
             AddHandler radAllClasses.CheckedChanged, AddressOf radAllClasses_CheckedChanged
             AddHandler radCharacterClasses.CheckedChanged, AddressOf radCharacterClasses_CheckedChanged
 
+            RemoveHandler Account.SkillLockChanged, AddressOf _CurrentSkillLockChanged
             AddHandler Account.SkillLockChanged, AddressOf _CurrentSkillLockChanged
         Catch ex As Exception
             LogError("_RegisterEvents", ex)
@@ -486,9 +490,12 @@ Public Class ucTabSkills
                 oAccount = Current.Account(False)
             End If
 
+            ' The controls are read and set on the tab's own thread; the filtering stays on the search thread.
+            Me.Invoke(New MethodInvoker(Sub()
             oSkillDatagrid.Account = oAccount
             ' The pixel size is the second ListItem argument: 20, 40 or 60.
             oSkillDatagrid.PixelPerSkill = DirectCast(lstIconSize.SelectedItem, ListItem).Size
+            End Sub))
             ' Filtering Lock/unlocked skills
             If Current.Mode = AppMode.Teams OrElse _
                     (Me.chkSkillsLocked.Checked AndAlso Me.chkSkillsUnlocked.Checked) Then
@@ -523,16 +530,16 @@ Public Class ucTabSkills
                 oSkills = oSkillsTmp
             End If
 
-            oSkillResult = PriraFen.Search.FilterEx(oSkills, Me.txtKeywords.Text)
+            oSkillResult = PriraFen.Search.FilterEx(oSkills, CStr(Me.Invoke(New Func(Of String)(Function() Me.txtKeywords.Text))))
 
             ' Filtering skills for character classes
             If radCharacterClasses.Checked Then
-                For Each oAttribute In lstPrimary.SelectedItems
+                For Each oAttribute In CType(Me.Invoke(New Func(Of ArrayList)(Function() New ArrayList(lstPrimary.SelectedItems))), ArrayList)
                     ' Attributes are matched by the name of their type, so the filter holds
                     ' strings, not enum values.
                     oSkillFilter.Add(oAttribute.Type.ToString)
                 Next
-                For Each oAttribute In lstSecondary.SelectedItems
+                For Each oAttribute In CType(Me.Invoke(New Func(Of ArrayList)(Function() New ArrayList(lstSecondary.SelectedItems))), ArrayList)
                     oSkillFilter.Add(oAttribute.Type.ToString)
                 Next
                 ' Passive skills are always displayed
@@ -568,8 +575,10 @@ Public Class ucTabSkills
 
             oSkillResult = SkillFilter.FilterAttributeType(oSkillResult, oSkillFilter)
 
+            Me.Invoke(New MethodInvoker(Sub()
             oSkillDatagrid.DataSource = oSkillResult
             oSkillDatagrid.Refresh()
+            End Sub))
             ' The rerun reads the controls again, so it uses the latest keywords and selections.
             ' The flag is cleared before recursing, so each flag set gives exactly one extra pass.
             If _bRestartSearch Then
@@ -593,6 +602,8 @@ Public Class ucTabSkills
             Else
                 Me._oSearchThread = New Thread(AddressOf Me._Search)
                 Me._oSearchThread.Name = "Search thread"
+                ' A background thread, so one waiting on a closed window's thread does not keep the program open.
+                Me._oSearchThread.IsBackground = True
                 ' The search thread runs under en-US culture, so culture-sensitive formatting and
                 ' comparison in the filters ignore the user's locale.
                 Me._oSearchThread.CurrentCulture = New CultureInfo("en-US")
@@ -631,6 +642,8 @@ Public Class ucTabSkills
 #Region "ColoredListBox"
     Private Sub ColoredListBox_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstPrimary.DrawItem, lstSecondary.DrawItem
         Dim box As ListBox = DirectCast(sender, ListBox)
+        ' An empty list that takes the focus is drawn with index -1, which has no item.
+        If e.Index = -1 Then Exit Sub
         Dim oAttribute As PlayerAttribute = DirectCast(box.Items(e.Index), PlayerAttribute)
         e.DrawBackground()
         Dim col As Color
@@ -642,6 +655,7 @@ Public Class ucTabSkills
         End If
         Dim br As New SolidBrush(col)
         e.Graphics.FillRectangle(br, e.Bounds)
+        br.Dispose()
         e.Graphics.DrawString(oAttribute.Name, Me.Font, Brushes.White, e.Bounds.X, e.Bounds.Y)
         e.DrawFocusRectangle()
     End Sub
