@@ -53,7 +53,7 @@ Public Class SkillDatagrid
   Private iPixelPerSkill As Integer = 60
   Private fontSkillInfo As Font = [Global].LabelTitleFont
   Private fontSkillDescription As Font = [Global].LabelTextFont
-  Private fontSkillInfoBold As Font = New Font([Global].LabelTitleFont, FontStyle.Bold Or FontStyle.Underline)
+  Private fontSkillInfoBold As Font = [Global].LabelTitleBigFont
 
   Private iCursorPosition As ColumnSelected = ColumnSelected.None
 
