@@ -663,11 +663,11 @@ Public Class Database
     ''' Load description file
     ''' </summary>
     Private Shared Sub _LoadSkillDescription(ByVal vbLanguagePack As Boolean)
+        Dim loReader As XmlTextReader
         Try
             Dim lsPath As String = _Path(vbLanguagePack) + DatabaseFileNameSkillDesc
             Dim lsCodeSkill As String
             Dim loSkill As Skill
-            Dim loReader As XmlTextReader
 
             ' A missing description file is skipped and the base text stays.
             If File.Exists(lsPath) Then
@@ -697,6 +697,7 @@ Public Class Database
             End If
         Catch ex As Exception
             LogFile.Log("Error while _LoadSkillDescription", ex)
+            If Not loReader Is Nothing Then loReader.Close()
             ' Unlike the other description loaders, this one rethrows after logging.
             ' LoadDescription then stops, and the description files after this one stay
             ' unread.
@@ -900,8 +901,8 @@ Public Class Database
             Dim liCount As Integer
             For Each loFile As System.IO.FileInfo In loFileInfo
                 loList.Add(Common.RemoveDotXml(loFile.Name))
-                If liCount >= NumberRecentCharacter Then Exit For
                 liCount += 1
+                If liCount >= NumberRecentCharacter Then Exit For
             Next
         End If
         Return loList
@@ -995,7 +996,7 @@ Public Class Database
     End Sub
     Public Shared Function DeleteTeam(ByVal voTeam As Team) As Boolean
         Try
-            File.Delete(FolderTeam() + "\" + voTeam.Name + ".xml")
+            File.Delete(FolderTeam() + "\" + Common.FileNameReplaceInvalidChar(voTeam.Name) + ".xml")
             Return True
         Catch ex As IO.IOException
             Return False
@@ -1015,8 +1016,8 @@ Public Class Database
             Dim liCount As Integer
             For Each loFile As System.IO.FileInfo In loFileInfo
                 loList.Add(Common.RemoveDotXml(loFile.Name))
-                If liCount >= NumberRecentTeam Then Exit For
                 liCount += 1
+                If liCount >= NumberRecentTeam Then Exit For
             Next
         End If
         Return loList
@@ -1076,8 +1077,8 @@ Public Class Database
             Dim liCount As Integer
             For Each loFile As System.IO.FileInfo In loFileInfo
                 loList.Add(Common.RemoveDotXml(loFile.Name))
-                If liCount >= NumberRecentAccount Then Exit For
                 liCount += 1
+                If liCount >= NumberRecentAccount Then Exit For
             Next
         End If
         Return loList
@@ -1760,9 +1761,9 @@ Public Class Database
                 loConditionDescArray(liIndex) = loConditionDesc0
                 liIndex += 1
             Next
-            ' The description goes to the language pack folder, while the data file above goes
-            ' to the xml folder.
-            _SaveFullPath(_Path(True) + DatabaseFileNameCharacterStateDesc, loConditionDescArray)
+            ' The description goes to the xml folder with the data file, where the loader reads
+            ' the base text.
+            _Save(DatabaseFileNameCharacterStateDesc, loConditionDescArray)
         End If
     End Sub
 #End Region

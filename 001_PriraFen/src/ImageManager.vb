@@ -51,6 +51,10 @@ Public Class ImageManager
     ''' </summary>
     Private Const ESTIMATED_COUNT As Integer = 600
     Private Shared _oImages As Hashtable
+    ''' <summary>
+    ''' Under Mono an icon handle is a GDI+ bitmap that no Icon frees.
+    ''' </summary>
+    Private Declare Function GdipDisposeImage Lib "gdiplus" (ByVal image As IntPtr) As Integer
 #End Region  ' Member variables
 
 #Region " Public Function - Get "
@@ -132,8 +136,10 @@ Public Class ImageManager
             Dim loStream As New MemoryStream
             Icon.FromHandle(hCursor).Save(loStream)
             loStream.Position = 0
+            GdipDisposeImage(hCursor)
             Return New Cursor(loStream)
         End If
+        ' The cursor owns the icon handle and destroys it when it is disposed.
         Return New Cursor(hCursor)
     End Function
 #End Region  ' Public Function - Get
@@ -153,17 +159,21 @@ Public Class ImageManager
 
         ' A code can be replaced only once between restores, because Add throws on a duplicate
         ' key. vsCode is not lowered here while lookups are, so it must be given in lowercase.
-        _oOriginalImage.Add(vsCode, _oImages(vsCode))
-        ' Storing a path makes the next lookup load the new file. If the earlier image was already
-        ' loaded, the saved Bitmap comes back on restore without a reload.
-        _oImages(vsCode) = vsPath
+        SyncLock _oImages
+            _oOriginalImage.Add(vsCode, _oImages(vsCode))
+            ' Storing a path makes the next lookup load the new file. If the earlier image was already
+            ' loaded, the saved Bitmap comes back on restore without a reload.
+            _oImages(vsCode) = vsPath
+        End SyncLock
     End Sub
 
     Public Shared Sub RestoreImages()
         Dim sKey As String
 
         For Each sKey In _oOriginalImage.Keys
-            _oImages(sKey) = _oOriginalImage(sKey)
+            SyncLock _oImages
+                _oImages(sKey) = _oOriginalImage(sKey)
+            End SyncLock
         Next
 
         ' Clearing lets the same codes be replaced again.
@@ -208,22 +218,30 @@ Public Class ImageManager
         Dim asKeys(_oImages.Keys.Count - 1) As String
         ' Keys are copied first because assigning a value while enumerating Keys directly throws
         ' InvalidOperationException.
-        _oImages.Keys.CopyTo(asKeys, 0)
+        SyncLock _oImages
+            _oImages.Keys.CopyTo(asKeys, 0)
+        End SyncLock
 
         Dim sKey As String
         Dim oImage As Object
+        Dim oPath As Object
 
         For Each sKey In asKeys
-            oImage = _oImages(sKey)
+            SyncLock _oImages
+                oImage = _oImages(sKey)
+            End SyncLock
+            oPath = oImage
 
             If oImage.GetType Is GetType(String) Then
                 ' If the image has not yet been loaded then 
                 ' load the image into memory now, as a 32 bpp copy: Mono draws no 24 bpp image
                 ' cut by a smaller picture box
                 oImage = New Bitmap(Image.FromFile(CType(oImage, String)))
-                ' FYI the value inside a hashtable can be replace like any
-                ' other without any problem
-                _oImages(sKey) = oImage
+                ' The value is set only while it is still the path just loaded, so an image
+                ' replaced or loaded meanwhile by the UI thread is kept.
+                SyncLock _oImages
+                    If _oImages(sKey) Is oPath Then _oImages(sKey) = oImage
+                End SyncLock
 
                 ' Notify the loading status
                 iCount += 1
@@ -293,6 +311,8 @@ Public Class ImageManager
 
         oGraph.DrawImage(voBitmap, New Rectangle(0, 0, voBitmap.Width, voBitmap.Height), _
             0, 0, voBitmap.Width, voBitmap.Height, GraphicsUnit.Pixel, oAttr)
+        oGraph.Dispose()
+        oAttr.Dispose()
 
     End Sub
 #End Region  ' Image Property
@@ -304,7 +324,10 @@ Public Class ImageManager
     Public Shared Function GetImage(ByVal vsImageCode As String, ByVal voAccount As Account, ByVal viSize As Integer) As Image
         ' Resizes whichever image the account overload picked.
         Dim oOriginalBmp As Image = ImageManager.GetImage(vsImageCode, voAccount)
-        Return _Resize(oOriginalBmp, viSize)
+        Dim oResult As Image = _Resize(oOriginalBmp, viSize)
+        ' With an account the image is a tinted copy; without one it is the shared cached image.
+        If Not voAccount Is Nothing Then oOriginalBmp.Dispose()
+        Return oResult
     End Function
 
     ' Return the image with the option transparent set or not
@@ -331,13 +354,17 @@ Public Class ImageManager
     Public Shared Function GetImage(ByVal vsImageCode As String, ByVal vbTransparent As Boolean, ByVal viSize As Integer) As Image
         ' The image is scaled to 60x60 before tinting, so any viSize above 60 is enlarged from
         ' those 60 pixels.
-        Dim oBmp As New Bitmap(GetImage(vsImageCode, 60))
+        Dim oSized As Image = GetImage(vsImageCode, 60)
+        Dim oBmp As New Bitmap(oSized)
+        oSized.Dispose()
 
         If vbTransparent AndAlso Not vsImageCode Is Nothing AndAlso vsImageCode.Length > 0 Then
             BitmapToGrayScale(oBmp)
         End If
 
-        Return _Resize(oBmp, viSize)
+        Dim oResult As Image = _Resize(oBmp, viSize)
+        oBmp.Dispose()
+        Return oResult
     End Function
 #End Region  ' Account Management
 

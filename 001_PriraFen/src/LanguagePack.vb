@@ -147,8 +147,8 @@ Public Class LanguagePack
                     ' Descriptions are written only for the English pack.
                     If Me.Code = "English" AndAlso oData.Description <> String.Empty Then _
                         writer.WriteAttributeString("d", oData.Description)
-                    ' WriteRaw does not escape the value, so it must already be valid XML content.
-                    writer.WriteRaw(oData.Value)
+                    ' The value was read as plain text, so it is escaped again here.
+                    writer.WriteString(oData.Value)
                     writer.WriteEndElement()
                 End If
             End If

@@ -47,7 +47,8 @@ Public Class PlaceNpcComparer
             ' Either variable is Nothing only when its cast failed or the argument itself was
             ' Nothing.
             If Not oNpc1 Is Nothing AndAlso Not oNpc2 Is Nothing Then
-                LogFile.Log(String.Format("Error in PlaceNpcComparer for PlaceNpc {0} and {1}", oNpc1.Npc.Name, oNpc2.Npc.Name), Exp)
+                LogFile.Log(String.Format("Error in PlaceNpcComparer for PlaceNpc {0} and {1}", _
+                    If(oNpc1.Npc Is Nothing, "Nothing", oNpc1.Npc.Name), If(oNpc2.Npc Is Nothing, "Nothing", oNpc2.Npc.Name)), Exp)
             Else
                 LogFile.Log(String.Format("Error in PlaceNpcComparer for empty PlaceNpc {0} and {1}", _
                     If(oNpc1 Is Nothing, "Nothing", oNpc1.GetType.ToString), _
