@@ -130,6 +130,8 @@ Public Class ImageManager
 
         oCurserImage = CType(GetImage(voSkillName, voAccount), Bitmap)
         hCursor = oCurserImage.GetHicon
+        ' With an account the image is a tinted copy; without one it is the shared cached image.
+        If Not voAccount Is Nothing Then oCurserImage.Dispose()
 
         ' Under Mono an icon handle is no X cursor; the cursor is read back from the icon's bytes.
         If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
