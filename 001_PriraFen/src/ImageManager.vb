@@ -141,7 +141,6 @@ Public Class ImageManager
             GdipDisposeImage(hCursor)
             Return New Cursor(loStream)
         End If
-        ' The cursor owns the icon handle and destroys it when it is disposed.
         Return New Cursor(hCursor)
     End Function
 #End Region  ' Public Function - Get
