@@ -270,11 +270,11 @@ Public Class Account
 
 		' Does nothing when the count already equals the full listing, even for a single class.
 		If _oRuneUnlocked.Count <> Database.RuneListing.Count Then
-			' The set is cleared first, so unlocks for runes outside viClass are dropped.
-			_oRuneUnlocked.Clear()
+			' The set is cleared only for all classes, so unlocks for runes outside viClass are kept.
+			If viClass = PlayerClassType.All Then _oRuneUnlocked.Clear()
 			For Each oRune In Database.RuneListing.Values
 				If viClass = PlayerClassType.All OrElse oRune.RequirementClass = viClass Then
-					_oRuneUnlocked.Add(oRune.Code, Nothing)
+					_oRuneUnlocked(oRune.Code) = Nothing
 				End If
 			Next
 			Database.SaveAccount(Me)
@@ -543,6 +543,9 @@ Public Class Account
 		writer.WriteAttributeString("xmlns", "http://www.lorbenor.com/ns/GW")
 		writer.WriteAttributeString("xmlns:xsi", "http://www.w3.org/2001/XMLSchema-instance")
 		writer.WriteElementString("Name", Name)
+		If Note IsNot Nothing AndAlso Note.Length > 0 Then
+			writer.WriteElementString("Note", Note)
+		End If
 		writer.WriteStartElement("Characters")
 		' A Character element is written for every slot, even an empty one.
 		For Each vc In Players

@@ -476,12 +476,14 @@ Partial Public Class Equipment
 	End Function
 
 	''' <summary>
-	''' Copies Code, crafting, requirements, modifiers (re-parented to the copy), Class and Type.
-	''' Name, rarity, weapon type, image, sub parts and player keep their defaults.
+	''' Copies Code, Name, rarity, crafting, requirements, modifiers (re-parented to the copy), Class
+	''' and Type. Weapon type, image, sub parts and player keep their defaults.
 	''' </summary>
 	Public Function Clone() As Object Implements ICloneable.Clone
 		Dim oEquipment As New Equipment
 		oEquipment.Code = Code
+		oEquipment.Name = Name
+		oEquipment.RaretyType = RaretyType
 		oEquipment.Crafting = Crafting.Clone()
 		Dim oRequirement As Requirement
 		For Each oRequirement In Requirements

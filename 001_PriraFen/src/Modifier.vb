@@ -258,10 +258,10 @@ Public Class Modifier
     Dim loNew As New Modifier(Nothing, viNewEquipment)
 
     loNew.Type = Me.Type
-    loNew._iCharacterState = Me.CharacterStateType
-    loNew._iDamageType = Me.DamageType
-    loNew.ReqLevel = Me.ReqLevel
-    loNew._iAttribute = Me.AttributeType
+    loNew._iCharacterState = Me._iCharacterState
+    loNew._iDamageType = Me._iDamageType
+    loNew._oRequirement = Me._oRequirement.Clone()
+    loNew._iAttribute = Me._iAttribute
 
     loNew._iValue = Me._iValue
     loNew._iValue2 = Me._iValue2

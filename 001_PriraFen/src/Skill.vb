@@ -463,7 +463,7 @@ Public Class Skill
             Dim voEffect As Effect
 
             For Each voEffect In _oEffects
-                voEffect.ConditionAffected(viCondition) = False
+                voEffect.ConditionAffected(viCondition) = Value
             Next
         End Set
     End Property

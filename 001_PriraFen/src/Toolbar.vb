@@ -46,6 +46,7 @@ Public Class Toolbar
       If _iElitePosition = viPosition Then _iElitePosition = -1
 
       Dim oSkill As Skill
+      Dim lsOldCode As String = _sSkillCode(viPosition)
       If vsSkillCode IsNot Nothing Then
          oSkill = Database.Skill(vsSkillCode)
          ' Clears this skill from every slot, including the target, so a code never appears twice.
@@ -61,7 +62,7 @@ Public Class Toolbar
             If _iElitePosition <> -1 Then _sSkillCode(_iElitePosition) = Nothing
             _iElitePosition = viPosition
          End If
-         rChanged = True
+         rChanged = (lsOldCode <> vsSkillCode)
       Else
          rChanged = False
       End If

@@ -4,14 +4,15 @@
 ''' </summary>
 Public Class Upgrade1
     ''' <summary>
-    ''' Shared by every caller. LoadRun adds to it and never clears it, so a second call hits
-    ''' duplicate keys and SortedList.Add throws ArgumentException.
+    ''' Filled by LoadRun, which starts a new list on each call, so a second call does not hit
+    ''' duplicate keys.
     ''' </summary>
     Private Shared oUpgrade As New SortedList()
 
     Public Shared Function LoadRun() As SortedList
         ' Keeps two threads from adding to the shared list at the same time.
         SyncLock "Upgrade"
+            oUpgrade = New SortedList()
             Dim loEquip As Equipment
             loEquip = New Equipment()
             loEquip.Type = EquipmentType.Upgrade1
@@ -40,8 +41,8 @@ Public Class Upgrade1
             AddEquipment("Curel", EquipmentType.Upgrade1, WeaponType.Hammer, ModifierType.Lengthen, CharacterStateType.DeepWound)
 
 
-            ' This is the shared list itself, so changes made by a caller are seen by every other
-            ' caller.
+            ' This is the list itself, not a copy, so changes made by a caller are seen by every
+            ' other holder of it.
             Return oUpgrade
         End SyncLock
     End Function
