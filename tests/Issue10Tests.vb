@@ -57,7 +57,7 @@ Public Class Issue10Tests
     <InlineData("radPhpbb", ConfigExportStyle.phpBB, "[quote=""Powered by [url=http://www.skilltool.example]The tool for Guild War Freaks![/url]""][color=#800000]Tester[/color]", "Level: [color=red]19[/color]")>
     <InlineData("radvBcode", ConfigExportStyle.vBCode, "Level: 19", "[color=#FC5531][b][URL=http://www.skilltool.example/Library/Warrior/Swordsmanship/Blade-Tempest.aspx]Blade Tempest")>
     <InlineData("radVbNoColor", ConfigExportStyle.vBCodeNoColor, "Level: 19", vbLf & "[b]Blade Tempest[/b] [Elite] (Swordsmanship)" & vbLf)>
-    <InlineData("radgwBBCode", ConfigExportStyle.gwBBCode, "[build prof=W/Mo name=""Tester"" str=12+1 Hea=8][Blade Tempest][/build]", "My note")>
+    <InlineData("radgwBBCode", ConfigExportStyle.gwBBCode, "[build prof=W/Mo name=""Tester"" str=12+1 hea=8][Blade Tempest][/build]", "My note")>
     Public Sub EachExportFormatWritesTheBuildAndIsSaved(ByVal vsFormat As String, ByVal viStyle As ConfigExportStyle, ByVal vsPart1 As String, ByVal vsPart2 As String)
         Current.Player = _Build("Tester")
         Dim lsText As String = _Export(False, vsFormat)

@@ -223,10 +223,8 @@ Public Class frmExport
 
             For Each oPlayerAttribute In Database.PlayerClass(voPlayer.SecondaryClass).PlayerAttributes
                 If voPlayer.Attribute(oPlayerAttribute.Type) > 0 Then
-                    ' Secondary attributes use the first three letters of the enum name rather
-                    ' than GWBBCode. Any enum name shorter than three characters makes Substring
-                    ' throw.
-                    _oReport.AppendFormat(" {0}={1}", oPlayerAttribute.Type.ToString().Substring(0, 3), voPlayer.Attribute(oPlayerAttribute.Type))
+                    ' Secondary attributes use their gwBBCode key too.
+                    _oReport.AppendFormat(" {0}={1}", oPlayerAttribute.GWBBCode, voPlayer.Attribute(oPlayerAttribute.Type))
                     ' Display items attribute increase
                     iCoeff = voPlayer.ItemsAttribute(oPlayerAttribute.Type)
                     If iCoeff > 0 Then

@@ -43,7 +43,12 @@ Partial Public Class frmMain
             ' ------------ Preload Properties --------------
 
             ' -- Load Account --
-            Current.Account(True) = PriraFen.Database.LoadAccount(PriraFen.Database.LastAccount()(0))
+            ' An empty recent list gives a new, empty account, as for the team below.
+            If PriraFen.Database.LastAccount().Count > 0 Then
+                Current.Account(True) = PriraFen.Database.LoadAccount(PriraFen.Database.LastAccount()(0))
+            Else
+                Current.Account(True) = New PriraFen.Account()
+            End If
 
             ' -- Load Team --
             If PriraFen.Database.LastTeam().Count > 0 Then
@@ -61,8 +66,9 @@ Partial Public Class frmMain
             If Current.Mode = PriraFen.AppMode.Account Then
                 If Current.Account(False).Players.Length > 0 Then
                     ' The last-opened character is restored only if the loaded account has a
-                    ' player with that name. Otherwise the account's first player is used.
-                    If Not Current.Account(False).Player(PriraFen.Database.LoadCharacter(PriraFen.Database.LastCharacter()(0)).Name) Is Nothing Then
+                    ' player with that name. Otherwise, or with an empty recent list, the account's
+                    ' first player is used.
+                    If PriraFen.Database.LastCharacter().Count > 0 AndAlso Not Current.Account(False).Player(PriraFen.Database.LoadCharacter(PriraFen.Database.LastCharacter()(0)).Name) Is Nothing Then
                         Current.Player = PriraFen.Database.LoadCharacter(PriraFen.Database.LastCharacter()(0))
                     Else
                         Current.Player = Current.Account(False).Players(0)
@@ -72,7 +78,7 @@ Partial Public Class frmMain
             Else
                 If Current.Team(False).Players.Length > 0 Then
                     ' Same rule as account mode, but the name is looked up in the loaded team.
-                    If Not Current.Team(False).Player(PriraFen.Database.LoadCharacter(PriraFen.Database.LastCharacter()(0)).Name) Is Nothing Then
+                    If PriraFen.Database.LastCharacter().Count > 0 AndAlso Not Current.Team(False).Player(PriraFen.Database.LoadCharacter(PriraFen.Database.LastCharacter()(0)).Name) Is Nothing Then
                         Current.Player = PriraFen.Database.LoadCharacter(PriraFen.Database.LastCharacter()(0))
                     Else
                         Current.Player = Current.Team(False).Players(0)
@@ -439,7 +445,8 @@ Partial Public Class frmMain
             Me.SelectToolbarSkill(Nothing)
 
             ' Each newly selected player is subscribed so that edits to it rebind both skill
-            ' toolbars.
+            ' toolbars, and the previous one is released.
+            If Not voPlayerOld Is Nothing Then RemoveHandler voPlayerOld.PlayerChanged, AddressOf _PlayerChanged
             AddHandler voPlayerNew.PlayerChanged, AddressOf _PlayerChanged
         Catch ex As Exception
             LogError("_PlayerChanged", ex)

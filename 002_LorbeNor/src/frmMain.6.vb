@@ -388,8 +388,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Returns True when the caller may discard the current player: when there is none, when it is
-    ''' not dirty, or when the user answers Yes or No. It returns False on Cancel or if the prompt
-    ''' throws.
+    ''' not dirty, or when the user answers No or answers Yes and the save succeeds. It returns False
+    ''' on Cancel or if the prompt or the save throws.
     ''' </summary>
     Public Function SaveAndContinue() As Boolean
         If IsNothing(Current.Player) Then Return True
@@ -401,9 +401,9 @@ Partial Public Class frmMain
                     Case MsgBoxResult.Cancel
                         Return False
                     Case MsgBoxResult.Yes
-                        ' SaveCharacter logs its own exceptions, so Yes returns True even when the
-                        ' save threw.
-                        SaveCharacter()
+                        ' A save that throws is logged below and returns False, so the caller keeps
+                        ' the player.
+                        Database.SaveCharacter(Current.Player)
                         Return True
                     Case MsgBoxResult.No
                         Return True

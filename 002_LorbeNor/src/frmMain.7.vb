@@ -118,6 +118,7 @@ Partial Public Class frmMain
     Private Sub oMenuFileExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuFileExport.Click
         Dim frm As New frmExport
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub oMenuFileExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuFileExit.Click

@@ -95,7 +95,8 @@ Public Class frmSetup
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
-        _SaveConfig()
+        ' Closing saves, so OK only closes.
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -139,7 +140,6 @@ Public Class frmSetup
             End If
 
             PriraFen.Database.SaveConfig()
-            Me.Close()
         Catch ex As Exception
             [Global].LogError("frmMain", ex)
         End Try

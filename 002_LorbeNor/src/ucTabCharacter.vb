@@ -466,7 +466,13 @@ Public Class ucTabCharacter
     ''' </summary>
     Private Sub _CurrentPlayerChanged(ByVal voPlayerOld As Player, ByVal voPlayerNew As Player)
         Try
-            'rebind
+            'rebind: the old player's handlers and the shared ones are detached before they are
+            'attached again
+            If Not voPlayerOld Is Nothing Then
+                RemoveHandler voPlayerOld.ClassChanged, AddressOf _ClassChanged
+                RemoveHandler voPlayerOld.PlayerChanged, AddressOf _PlayerChanged
+            End If
+            _UnregisterEvents()
             _RegisterEvents()
             _BindPlayer()
         Catch exc As Exception
@@ -675,6 +681,7 @@ Public Class ucTabCharacter
         ' The export dialog is modal, so this tab is blocked until the dialog closes.
         Dim frm As New frmExport
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 #End Region
