@@ -81,6 +81,25 @@ Public Class Issue23MainTests
     End Sub
 
     <Fact>
+    Public Sub SetupOkSavesAndClosesOnce()
+        Dim loSetup As New frmSetup
+        Dim liDisposed As Integer
+        Dim lbDisposedWhileClosing As Boolean
+        Database.PreLoadXml()
+        AddHandler loSetup.Closing, Sub(sender, e) lbDisposedWhileClosing = loSetup.IsDisposed
+        AddHandler loSetup.Disposed, Sub(sender, e) liDisposed += 1
+        loSetup.Show()
+        loSetup.Controls.Find("txtAccountName", True)(0).Text = "Issue23 Account"
+        CType(loSetup.Controls.Find("cmdOk", True)(0), Windows.Forms.Button).PerformClick()
+
+        Assert.False(lbDisposedWhileClosing)
+        Assert.Equal(1, liDisposed)
+        Dim loAccount As Account = Database.LoadAccount("Issue23 Account")
+        Assert.Equal("MyCharacter", loAccount.Player(0).Name)
+        Database.DeleteAccount(loAccount)
+    End Sub
+
+    <Fact>
     Public Sub GwBBCodeWritesSecondaryAttributeKeys()
         Database.PreLoadXml(False)
         Current.LoadLang()
