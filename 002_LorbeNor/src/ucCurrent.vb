@@ -2,8 +2,8 @@ Imports PriraFen
 
 Public Class ucCurrent
     ''' <summary>
-    ''' Set by KeyPress and cleared only after TextChanged has assigned the new name. Any rebind
-    ''' raised during that assignment therefore still sees it set.
+    ''' Set by KeyPress and cleared after TextChanged has assigned the new name, or at KeyUp when the
+    ''' key changed no text. Any rebind raised during that assignment therefore still sees it set.
     ''' </summary>
     Private bKeyPress As Boolean = False
 #Region "Form Events"
@@ -213,14 +213,15 @@ Public Class ucCurrent
                     _BindTeam()
                 End If
 
-                ' Setting SelectedItem can raise SelectedIndexChanged, which assigns
-                ' Current.Player again from the name in the list.
-                txtNameValue.SelectedItem = Current.Player.Name
                 lblLevelValue.Text = Current.Player.Level.ToString
                 _BindLockCount()
                 _BindHealth()
                 _BindEnergy()
                 _BindTranslatedRessource()
+                ' Selected after _BindTranslatedRessource has refilled the list. Setting SelectedItem
+                ' can raise SelectedIndexChanged, which assigns Current.Player again from the name in
+                ' the list.
+                txtNameValue.SelectedItem = Current.Player.Name
 
                 ' The Handles clause already subscribes this handler. Removing it before the
                 ' programmatic assignment keeps that assignment from being written back to the
@@ -290,7 +291,9 @@ Public Class ucCurrent
                 _BindAccount()
                 ' Only the active mode's change events drive the list; the other mode's handlers
                 ' are removed.
+                RemoveHandler Current.Account.AccountChanged, AddressOf _AccountChanged
                 AddHandler Current.Account.AccountChanged, AddressOf _AccountChanged
+                RemoveHandler Current.CurrentAccountChanged, AddressOf _CurrentAccountChanged
                 AddHandler Current.CurrentAccountChanged, AddressOf _CurrentAccountChanged
                 RemoveHandler Current.Team.TeamChanged, AddressOf _TeamChanged
                 RemoveHandler Current.CurrentTeamChanged, AddressOf _CurrentTeamChanged
@@ -298,7 +301,9 @@ Public Class ucCurrent
                 cmdSwitchMode.Text = Language.GetText("globalAccount")
                 cmdSwitchMode.Tag = AppMode.Account
                 _BindTeam()
+                RemoveHandler Current.Team.TeamChanged, AddressOf _TeamChanged
                 AddHandler Current.Team.TeamChanged, AddressOf _TeamChanged
+                RemoveHandler Current.CurrentTeamChanged, AddressOf _CurrentTeamChanged
                 AddHandler Current.CurrentTeamChanged, AddressOf _CurrentTeamChanged
                 RemoveHandler Current.Account.AccountChanged, AddressOf _AccountChanged
                 RemoveHandler Current.CurrentAccountChanged, AddressOf _CurrentAccountChanged
@@ -345,9 +350,9 @@ Public Class ucCurrent
     End Sub
     Private Sub _CurrentPlayerChanged(ByVal voPlayerOld As Player, ByVal voPlayerNew As Player)
         Try
-            ' Removing before adding leaves at most one subscription on the current player, even
-            ' when the same player is selected again.
-            RemoveHandler Current.Player.PlayerChanged, AddressOf _PlayerChanged
+            ' Removing from the old player before adding to the new one leaves one subscription,
+            ' on the current player.
+            If Not voPlayerOld Is Nothing Then RemoveHandler voPlayerOld.PlayerChanged, AddressOf _PlayerChanged
             AddHandler Current.Player.PlayerChanged, AddressOf _PlayerChanged
             _BindCurrent()
         Catch ex As Exception
@@ -363,7 +368,8 @@ Public Class ucCurrent
     End Sub
     Private Sub _CurrentAccountChanged(ByVal voAccountOld As Account, ByVal voAccountNew As Account)
         Try
-
+            If Not voAccountOld Is Nothing Then RemoveHandler voAccountOld.AccountChanged, AddressOf _AccountChanged
+            RemoveHandler Current.Account.AccountChanged, AddressOf _AccountChanged
             AddHandler Current.Account.AccountChanged, AddressOf _AccountChanged
             _BindAccount()
             _BindCurrent()
@@ -373,6 +379,8 @@ Public Class ucCurrent
     End Sub
     Private Sub _CurrentTeamChanged(ByVal voTeamOld As Team, ByVal voTeamNew As Team)
         Try
+            If Not voTeamOld Is Nothing Then RemoveHandler voTeamOld.TeamChanged, AddressOf _TeamChanged
+            RemoveHandler Current.Team.TeamChanged, AddressOf _TeamChanged
             AddHandler Current.Team.TeamChanged, AddressOf _TeamChanged
             _BindTeam()
         Catch ex As Exception
@@ -440,6 +448,12 @@ Public Class ucCurrent
             Current.Player.Name = txtNameValue.Text
             bKeyPress = False
         End If
+    End Sub
+    ''' <summary>
+    ''' A key that changed no text, such as Enter, raised no TextChanged, so its flag is cleared here.
+    ''' </summary>
+    Private Sub txtNameValue_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNameValue.KeyUp
+        bKeyPress = False
     End Sub
     ''' <summary>
     ''' When nothing is selected the index is -1. Items then throws, and the error is logged without

@@ -270,9 +270,11 @@ Public Class ucMiniPlayer
     ''' In the event we change of current player, rebind the player
     ''' </summary>
     Private Sub _CurrentPlayerChanged(ByVal voPlayerOld As Player, ByVal voPlayerNew As Player)
-        ' The current player object has changed, so its PlayerChanged event needs our handler.
+        ' The current player object has changed, so our handler moves from the old player to it.
         Try
             ' reregistered new player event
+            If Not voPlayerOld Is Nothing Then RemoveHandler voPlayerOld.PlayerChanged, AddressOf Me._PlayerChanged
+            RemoveHandler Current.Player.PlayerChanged, AddressOf Me._PlayerChanged
             AddHandler Current.Player.PlayerChanged, AddressOf Me._PlayerChanged
 
             ' if control is current player
@@ -294,7 +296,7 @@ Public Class ucMiniPlayer
                 ' This panel no longer shows the current player, so its highlight and border are
                 ' cleared.
                 _SelectToolbarSkill(Nothing)
-                Me.BackColor = BackColorApp
+                Me.BackColor = BorderColorApp
             End If
 
         Catch ex As Exception

@@ -227,7 +227,9 @@ Public Class ucTabAccount
 #Region "_CurrentAccountChanged"
     Private Sub _CurrentAccountChanged(ByVal voAccountOld As Account, ByVal voAccountNew As Account)
         Try
-            ' After an account switch, edits to the new account also rebind this tab.
+            ' After an account switch, edits to the new account, and no longer the old one, rebind
+            ' this tab.
+            If Not voAccountOld Is Nothing Then RemoveHandler voAccountOld.AccountChanged, AddressOf _AccountChanged
             AddHandler Current.Account.AccountChanged, AddressOf _AccountChanged
             _BindMiniPlayer()
         Catch ex As Exception

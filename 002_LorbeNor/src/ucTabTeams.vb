@@ -129,7 +129,8 @@ Public Class ucTabTeams
    Private Sub _CurrentTeamChanged(ByVal voTeamOld As Team, ByVal voTeamNew As Team)
       Try
          ' Current.Team(False) now returns the new team, so subscribe to its TeamChanged to keep
-         ' refreshing the cards when its members change.
+         ' refreshing the cards when its members change; the old team no longer rebinds them.
+         If Not voTeamOld Is Nothing Then RemoveHandler voTeamOld.TeamChanged, AddressOf Me._TeamChanged
          AddHandler Current.Team(False).TeamChanged, AddressOf Me._TeamChanged
          _BindMiniPlayer()
       Catch ex As Exception
