@@ -52,6 +52,13 @@ Public Class frmEquipmentBuilder
         _Bind()
     End Sub
 
+    Private Sub frmEquipmentBuilder_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        ' The item outlives this form, so it stops refreshing the closed form.
+        If Not _oEquipment Is Nothing Then
+            RemoveHandler _oEquipment.EquipmentChanged, AddressOf _EquipmentChanged
+        End If
+    End Sub
+
     Public Property Equipment() As PriraFen.Equipment
         Get
             Return _oEquipment

@@ -22,6 +22,11 @@ Public Class ucEquipmentModifier
         AddHandler Current.LanguageChanged, AddressOf _CurrentLanguageChanged
     End Sub
 
+    Private Sub ucEquipment_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        ' The language event outlives the builder, so a disposed field stops listening to it.
+        RemoveHandler Current.LanguageChanged, AddressOf _CurrentLanguageChanged
+    End Sub
+
     Private Sub _Bind()
         ' The init flag keeps the lists from being filled twice when both Load and the Modifier
         ' setter call this. Nothing is bound in the designer.
@@ -340,9 +345,9 @@ Public Class ucEquipmentModifier
                 Me._AddControl(txtValue, lblValue, "Energy regen")
                 txtValue.Minimum = -3
                 txtValue.Maximum = 3
-                ' Every rebuild puts -1 in the box, replacing the loaded value. TextChanged is
-                ' attached here, so the modifier receives it too.
-                txtValue.Value = -1
+                ' An empty value defaults to -1 in the box. TextChanged is attached here, so the
+                ' modifier receives it too; a stored value stays.
+                If Modifier.Value = 0 Then txtValue.Value = -1
 
             Case ModifierType.EnergyForced
 
@@ -383,8 +388,8 @@ Public Class ucEquipmentModifier
                 Me._AddControl(txtValue, lblValue, "Health regen")
                 txtValue.Minimum = -2
                 txtValue.Maximum = 1
-                ' Every rebuild puts -1 in the box, as for EnergyRegen.
-                txtValue.Value = -1
+                ' An empty value defaults to -1, as for EnergyRegen.
+                If Modifier.Value = 0 Then txtValue.Value = -1
 
             Case ModifierType.IncrCritDmg, ModifierType.DoubleAdrenaline
                 Me._AddControl(txtValue2, lblValue2, "% chance")
@@ -467,7 +472,9 @@ Public Class ucEquipmentModifier
                 oLabel.Location = New System.Drawing.Point(viPosY, oLabel.Location.Y)
                 ' The label width is fitted to its measured text plus 1, so a long title pushes
                 ' the following fields further right.
-                oLabel.Width = CInt(System.Drawing.Graphics.FromImage(ImageManager.GetImage("pipe_vertical")).MeasureString(oLabel.Text, oLabel.Font).Width) + 1
+                Using oGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(ImageManager.GetImage("pipe_vertical"))
+                    oLabel.Width = CInt(oGraphics.MeasureString(oLabel.Text, oLabel.Font).Width) + 1
+                End Using
             End If
 
             If oLabel Is Nothing OrElse oLabel.Width <= oControl.Width Then
@@ -552,7 +559,9 @@ Public Class ucEquipmentModifier
 #Region " Public "
     Public Sub Filter(ByVal viPlayerClass As PlayerClassType)
         ' Items cannot be changed while DataSource is set, so the enum binding is dropped first.
-        ' None stays first so that no attribute can still be chosen.
+        ' None stays first so that no attribute can still be chosen. The handler is detached so
+        ' that the emptied list does not reset the modifier's attribute.
+        RemoveHandler lstPlayerAttributeType.SelectedIndexChanged, AddressOf Me.lstPlayerAttributeType_SelectedIndexChanged
         lstPlayerAttributeType.DataSource = Nothing
         lstPlayerAttributeType.Items.Clear()
         lstPlayerAttributeType.Items.Add(PlayerAttributeType.None)
@@ -560,6 +569,8 @@ Public Class ucEquipmentModifier
         For Each oPlayerAttribute As PlayerAttribute In Database.PlayerClass(viPlayerClass).PlayerAttributes
             lstPlayerAttributeType.Items.Add(oPlayerAttribute.Type)
         Next
+        If Not _oModifier Is Nothing Then lstPlayerAttributeType.SelectedItem = _oModifier.AttributeType
+        AddHandler lstPlayerAttributeType.SelectedIndexChanged, AddressOf Me.lstPlayerAttributeType_SelectedIndexChanged
     End Sub
 #End Region
 

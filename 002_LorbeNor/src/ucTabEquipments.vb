@@ -71,6 +71,9 @@ Public Class ucTabEquipments
         Try
             RemoveHandler Current.TabUnloading, AddressOf _TabUnloading
             RemoveHandler Current.CurrentPlayerChanged, AddressOf _CurrentPlayerChanged
+            RemoveHandler Account.RuneLockChanged, AddressOf _EquipmentLockChanged
+            RemoveHandler radCharacterReq.CheckedChanged, AddressOf radCharacterReq_CheckedChanged
+            RemoveHandler radAllItems.CheckedChanged, AddressOf radCharacterReq_CheckedChanged
         Catch ex As Exception
             LogError("_UnregisterEvents", ex)
         End Try
@@ -280,6 +283,8 @@ Public Class ucTabEquipments
     ' Equipement - selected index changed
     '---------------------------------
     Private Sub lstEquipment_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEquipment.SelectedIndexChanged
+        ' A list emptied by the search selects nothing, and the current equipment stays.
+        If Me.lstEquipment.SelectedItem Is Nothing Then Exit Sub
         _oEquipment = DirectCast(Me.lstEquipment.SelectedItem, Equipment)
         If _oEquipment.ReadOnly Then
             Me.cmdModify.Enabled = False
@@ -333,6 +338,7 @@ Public Class ucTabEquipments
             ' iWidthImage is 0 here because this list draws no icon, so the highlight spans the
             ' full width.
             e.Graphics.FillRectangle(oHightlightBrush, e.Bounds.X + iWidthImage, e.Bounds.Y, e.Bounds.Width - iWidthImage, e.Bounds.Height)
+            oHightlightBrush.Dispose()
 
             Dim oEquipment As Equipment = DirectCast(Me.lstEquipment.Items(e.Index), Equipment)
 
@@ -391,6 +397,7 @@ Public Class ucTabEquipments
                 oHightlightBrush = New SolidBrush(TextBoxColor)
             End If
             e.Graphics.FillRectangle(oHightlightBrush, e.Bounds.X + iWidthImage, e.Bounds.Y, e.Bounds.Width - iWidthImage, e.Bounds.Height)
+            oHightlightBrush.Dispose()
 
             If e.Index = 0 Then
                 e.Graphics.DrawString("None", LabelTitleFont, Brushes.White, e.Bounds.X + iWidthImage, e.Bounds.Y)
@@ -589,7 +596,7 @@ Public Class ucTabEquipments
 
     Private Sub _PerformSearch()
         Try
-            Dim iIndex As Integer = 0
+            Dim iIndex As Integer = -1
             Dim oEquipmentPlayer As Equipment = Current.Player.Equipment(_iEquipmentType)
             Dim oEquipList As ArrayList
             ' The unfiltered branch copies the master list, so the keyword filter and sort below
@@ -605,7 +612,7 @@ Public Class ucTabEquipments
 
             Me.lstEquipment.Items.Clear()
             For Each oEquipment As Equipment In oEquipList
-                ' iIndex records where the player's equipped item lands. It stays 0 if that item
+                ' iIndex records where the player's equipped item lands. It stays -1 if that item
                 ' is filtered out.
                 If oEquipmentPlayer.Code = oEquipment.Code Then
                     iIndex = Me.lstEquipment.Items.Add(oEquipment)
@@ -624,8 +631,13 @@ Public Class ucTabEquipments
                 End If
             Next
             ' This final assignment overrides the selection made inside the loop, so the equipped
-            ' item (or entry 0) always ends up selected.
-            If lstEquipment.Items.Count > 0 Then Me.lstEquipment.SelectedIndex = iIndex
+            ' item ends up selected. A filtered-out item leaves nothing selected and stays equipped.
+            If iIndex >= 0 Then
+                Me.lstEquipment.SelectedIndex = iIndex
+            Else
+                cmdModify.Enabled = False
+                cmdRemove.Enabled = False
+            End If
         Catch ex As Exception
             LogError("_PerformSearch", ex)
         End Try
@@ -635,7 +647,7 @@ Public Class ucTabEquipments
         Dim oEquipement As Equipment = DirectCast(Me.lstEquipment.SelectedItem, Equipment)
         ' Only custom items open the editor on a double-click. Read-only database items are
         ' ignored.
-        If Not oEquipement.ReadOnly Then
+        If oEquipement IsNot Nothing AndAlso Not oEquipement.ReadOnly Then
             cmdModify_Click(sender, e)
         End If
     End Sub
