@@ -33,6 +33,12 @@ Public Class Issue7EquipTests
             Dim loEmpty As New Modifier(liType)
             loField.Modifier = loEmpty
             Assert.Equal(-1, loEmpty.Value)
+            ' So does a modifier switched to this type from another one.
+            Dim loSwitched As New Modifier(ModifierType.Armor)
+            loSwitched.Value = 30
+            loField.Modifier = loSwitched
+            DirectCast(_Find(loField, "lstModifierType"), ComboBox).SelectedItem = Database.ModifierTypeInfo(liType)
+            Assert.Equal(-1, loSwitched.Value)
         Next
         ' Offering only a class's attributes keeps the attribute already chosen.
         Dim loArmor As New Modifier(ModifierType.Armor)

@@ -192,6 +192,8 @@ Public Class ucEquipmentModifier
         ' The modifier's state is read before the list is cleared, so _AddState can reselect it.
         ' If the state is not offered for this type, nothing is selected.
         Dim oCharacterStateType As CharacterStateType = Modifier.CharacterStateType
+        ' The value is read before a narrower range clamps the box. A new type has been reset to 0.
+        Dim viValue As Integer = Modifier.Value
         lstCharacterState.Items.Clear()
         lstCharacterState.Visible = False
         lstCharacterState.Enabled = True
@@ -347,7 +349,7 @@ Public Class ucEquipmentModifier
                 txtValue.Maximum = 3
                 ' An empty value defaults to -1 in the box. TextChanged is attached here, so the
                 ' modifier receives it too; a stored value stays.
-                If Modifier.Value = 0 Then txtValue.Value = -1
+                If viValue = 0 Then txtValue.Value = -1
 
             Case ModifierType.EnergyForced
 
@@ -389,7 +391,7 @@ Public Class ucEquipmentModifier
                 txtValue.Minimum = -2
                 txtValue.Maximum = 1
                 ' An empty value defaults to -1, as for EnergyRegen.
-                If Modifier.Value = 0 Then txtValue.Value = -1
+                If viValue = 0 Then txtValue.Value = -1
 
             Case ModifierType.IncrCritDmg, ModifierType.DoubleAdrenaline
                 Me._AddControl(txtValue2, lblValue2, "% chance")

@@ -347,7 +347,8 @@ Public Class ucTabEquipments
                 oEquipment.Name = "None"
             End If
 
-            e.Graphics.DrawString(oEquipment.Name, LabelTitleFont, EquipmentColor(oEquipment.RaretyType), CSng(e.Bounds.X), CSng(e.Bounds.Y))
+            ' A customized item has no rarity brush of its own and is drawn in white.
+            e.Graphics.DrawString(oEquipment.Name, LabelTitleFont, If(EquipmentColor(oEquipment.RaretyType), Brushes.White), CSng(e.Bounds.X), CSng(e.Bounds.Y))
 
             Dim oModifier As Modifier
             Dim iModifService As Integer = 1
