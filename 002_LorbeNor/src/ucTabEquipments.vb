@@ -507,9 +507,9 @@ Public Class ucTabEquipments
     Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
         If MsgBox("Are you sure you want to delete this equipment?", MsgBoxStyle.OkCancel, "Delete equipment") = MsgBoxResult.Ok Then
             Database.EquipmentsCustomListing.Remove(DirectCast(Me.lstEquipment.SelectedItem, Equipment))
-            ' After deletion the slot is reset to the first listed entry, and the list is rebuilt
-            ' before the save.
-            Current.Player.Equipment(_iEquipmentType) = CType(Me.lstEquipment.Items(0), Equipment)
+            ' After deletion the slot is reset to a blank item ("None"), which a keyword or sort
+            ' may have moved from the top of the list, and the list is rebuilt before the save.
+            Current.Player.Equipment(_iEquipmentType) = New Equipment(_iEquipmentType)
             _BindEquipments()
             Database.EquipmentsCustomListingSave()
         End If
