@@ -71,6 +71,9 @@ Public Class ucTabEquipments
         Try
             RemoveHandler Current.TabUnloading, AddressOf _TabUnloading
             RemoveHandler Current.CurrentPlayerChanged, AddressOf _CurrentPlayerChanged
+            RemoveHandler Account.RuneLockChanged, AddressOf _EquipmentLockChanged
+            RemoveHandler radCharacterReq.CheckedChanged, AddressOf radCharacterReq_CheckedChanged
+            RemoveHandler radAllItems.CheckedChanged, AddressOf radCharacterReq_CheckedChanged
         Catch ex As Exception
             LogError("_UnregisterEvents", ex)
         End Try
@@ -280,6 +283,8 @@ Public Class ucTabEquipments
     ' Equipement - selected index changed
     '---------------------------------
     Private Sub lstEquipment_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEquipment.SelectedIndexChanged
+        ' A list emptied by the search selects nothing, and the current equipment stays.
+        If Me.lstEquipment.SelectedItem Is Nothing Then Exit Sub
         _oEquipment = DirectCast(Me.lstEquipment.SelectedItem, Equipment)
         If _oEquipment.ReadOnly Then
             Me.cmdModify.Enabled = False
@@ -333,6 +338,7 @@ Public Class ucTabEquipments
             ' iWidthImage is 0 here because this list draws no icon, so the highlight spans the
             ' full width.
             e.Graphics.FillRectangle(oHightlightBrush, e.Bounds.X + iWidthImage, e.Bounds.Y, e.Bounds.Width - iWidthImage, e.Bounds.Height)
+            oHightlightBrush.Dispose()
 
             Dim oEquipment As Equipment = DirectCast(Me.lstEquipment.Items(e.Index), Equipment)
 
@@ -341,7 +347,8 @@ Public Class ucTabEquipments
                 oEquipment.Name = "None"
             End If
 
-            e.Graphics.DrawString(oEquipment.Name, LabelTitleFont, EquipmentColor(oEquipment.RaretyType), CSng(e.Bounds.X), CSng(e.Bounds.Y))
+            ' A customized item has no rarity brush of its own and is drawn in white.
+            e.Graphics.DrawString(oEquipment.Name, LabelTitleFont, If(EquipmentColor(oEquipment.RaretyType), Brushes.White), CSng(e.Bounds.X), CSng(e.Bounds.Y))
 
             Dim oModifier As Modifier
             Dim iModifService As Integer = 1
@@ -391,6 +398,7 @@ Public Class ucTabEquipments
                 oHightlightBrush = New SolidBrush(TextBoxColor)
             End If
             e.Graphics.FillRectangle(oHightlightBrush, e.Bounds.X + iWidthImage, e.Bounds.Y, e.Bounds.Width - iWidthImage, e.Bounds.Height)
+            oHightlightBrush.Dispose()
 
             If e.Index = 0 Then
                 e.Graphics.DrawString("None", LabelTitleFont, Brushes.White, e.Bounds.X + iWidthImage, e.Bounds.Y)
@@ -499,9 +507,9 @@ Public Class ucTabEquipments
     Private Sub cmdRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemove.Click
         If MsgBox("Are you sure you want to delete this equipment?", MsgBoxStyle.OkCancel, "Delete equipment") = MsgBoxResult.Ok Then
             Database.EquipmentsCustomListing.Remove(DirectCast(Me.lstEquipment.SelectedItem, Equipment))
-            ' After deletion the slot is reset to the first listed entry, and the list is rebuilt
-            ' before the save.
-            Current.Player.Equipment(_iEquipmentType) = CType(Me.lstEquipment.Items(0), Equipment)
+            ' After deletion the slot is reset to a blank item ("None"), which a keyword or sort
+            ' may have moved from the top of the list, and the list is rebuilt before the save.
+            Current.Player.Equipment(_iEquipmentType) = New Equipment(_iEquipmentType)
             _BindEquipments()
             Database.EquipmentsCustomListingSave()
         End If
@@ -589,7 +597,7 @@ Public Class ucTabEquipments
 
     Private Sub _PerformSearch()
         Try
-            Dim iIndex As Integer = 0
+            Dim iIndex As Integer = -1
             Dim oEquipmentPlayer As Equipment = Current.Player.Equipment(_iEquipmentType)
             Dim oEquipList As ArrayList
             ' The unfiltered branch copies the master list, so the keyword filter and sort below
@@ -605,7 +613,7 @@ Public Class ucTabEquipments
 
             Me.lstEquipment.Items.Clear()
             For Each oEquipment As Equipment In oEquipList
-                ' iIndex records where the player's equipped item lands. It stays 0 if that item
+                ' iIndex records where the player's equipped item lands. It stays -1 if that item
                 ' is filtered out.
                 If oEquipmentPlayer.Code = oEquipment.Code Then
                     iIndex = Me.lstEquipment.Items.Add(oEquipment)
@@ -624,8 +632,13 @@ Public Class ucTabEquipments
                 End If
             Next
             ' This final assignment overrides the selection made inside the loop, so the equipped
-            ' item (or entry 0) always ends up selected.
-            If lstEquipment.Items.Count > 0 Then Me.lstEquipment.SelectedIndex = iIndex
+            ' item ends up selected. A filtered-out item leaves nothing selected and stays equipped.
+            If iIndex >= 0 Then
+                Me.lstEquipment.SelectedIndex = iIndex
+            Else
+                cmdModify.Enabled = False
+                cmdRemove.Enabled = False
+            End If
         Catch ex As Exception
             LogError("_PerformSearch", ex)
         End Try
@@ -635,7 +648,7 @@ Public Class ucTabEquipments
         Dim oEquipement As Equipment = DirectCast(Me.lstEquipment.SelectedItem, Equipment)
         ' Only custom items open the editor on a double-click. Read-only database items are
         ' ignored.
-        If Not oEquipement.ReadOnly Then
+        If oEquipement IsNot Nothing AndAlso Not oEquipement.ReadOnly Then
             cmdModify_Click(sender, e)
         End If
     End Sub
