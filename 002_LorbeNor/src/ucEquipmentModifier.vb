@@ -193,7 +193,7 @@ Public Class ucEquipmentModifier
         ' If the state is not offered for this type, nothing is selected.
         Dim oCharacterStateType As CharacterStateType = Modifier.CharacterStateType
         ' The value is read before a narrower range clamps the box. A new type has been reset to 0.
-        Dim viValue As Integer = Modifier.Value
+        Dim liValue As Integer = Modifier.Value
         lstCharacterState.Items.Clear()
         lstCharacterState.Visible = False
         lstCharacterState.Enabled = True
@@ -349,7 +349,7 @@ Public Class ucEquipmentModifier
                 txtValue.Maximum = 3
                 ' An empty value defaults to -1 in the box. TextChanged is attached here, so the
                 ' modifier receives it too; a stored value stays.
-                If viValue = 0 Then txtValue.Value = -1
+                If liValue = 0 Then txtValue.Value = -1
 
             Case ModifierType.EnergyForced
 
@@ -391,7 +391,7 @@ Public Class ucEquipmentModifier
                 txtValue.Minimum = -2
                 txtValue.Maximum = 1
                 ' An empty value defaults to -1, as for EnergyRegen.
-                If viValue = 0 Then txtValue.Value = -1
+                If liValue = 0 Then txtValue.Value = -1
 
             Case ModifierType.IncrCritDmg, ModifierType.DoubleAdrenaline
                 Me._AddControl(txtValue2, lblValue2, "% chance")
