@@ -43,7 +43,8 @@ Public Class frmReport
 
     Private Sub cmdCheckVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCheckVersion.Click
         ' Shown modally, so this dialog waits until the update window closes.
-        Dim updt As New frmUpdate
-        updt.ShowDialog()
+        Using updt As New frmUpdate
+            updt.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -53,8 +53,8 @@ Public Class frmUpdaterProgressBar
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         _bCancel = True
-        If Not IsNothing(oUpdateThread) Then
-            oUpdateThread.Abort()
+        If Not IsNothing(_oUpdateThread) Then
+            _oUpdateThread.Abort()
             Me.Close()
         End If
     End Sub
@@ -82,13 +82,26 @@ Public Class frmUpdaterProgressBar
 
             _AddFiles(oDirectory, oList)
 
-            _Download(oWebService.CurrentFiles(CType(oList.ToArray(GetType(LorbeNor.ws.FileSizeDate)), LorbeNor.ws.FileSizeDate())))
+            _Download(oWebService.CurrentFiles(CType(oList.ToArray(GetType(LorbeNor.ws.FileSizeDate)), LorbeNor.ws.FileSizeDate())), oWebService.Url)
             oWebService.Dispose()
             oWebService = Nothing
+        Catch oEx As Exception
+            _MsgBox(oEx.Message, MsgBoxStyle.Critical, "Error while updating")
         Finally
-            Me.Close()
+            _Close()
         End Try
     End Sub
+
+    ' The update thread hands the closing to the window's own thread; a window already closed takes none.
+    Private Sub _Close()
+        If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+    End Sub
+
+    ' Message boxes of the update thread are shown on the window's own thread, which owns the window they disable.
+    Private Function _MsgBox(ByVal vsPrompt As String, Optional ByVal viButtons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal vsTitle As String = Nothing) As MsgBoxResult
+        If Not Me.IsHandleCreated Then Return MsgBox(vsPrompt, viButtons, vsTitle)
+        Return CType(Me.Invoke(New Func(Of MsgBoxResult)(Function() MsgBox(vsPrompt, viButtons, vsTitle))), MsgBoxResult)
+    End Function
 
     Private Sub _AddFiles(ByVal voDirectory As DirectoryInfo, ByVal voList As ArrayList)
         Dim oFile As FileInfo
@@ -109,22 +122,24 @@ Public Class frmUpdaterProgressBar
         Next oSubDir
     End Sub
 
-    Private Sub _Download(ByVal vsUrl As String)
+    Private Sub _Download(ByVal vsUrl As String, ByVal vsServiceUrl As String)
         Dim oMemoryStream As MemoryStream
         Dim obBuffer As Byte()
         Dim iRead As Integer
         Dim oWriter As BinaryWriter
+        Dim oWebResponse As WebResponse
 
         obBuffer = New Byte(1023) {}
         iRead = 1
 
         Try
             Dim oWebRequest As System.Net.WebRequest
-            Dim oWebResponse As WebResponse
             Dim msReadStream As BufferedStream
 
-            If Not vsUrl.StartsWith("http://") Then
-                MsgBox(vsUrl, MsgBoxStyle.Exclamation, "Server message")
+            ' The files come over https; plain http only from a service itself reached over plain http
+            ' (such as the stand-in that UpdateServiceUrl names in LorbeNor.exe.config).
+            If Not (vsUrl.StartsWith("https://") OrElse vsUrl.StartsWith("http://") AndAlso vsServiceUrl.StartsWith("http://")) Then
+                _MsgBox(vsUrl, MsgBoxStyle.Exclamation, "Server message")
                 Return
             End If
 
@@ -144,12 +159,11 @@ Public Class frmUpdaterProgressBar
                     iRead = msReadStream.Read(obBuffer, 0, obBuffer.Length)
                     oMemoryStream.Write(obBuffer, 0, iRead)
 
-                    Me.CurrentValue += iRead
-
-                    Application.DoEvents()
+                    ' The bar is moved on the window's own thread, which keeps drawing it meanwhile.
+                    If Me.IsHandleCreated Then Me.BeginInvoke(New Action(Of Integer)(Sub(viRead As Integer) Me.CurrentValue += viRead), iRead)
 
                     If _bCancel = True Then
-                        Me.Close()
+                        _Close()
                     End If
                 Loop
             End If
@@ -182,9 +196,11 @@ Public Class frmUpdaterProgressBar
                         oWriter.Write(oFile.GetData)
 
                     Catch oEx As UnauthorizedAccessException
+                        ' A file that cannot be written keeps its date and the other files go on.
+                        Continue For
                     Catch oEx As Exception
-                        MsgBox(oEx.Message)
-                        Me.Close()
+                        _MsgBox(oEx.Message)
+                        _Close()
                     Finally
                         If Not IsNothing(oWriter) Then
                             oWriter.Close()
@@ -196,12 +212,15 @@ Public Class frmUpdaterProgressBar
             End If
 
         Catch oEx As Exception
-            If MsgBox(oEx.Message, MsgBoxStyle.OkCancel, "Cannot download files from updater") = MsgBoxResult.Cancel Then
-                Me.Close()
+            If _MsgBox(oEx.Message, MsgBoxStyle.OkCancel, "Cannot download files from updater") = MsgBoxResult.Cancel Then
+                _Close()
             End If
         Finally
             If Not IsNothing(oMemoryStream) Then
                 oMemoryStream.Close()
+            End If
+            If Not IsNothing(oWebResponse) Then
+                oWebResponse.Close()
             End If
         End Try
     End Sub

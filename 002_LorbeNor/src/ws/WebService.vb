@@ -20,7 +20,7 @@ Namespace ws
 
         Public Sub New()
             MyBase.New()
-            Me.Url = "http://update.lorbenor.example/ws.asmx"
+            Me.Url = "https://update.lorbenor.example/ws.asmx"
         End Sub
 
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://update.lorbenor.example/Login", RequestNamespace:="http://update.lorbenor.example", ResponseNamespace:="http://update.lorbenor.example", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)> _
