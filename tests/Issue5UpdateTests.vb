@@ -16,17 +16,17 @@ Public Class Issue5UpdateTests
     End Function
 
     ''' <summary>
-    ''' Runs the updater window in an application domain of its own, whose config file names the
-    ''' service (UpdateServiceUrl) as LorbeNor.exe.config does for the program.
+    ''' Runs a window (vsRun: a member of UpdaterRun) in an application domain of its own, whose
+    ''' config file names the service (UpdateServiceUrl) as LorbeNor.exe.config does for the program.
     ''' </summary>
-    Private Function _RunUpdater(ByVal vsServiceUrl As String) As UpdaterRun.Result
+    Private Function _RunUpdater(ByVal vsServiceUrl As String, Optional ByVal vsRun As String = "Run") As Object
         Dim lsConfig As String = Path.GetTempFileName()
         Dim loDomain As AppDomain = Nothing
         Try
             File.WriteAllText(lsConfig, "<?xml version=""1.0"" encoding=""utf-8""?><configuration><appSettings><add key=""UpdateServiceUrl"" value=""" & vsServiceUrl & """ /></appSettings></configuration>")
             loDomain = AppDomain.CreateDomain("Issue5UpdateTests", Nothing, New AppDomainSetup With {.ApplicationBase = System.Windows.Forms.Application.StartupPath, .ConfigurationFile = lsConfig})
             Dim loRun As UpdaterRun = CType(loDomain.CreateInstanceAndUnwrap(GetType(UpdaterRun).Assembly.FullName, GetType(UpdaterRun).FullName), UpdaterRun)
-            Return loRun.Run()
+            Return CallByName(loRun, vsRun, CallType.Method)
         Finally
             If loDomain IsNot Nothing Then AppDomain.Unload(loDomain)
             File.Delete(lsConfig)
@@ -51,17 +51,44 @@ Public Class Issue5UpdateTests
             Public BarHeight As Integer
         End Class
 
-        Public Function Run() As Result
-            Dim loResult As New Result
-            Dim ldtEnd As Date = Now.AddSeconds(30)
-            Dim loSeen As New List(Of Windows.Forms.Form)
-            ' Mono's web services client puts a configuration system of its own in place, which reads
-            ' the config of the entry assembly (LorbeNor.exe for the program, none here); the client
-            ' one, which reads this domain's config file, is put back once that is done.
+        ''' <summary>
+        ''' Mono's web services client puts a configuration system of its own in place, which reads
+        ''' the config of the entry assembly (LorbeNor.exe for the program, none here); the client
+        ''' one, which reads this domain's config file, is put back once that is done.
+        ''' </summary>
+        Private Sub _Setup()
             Dim loManager As Type = Type.GetType("System.Configuration.ConfigurationManager, System.Configuration, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")
             Call New ws.LorbeNorWS().Dispose()
             loManager.GetField("configSystem", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, Activator.CreateInstance(loManager.Assembly.GetType("System.Configuration.ClientConfigurationSystem"), True))
             Windows.Forms.Control.CheckForIllegalCrossThreadCalls = True
+        End Sub
+
+        ''' <summary>
+        ''' Tools > Updates: the text of the patch-note box once the download thread has set it
+        ''' (within 30 seconds), or "" when the window closed before.
+        ''' </summary>
+        Public Function PatchNotes() As String
+            Dim lsNotes As String = ""
+            Dim ldtEnd As Date = Now.AddSeconds(30)
+            _Setup()
+            Using loForm As New frmUpdate, loTimer As New Windows.Forms.Timer With {.Interval = 100}
+                Dim loBox As Windows.Forms.Control = loForm.Controls.Find("txtPathNotes", True)(0)
+                AddHandler loTimer.Tick, Sub()
+                                             If loBox.Text.Length > 0 AndAlso loBox.Text <> "Downloading patch note..." Then lsNotes = loBox.Text
+                                             If lsNotes.Length > 0 OrElse Now > ldtEnd Then loForm.Close()
+                                         End Sub
+                loTimer.Start()
+                loForm.ShowDialog()
+                loTimer.Stop()
+            End Using
+            Return lsNotes
+        End Function
+
+        Public Function Run() As Result
+            Dim loResult As New Result
+            Dim ldtEnd As Date = Now.AddSeconds(30)
+            Dim loSeen As New List(Of Windows.Forms.Form)
+            _Setup()
             Using loForm As New frmUpdaterProgressBar, loTimer As New Windows.Forms.Timer With {.Interval = 100}
                 AddHandler loTimer.Tick, Sub()
                                              Try
@@ -106,7 +133,7 @@ Public Class Issue5UpdateTests
             loStub = Process.Start(New ProcessStartInfo(Path.Combine(STUB_FOLDER, "UpdateStub.exe"), liPort & " """ & lsData & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             loStub.StandardOutput.ReadLine()
 
-            Dim loResult As UpdaterRun.Result = _RunUpdater("http://127.0.0.1:" & liPort & "/ws.asmx")
+            Dim loResult As UpdaterRun.Result = CType(_RunUpdater("http://127.0.0.1:" & liPort & "/ws.asmx"), UpdaterRun.Result)
             Assert.True(loResult.ClosedItself, "The updater window did not close itself.")
             Assert.Empty(loResult.Boxes)
             Assert.Equal(loData, File.ReadAllBytes(lsTarget))
@@ -124,9 +151,28 @@ Public Class Issue5UpdateTests
     <Fact>
     Public Sub UpdaterWithoutAServerTellsTheErrorAndClosesItself()
         ' Nothing listens on the port: the service call fails on the update thread.
-        Dim loResult As UpdaterRun.Result = _RunUpdater("http://127.0.0.1:" & _FreePort() & "/ws.asmx")
+        Dim loResult As UpdaterRun.Result = CType(_RunUpdater("http://127.0.0.1:" & _FreePort() & "/ws.asmx"), UpdaterRun.Result)
         Assert.True(loResult.ClosedItself, "The updater window did not close itself.")
         Assert.Equal(New String() {"Error while updating"}, loResult.Boxes.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub UpdatesWindowShowsThePatchNotes()
+        Dim lsConfig As String = Path.Combine(System.Windows.Forms.Application.StartupPath, "config.xml")
+        Dim loConfig As Byte() = If(File.Exists(lsConfig), File.ReadAllBytes(lsConfig), Nothing)
+        Dim loStub As Process = Nothing
+        Try
+            Dim liPort As Integer = _FreePort()
+            loStub = Process.Start(New ProcessStartInfo(Path.Combine(STUB_FOLDER, "UpdateStub.exe"), liPort.ToString) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            loStub.StandardOutput.ReadLine()
+            ' The notes of the month before today, from the stand-in's notes.xml, or its answer that there are none.
+            Dim lsNotes As String = CStr(_RunUpdater("http://127.0.0.1:" & liPort & "/ws.asmx", "PatchNotes"))
+            Assert.True(lsNotes.StartsWith("No patch notes since") OrElse lsNotes Like "####-##-##*", lsNotes)
+        Finally
+            loStub?.Kill()
+            ' Opening the window saves the date of the check in config.xml; the file is put back.
+            If loConfig Is Nothing Then File.Delete(lsConfig) Else File.WriteAllBytes(lsConfig, loConfig)
+        End Try
     End Sub
 
     <Fact>
