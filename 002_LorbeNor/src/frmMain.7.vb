@@ -103,6 +103,7 @@ Partial Public Class frmMain
     Private Sub oMenuToolsUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuToolsUpdates.Click
         Dim frm As New frmUpdate
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub oMenuToolsOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuToolsOptions.Click
