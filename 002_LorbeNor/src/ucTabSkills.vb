@@ -492,9 +492,9 @@ Public Class ucTabSkills
 
             ' The controls are read and set on the tab's own thread; the filtering stays on the search thread.
             Me.Invoke(New MethodInvoker(Sub()
-            oSkillDatagrid.Account = oAccount
-            ' The pixel size is the second ListItem argument: 20, 40 or 60.
-            oSkillDatagrid.PixelPerSkill = DirectCast(lstIconSize.SelectedItem, ListItem).Size
+                oSkillDatagrid.Account = oAccount
+                ' The pixel size is the second ListItem argument: 20, 40 or 60.
+                oSkillDatagrid.PixelPerSkill = DirectCast(lstIconSize.SelectedItem, ListItem).Size
             End Sub))
             ' Filtering Lock/unlocked skills
             If Current.Mode = AppMode.Teams OrElse _
@@ -576,8 +576,8 @@ Public Class ucTabSkills
             oSkillResult = SkillFilter.FilterAttributeType(oSkillResult, oSkillFilter)
 
             Me.Invoke(New MethodInvoker(Sub()
-            oSkillDatagrid.DataSource = oSkillResult
-            oSkillDatagrid.Refresh()
+                oSkillDatagrid.DataSource = oSkillResult
+                oSkillDatagrid.Refresh()
             End Sub))
             ' The rerun reads the controls again, so it uses the latest keywords and selections.
             ' The flag is cleared before recursing, so each flag set gives exactly one extra pass.
