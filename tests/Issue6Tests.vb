@@ -114,7 +114,9 @@ Public Class Issue6Tests
     <Fact>
     Public Sub InformationPanelAdjustsEnergyForExpertise()
         Database.PreLoadXml()
-        Dim loPlayer As New Player
+        ' A name of its own: a character strip of an earlier test, still on the shared events, selects
+        ' the character of that name in the current account.
+        Dim loPlayer As New Player With {.Name = "Issue6 Panel"}
         loPlayer.PrimaryClass = PlayerClassType.Ranger
         loPlayer.Attribute(PlayerAttributeType.Expertise) = 10
         LorbeNor.Current.Player = loPlayer
@@ -127,7 +129,9 @@ Public Class Issue6Tests
     <Fact>
     Public Sub InformationPanelFollowsExpertiseAndFastCastingOfAnotherAttribute()
         Database.PreLoadXml()
-        Dim loPlayer As New Player
+        ' A name of its own: a character strip of an earlier test, still on the shared events, selects
+        ' the character of that name in the current account.
+        Dim loPlayer As New Player With {.Name = "Issue6 Panel"}
         loPlayer.PrimaryClass = PlayerClassType.Ranger
         loPlayer.SecondaryClass = PlayerClassType.Mesmer
         LorbeNor.Current.Player = loPlayer

@@ -1,15 +1,23 @@
 Public Class Issue9MapTests
+    Implements IDisposable
+    Private _oForm As System.Windows.Forms.Form
+
     ' A map control of the Map tab's size on a shown form.
-    Private Shared Function _NewGps() As GPSControl
+    Private Function _NewGps() As GPSControl
         Database.PreLoadXml()
         Dim loGps As New GPSControl
         loGps.Size = New System.Drawing.Size(464, 393)
-        Dim loForm As New System.Windows.Forms.Form
-        loForm.ClientSize = New System.Drawing.Size(500, 420)
-        loForm.Controls.Add(loGps)
-        loForm.Show()
+        _oForm = New System.Windows.Forms.Form
+        _oForm.ClientSize = New System.Drawing.Size(500, 420)
+        _oForm.Controls.Add(loGps)
+        _oForm.Show()
         Return loGps
     End Function
+
+    ' Closes the test's form, so that no later test paints its map and wakes its loader thread.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If _oForm IsNot Nothing Then _oForm.Dispose()
+    End Sub
 
     ' One paint, as the window would ask for it: it queues the blocks in view that are not loaded.
     Private Shared Sub _Paint(ByVal voGps As GPSControl)
