@@ -9,10 +9,6 @@ Public Class frmExport
 
 #Region " Local members "
 
-	''' <summary>
-	''' The phpBB header repeats this text in its own literal, so a change here must be made there
-	''' too.
-	''' </summary>
 	Private Const SLOGAN As String = "The tool for Guild War Freaks!"
 	Private _bInit As Boolean = False
 
@@ -28,7 +24,7 @@ Public Class frmExport
         Me.imgBottom.BackgroundImage = ImageManager.GetImage("box_main_bot")
 		Me.imgButtonRight.Image = ImageManager.GetImage("box_main_c_bRight")
 		Me.imgTitle.Image = ImageManager.GetImage("title_export")
-		' The box is sized to the image. If GetImage returns Nothing, these lines throw.
+		' The box is sized to the image.
 		Me.imgTitle.Width = Me.imgTitle.Image.Width
 		Me.imgTitle.Height = Me.imgTitle.Image.Height
 
@@ -82,9 +78,9 @@ Public Class frmExport
         ' group are recolored.
         For Each oCtl In Me.oGroupExportFormat.Controls
             If oCtl.GetType() Is GetType(LinkLabel) Then
-                Dim linkLabel As LinkLabel = CType(oCtl, LinkLabel)
-                linkLabel.VisitedLinkColor = Color.White
-                linkLabel.LinkColor = Color.White
+                Dim oLinkLabel As LinkLabel = CType(oCtl, LinkLabel)
+                oLinkLabel.VisitedLinkColor = Color.White
+                oLinkLabel.LinkColor = Color.White
             End If
         Next
 
@@ -197,26 +193,26 @@ Public Class frmExport
 		Return ""
     End Function
 
-	Public Function _GenerateReport(ByVal voPlayer As Player) As String
-		Dim _oReport As New System.Text.StringBuilder()
+	Public Function _GeneratePlayerReport(ByVal voPlayer As Player) As String
+		Dim oReport As New System.Text.StringBuilder()
 
         ' The gwBBCode branch ignores the description, link and second-bar options and always
         ' appends the note. It exports only the first skill bar.
         If Me.radgwBBCode.Checked Then
             '[build prof=N/Mo name="Name" str=12 sco=12 swo=0 hth=0 att=1 ddr=11 spl=0 allre=10 divre=12 cur=0 sm=0 mys=0 mem=0 hop=0 dom=0 inspspc=0 cmbat=0 sco=0 rej=0 plagmag=0+1 wildblows=0+1 motdef=0 bs=0]
-            _oReport.AppendFormat("[build prof={0}/{1} name=""{2}""", Database.PlayerClass(voPlayer.PrimaryClass).AbbreviatedGWBBCode, Database.PlayerClass(voPlayer.SecondaryClass).AbbreviatedGWBBCode, voPlayer.Name)
+            oReport.AppendFormat("[build prof={0}/{1} name=""{2}""", Database.PlayerClass(voPlayer.PrimaryClass).AbbreviatedGWBBCode, Database.PlayerClass(voPlayer.SecondaryClass).AbbreviatedGWBBCode, voPlayer.Name)
 
             Dim oPlayerAttribute As PlayerAttribute
-            Dim iCoeff As Integer
+            Dim iItemsBonus As Integer
             For Each oPlayerAttribute In Database.PlayerClass(voPlayer.PrimaryClass).PlayerAttributes
                     ' Attributes at 0 are left out. An item bonus is appended only to an attribute
                     ' that is present, e.g. 12 with a bonus of 1 gives " str=12+1".
                     If voPlayer.Attribute(oPlayerAttribute.Type) > 0 Then
-                        _oReport.AppendFormat(" {0}={1}", oPlayerAttribute.GWBBCode, voPlayer.Attribute(oPlayerAttribute.Type))
+                        oReport.AppendFormat(" {0}={1}", oPlayerAttribute.GWBBCode, voPlayer.Attribute(oPlayerAttribute.Type))
                         ' Display items attribute increase
-                        iCoeff = voPlayer.ItemsAttribute(oPlayerAttribute.Type)
-                        If iCoeff > 0 Then
-                            _oReport.AppendFormat("+{0}", iCoeff)
+                        iItemsBonus = voPlayer.ItemsAttribute(oPlayerAttribute.Type)
+                        If iItemsBonus > 0 Then
+                            oReport.AppendFormat("+{0}", iItemsBonus)
                         End If
                     End If
             Next
@@ -224,164 +220,164 @@ Public Class frmExport
             For Each oPlayerAttribute In Database.PlayerClass(voPlayer.SecondaryClass).PlayerAttributes
                 If voPlayer.Attribute(oPlayerAttribute.Type) > 0 Then
                     ' Secondary attributes use their gwBBCode key too.
-                    _oReport.AppendFormat(" {0}={1}", oPlayerAttribute.GWBBCode, voPlayer.Attribute(oPlayerAttribute.Type))
+                    oReport.AppendFormat(" {0}={1}", oPlayerAttribute.GWBBCode, voPlayer.Attribute(oPlayerAttribute.Type))
                     ' Display items attribute increase
-                    iCoeff = voPlayer.ItemsAttribute(oPlayerAttribute.Type)
-                    If iCoeff > 0 Then
-                        _oReport.AppendFormat("+{0}", iCoeff)
+                    iItemsBonus = voPlayer.ItemsAttribute(oPlayerAttribute.Type)
+                    If iItemsBonus > 0 Then
+                        oReport.AppendFormat("+{0}", iItemsBonus)
                     End If
                 End If
             Next
 
 
-            _oReport.Append("]")
+            oReport.Append("]")
 
-            For iSkillCount As Integer = 0 To 7
-                Dim skillCode As String = voPlayer.ToolBarSkill(0, iSkillCount)
-                If skillCode IsNot Nothing AndAlso skillCode <> String.Empty Then
-                    Dim oSkill As Skill = Database.Skill(skillCode)
+            For iSkillIndex As Integer = 0 To 7
+                Dim sSkillCode As String = voPlayer.ToolBarSkill(0, iSkillIndex)
+                If sSkillCode IsNot Nothing AndAlso sSkillCode <> String.Empty Then
+                    Dim oSkill As Skill = Database.Skill(sSkillCode)
                     ' Hyphens in WebName become spaces, so "a-b" is written as "[a b]". Empty
                     ' slots are skipped.
-                    _oReport.AppendFormat("[{0}]", oSkill.WebName.Replace("-", " ").Trim())
+                    oReport.AppendFormat("[{0}]", oSkill.WebName.Replace("-", " ").Trim())
                 End If
             Next
 
 
-            _oReport.Append("[/build]")
-            _oReport.Append(Environment.NewLine)
+            oReport.Append("[/build]")
+            oReport.Append(Environment.NewLine)
             ' Nothing follows the note, so with several players the next report starts on the same
             ' line.
-            _oReport.Append(voPlayer.Note)
+            oReport.Append(voPlayer.Note)
         Else
 
 		If Me.IsHtml() Then
-			_oReport.Append("<h4>")
+			oReport.Append("<h4>")
 		End If
-		_oReport.Append(Me.GetColorTitleStart())
-		_oReport.Append(voPlayer.Name)
-		_oReport.Append(Me.GetColorTitleEnd())
+		oReport.Append(Me.GetColorTitleStart())
+		oReport.Append(voPlayer.Name)
+		oReport.Append(Me.GetColorTitleEnd())
 
 		If Me.IsHtml() Then
-			_oReport.Append("</h4>")
+			oReport.Append("</h4>")
 		Else
-			Me._WriteNextLine(_oReport)
+			Me._WriteNextLine(oReport)
 		End If
 
 		If Me.chkIncludeNotes.Checked Then
             If Me.IsHtml() Then
-                _oReport.Append("<i>")
+                oReport.Append("<i>")
             ElseIf Me.IsPhpbb() OrElse Me.IsvBCode() OrElse Me.IsVNBoard() OrElse Me.IsPunBB Then
-                _oReport.Append("[i]")
+                oReport.Append("[i]")
             End If
-            _oReport.Append(voPlayer.Note)
+            oReport.Append(voPlayer.Note)
             If Me.IsHtml() Then
-                _oReport.Append("</i>")
+                oReport.Append("</i>")
             ElseIf Me.IsPhpbb() OrElse Me.IsvBCode() OrElse Me.IsVNBoard() OrElse Me.IsPunBB Then
-                _oReport.Append("[/i]")
+                oReport.Append("[/i]")
             End If
-            Me._WriteNextLine(_oReport)
+            Me._WriteNextLine(oReport)
         End If
 
-        Me._WriteNextLine(_oReport)
+        Me._WriteNextLine(oReport)
 
-        _oReport.Append(voPlayer.PrimaryClass.ToString())
-        _oReport.Append("/")
-		_oReport.Append(voPlayer.SecondaryClass.ToString())
-		Me._WriteNextLine(_oReport)
-		_oReport.Append("Level: ")
+        oReport.Append(voPlayer.PrimaryClass.ToString())
+        oReport.Append("/")
+		oReport.Append(voPlayer.SecondaryClass.ToString())
+		Me._WriteNextLine(oReport)
+		oReport.Append("Level: ")
 		' Any level other than 20 is shown in red for HTML, phpBB and PunBB.
 		If voPlayer.Level <> 20 Then
 			If Me.IsHtml() Then
-				_oReport.Append("<font color=""red"">")
+				oReport.Append("<font color=""red"">")
             ElseIf Me.IsPhpbb() OrElse Me.IsPunBB Then
-                _oReport.Append("[color=red]")
+                oReport.Append("[color=red]")
             End If
 		End If
-		_oReport.Append(voPlayer.Level)
+		oReport.Append(voPlayer.Level)
 		If voPlayer.Level <> 20 Then
 			If Me.IsHtml() Then
-				_oReport.Append("</font>")
+				oReport.Append("</font>")
 			ElseIf Me.IsPhpbb() OrElse Me.IsPunBB Then
-				_oReport.Append("[/color]")
+				oReport.Append("[/color]")
 			End If
 		End If
-        Me._WriteNextLine(_oReport)
+        Me._WriteNextLine(oReport)
 
-        Me._WriteNextLine(_oReport)
+        Me._WriteNextLine(oReport)
 
 		Dim oPlayerAttribute As PlayerAttribute
 		For Each oPlayerAttribute In Database.PlayerClass(voPlayer.PrimaryClass).PlayerAttributes
-			Me._WritePlayerAttribute(oPlayerAttribute, _oReport, voPlayer)
+			Me._WritePlayerAttribute(oPlayerAttribute, oReport, voPlayer)
 		Next
 
 		For Each oPlayerAttribute In Database.PlayerClass(voPlayer.SecondaryClass).PlayerAttributes
-			Me._WritePlayerAttribute(oPlayerAttribute, _oReport, voPlayer)
+			Me._WritePlayerAttribute(oPlayerAttribute, oReport, voPlayer)
 		Next
 
-		Me._WriteNextLine(_oReport)
+		Me._WriteNextLine(oReport)
 
-		For iSkillCount As Integer = 0 To 7
-			Me._WriteSkillAndDescription(voPlayer.ToolBarSkill(0, iSkillCount), _oReport, voPlayer)
+		For iSkillIndex As Integer = 0 To 7
+			Me._WriteSkillAndDescription(voPlayer.ToolBarSkill(0, iSkillIndex), oReport, voPlayer)
 		Next
 
 		If Me.chk2ndToolbar.Checked Then
 			' The second bar is written only when the option is on and the player has an
 			' alternative configuration.
 			If voPlayer.IsAlternativeConfigurationDefine Then
-				Me._WriteNextLine(_oReport)
-				_oReport.Append("Alternative configuration")
-				Me._WriteNextLine(_oReport)
-				Me._WriteNextLine(_oReport)
+				Me._WriteNextLine(oReport)
+				oReport.Append("Alternative configuration")
+				Me._WriteNextLine(oReport)
+				Me._WriteNextLine(oReport)
 
-				For iSkillCount As Integer = 0 To 7
-					Me._WriteSkillAndDescription(voPlayer.ToolBarSkill(1, iSkillCount), _oReport, voPlayer)
+				For iSkillIndex As Integer = 0 To 7
+					Me._WriteSkillAndDescription(voPlayer.ToolBarSkill(1, iSkillIndex), oReport, voPlayer)
 				Next
 			End If
 		End If
 
         End If
 
-		Return _oReport.ToString()
+		Return oReport.ToString()
 	End Function
 
 	Private Sub _GenerateReport()
-		Dim _oReport As New System.Text.StringBuilder()
+		Dim oReport As New System.Text.StringBuilder()
 
         ' The quote opened here is closed at the end of this method, and both depend on IsPhpbb.
         ' Changing one without the other leaves the quote unbalanced.
         If Me.IsPhpbb() then
-            _oReport.Append("[quote=""Powered by [url=http://www.skilltool.example]The tool for Guild War Freaks![/url]""]")
+            oReport.Append("[quote=""Powered by [url=http://www.skilltool.example]" & SLOGAN & "[/url]""]")
         End If
 
 		If Me.radScopePlayer.Checked Then
-			_oReport.Append(Me._GenerateReport(Current.Player))
+			oReport.Append(Me._GeneratePlayerReport(Current.Player))
 		ElseIf Me.radScopeAccount.Checked Then
 			' Empty player slots are skipped. If no scope button is checked, only the header and
 			' footer are written.
 			For Each oPlayer As Player In Current.Account(False).Players
 				If oPlayer IsNot Nothing Then
-					_oReport.Append(Me._GenerateReport(oPlayer))
+					oReport.Append(Me._GeneratePlayerReport(oPlayer))
 				End If
 			Next
 		ElseIf Me.radScopeTeam.Checked Then
 			For Each oPlayer As Player In Current.Team(False).Players
 				If oPlayer IsNot Nothing Then
-					_oReport.Append(Me._GenerateReport(oPlayer))
+					oReport.Append(Me._GeneratePlayerReport(oPlayer))
 				End If
 			Next
 		End If
 
 		If Me.IsHtml() Then
-			_oReport.Append("<a href=""http://www.skilltool.example"">")
-			_oReport.Append(SLOGAN)
-			_oReport.Append("</a>")
+			oReport.Append("<a href=""http://www.skilltool.example"">")
+			oReport.Append(SLOGAN)
+			oReport.Append("</a>")
         ElseIf Me.IsPhpbb() Then
-            _oReport.Append("[/quote]")
+            oReport.Append("[/quote]")
         End If
 
-		Me._WriteNextLine(_oReport)
+		Me._WriteNextLine(oReport)
 
-        Me.txtOutput.Text = _oReport.ToString()
+        Me.txtOutput.Text = oReport.ToString()
         ' Selects the whole output so it can be copied straight away.
         Me.txtOutput.Focus()
         Me.txtOutput.SelectAll()
@@ -398,15 +394,15 @@ Public Class frmExport
 		voOutput.Append(Environment.NewLine)
 	End Sub
 
-	Private Sub _WritePlayerAttribute(ByVal viPlayerAttribute As PlayerAttribute, ByVal voOutput As System.Text.StringBuilder, ByVal voPlayer As Player)
-		If voPlayer.Attribute(viPlayerAttribute) > 0 Then
-			voOutput.Append(viPlayerAttribute.ToString())
+	Private Sub _WritePlayerAttribute(ByVal voPlayerAttribute As PlayerAttribute, ByVal voOutput As System.Text.StringBuilder, ByVal voPlayer As Player)
+		If voPlayer.Attribute(voPlayerAttribute) > 0 Then
+			voOutput.Append(voPlayerAttribute.ToString())
             ' Shows the total first and the split only when items add to it. For example, base 10
             ' with items 2 gives "Name: 12 (10+2)". An attribute with base 0 is skipped even if
             ' items raise it.
-            voOutput.Append(": " + (voPlayer.Attribute(viPlayerAttribute) + voPlayer.ItemsAttribute(viPlayerAttribute.Type)).ToString()) ' Include item attributes increase
-            If voPlayer.ItemsAttribute(viPlayerAttribute.Type) > 0 Then
-                voOutput.Append(" (" + voPlayer.Attribute(viPlayerAttribute).ToString() + "+" + voPlayer.ItemsAttribute(viPlayerAttribute.Type).ToString() + ")")
+            voOutput.Append(": " + (voPlayer.Attribute(voPlayerAttribute) + voPlayer.ItemsAttribute(voPlayerAttribute.Type)).ToString()) ' Include item attributes increase
+            If voPlayer.ItemsAttribute(voPlayerAttribute.Type) > 0 Then
+                voOutput.Append(" (" + voPlayer.Attribute(voPlayerAttribute).ToString() + "+" + voPlayer.ItemsAttribute(voPlayerAttribute.Type).ToString() + ")")
             End If
 			Me._WriteNextLine(voOutput)
 		End If
@@ -415,7 +411,7 @@ Public Class frmExport
 	''' <summary>
 	''' Classes without a case here fall back to the named color Silver.
 	''' </summary>
-	Private Function _GetSkilledColor(ByVal voSkill As Skill) As String
+	Private Function _GetSkillColor(ByVal voSkill As Skill) As String
 		Select Case Database.PlayerAttribute(voSkill.LinkedAttribute).PlayerClassType
 			Case PlayerClassType.Warrior
 				Return "#FC5531"
@@ -441,9 +437,9 @@ Public Class frmExport
 			If Me.IsHtml() Then
 				' Tags open as color, then bold, then link, and close in reverse below. Each close
 				' condition must match its open condition, or the markup is left unbalanced.
-				voOutput.Append($"<font color=""{Me._GetSkilledColor(oSkill)}"">")
+				voOutput.Append($"<font color=""{Me._GetSkillColor(oSkill)}"">")
             ElseIf Me.IsPhpbb() OrElse Me.IsVNBoard() OrElse Me.IsColor() OrElse Me.IsPunBB Then
-                voOutput.Append($"[color={Me._GetSkilledColor(oSkill)}]")
+                voOutput.Append($"[color={Me._GetSkillColor(oSkill)}]")
             End If
 
 			' Plain text gets only a dash prefix, with no color or bold.
@@ -541,7 +537,7 @@ Public Class frmExport
 		Me._OptionChanged()
 	End Sub
 
-	Private Sub radGWOnline_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radvBcode.CheckedChanged
+	Private Sub radvBcode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radvBcode.CheckedChanged
 		Me._OptionChanged()
 	End Sub
 
@@ -605,15 +601,15 @@ Public Class frmExport
         Me._OptionChanged()
     End Sub
 
-	Private Sub oRadPlayer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radScopePlayer.CheckedChanged
+	Private Sub radScopePlayer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radScopePlayer.CheckedChanged
 		Me._OptionChanged()
 	End Sub
 
-	Private Sub oRadAccount_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radScopeAccount.CheckedChanged
+	Private Sub radScopeAccount_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radScopeAccount.CheckedChanged
 		Me._OptionChanged()
 	End Sub
 
-	Private Sub oRadTeam_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radScopeTeam.CheckedChanged
+	Private Sub radScopeTeam_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radScopeTeam.CheckedChanged
 		Me._OptionChanged()
     End Sub
 
