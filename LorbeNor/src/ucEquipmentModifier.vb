@@ -11,26 +11,26 @@ Public Class ucEquipmentModifier
 #Region " Member "
     Dim _oControls As ArrayList
     Dim _oLabels As ArrayList
-    Dim init As Boolean = False
+    Dim _bInit As Boolean = False
     Dim _oModifier As Modifier
 #End Region
 
-    Private Sub ucEquipment_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' _Bind runs here as well as in the Modifier setter. The init flag keeps it to one fill.
+    Private Sub ucEquipmentModifier_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' _Bind runs here as well as in the Modifier setter. _bInit keeps it to one fill.
         Me._Bind()
         'register for language change
         AddHandler Current.LanguageChanged, AddressOf _CurrentLanguageChanged
     End Sub
 
-    Private Sub ucEquipment_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub ucEquipmentModifier_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         ' The language event outlives the builder, so a disposed field stops listening to it.
         RemoveHandler Current.LanguageChanged, AddressOf _CurrentLanguageChanged
     End Sub
 
     Private Sub _Bind()
-        ' The init flag keeps the lists from being filled twice when both Load and the Modifier
+        ' _bInit keeps the lists from being filled twice when both Load and the Modifier
         ' setter call this. Nothing is bound in the designer.
-        If Not init AndAlso Not DesignMode Then
+        If Not _bInit AndAlso Not DesignMode Then
             Me._BindResources()
 
             '-------------------MODIFIER TYPE-----------------------
@@ -80,7 +80,7 @@ Public Class ucEquipmentModifier
             AddHandler lstDamageType.SelectedIndexChanged, AddressOf Me.lstDamageType_SelectedIndexChanged
 
             ' This is set only after all three lists are filled.
-            init = True
+            _bInit = True
         End If
     End Sub
 
@@ -107,15 +107,15 @@ Public Class ucEquipmentModifier
 
                 '-----------DAMAGE TYPE--------------------
                 Dim oDamageTypeInfo As DamageTypeInfo
-                Dim viCount As Integer = 0
+                Dim iIndex As Integer = 0
                 RemoveHandler lstDamageType.SelectedIndexChanged, AddressOf Me.lstDamageType_SelectedIndexChanged
                 ' If no listed damage type matches, the current selection is left unchanged.
                 For Each oDamageTypeInfo In lstDamageType.Items
                     If oDamageTypeInfo.Type = _oModifier.DamageType Then
-                        lstDamageType.SelectedIndex = viCount
+                        lstDamageType.SelectedIndex = iIndex
                         Exit For
                     End If
-                    viCount += 1
+                    iIndex += 1
                 Next
                 AddHandler lstDamageType.SelectedIndexChanged, AddressOf Me.lstDamageType_SelectedIndexChanged
 
@@ -132,8 +132,8 @@ Public Class ucEquipmentModifier
                 txtValue.Maximum = Decimal.MaxValue
                 txtValue.Minimum = Decimal.MinValue
                 If _oModifier.Type = ModifierType.Absorption Then
-                    ' DamageAbs values are shown negated. A stored 2 appears as -2, and the -3 to
-                    ' -1 range set later means stored values of 1 to 3.
+                    ' Absorption values are shown negated, so the -3 to -1 range set later means
+                    ' stored values of 1 to 3.
                     txtValue.Value = -_oModifier.Value
                 Else
                     txtValue.Value = _oModifier.Value
@@ -440,38 +440,37 @@ Public Class ucEquipmentModifier
     End Sub
 
     ''' <summary>
-    ''' viPosY is used as an x coordinate. Each field moves right by the wider of the control and
-    ''' its label, plus 5. For example, txtValue (48 wide) with a 30-wide label at 224 puts the next
-    ''' field at 277.
+    ''' Each field moves right by the wider of the control and its label, plus
+    ''' conPOSITION_SEPARATOR.
     ''' </summary>
     Private Sub _DisplayControls(ByVal voControls As ArrayList, ByVal voLabels As ArrayList)
-        Dim viCount As Integer = 0
-        Dim viPosY As Integer = conPOSITION_START_X
+        Dim iIndex As Integer = 0
+        Dim iPosX As Integer = conPOSITION_START_X
         Dim oControl As Control
         Dim oLabel As Label
-        While viCount < voControls.Count
-            oControl = CType(voControls.Item(viCount), Control)
+        While iIndex < voControls.Count
+            oControl = CType(voControls.Item(iIndex), Control)
 
-            If voLabels.Item(viCount) Is Nothing Then
+            If voLabels.Item(iIndex) Is Nothing Then
                 oLabel = Nothing
             Else
-                oLabel = CType(voLabels.Item(viCount), Label)
+                oLabel = CType(voLabels.Item(iIndex), Label)
             End If
             oControl.Visible = True
-            oControl.Location = New System.Drawing.Point(viPosY, oControl.Location.Y)
+            oControl.Location = New System.Drawing.Point(iPosX, oControl.Location.Y)
 
             ' A combo with exactly one entry offers no choice. It is disabled and that entry is
             ' selected, which also stores it through the selection handler. The check matches the
-            ' exact ComboBox type name only.
-            If oControl.GetType.ToString = "System.Windows.Forms.ComboBox" AndAlso CType(oControl, ComboBox).Items.Count = 1 Then
+            ' exact ComboBox type only.
+            If oControl.GetType Is GetType(ComboBox) AndAlso CType(oControl, ComboBox).Items.Count = 1 Then
                 'don't change if one than one Items exist
-                CType(oControl, ComboBox).Enabled = False
+                oControl.Enabled = False
                 CType(oControl, ComboBox).SelectedIndex = 0
             End If
 
             If Not oLabel Is Nothing Then
                 oLabel.Visible = True
-                oLabel.Location = New System.Drawing.Point(viPosY, oLabel.Location.Y)
+                oLabel.Location = New System.Drawing.Point(iPosX, oLabel.Location.Y)
                 ' The label width is fitted to its measured text plus 1, so a long title pushes
                 ' the following fields further right.
                 Using oGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(ImageManager.GetImage("pipe_vertical"))
@@ -480,11 +479,11 @@ Public Class ucEquipmentModifier
             End If
 
             If oLabel Is Nothing OrElse oLabel.Width <= oControl.Width Then
-                viPosY += oControl.Width + 5
+                iPosX += oControl.Width + conPOSITION_SEPARATOR
             Else
-                viPosY += oLabel.Width + 5
+                iPosX += oLabel.Width + conPOSITION_SEPARATOR
             End If
-            viCount += 1
+            iIndex += 1
         End While
     End Sub
 
@@ -492,10 +491,10 @@ Public Class ucEquipmentModifier
     ''' The handler is detached so that selecting the modifier's current state does not write it
     ''' back. The newly added entry is selected only when it equals the current value.
     ''' </summary>
-    Private Sub _AddState(ByVal viNewState As CharacterStateType, ByVal viActualValue As CharacterStateType)
+    Private Sub _AddState(ByVal viNewState As CharacterStateType, ByVal viCurrentState As CharacterStateType)
         RemoveHandler lstCharacterState.SelectedIndexChanged, AddressOf Me.lstCharacterState_SelectedIndexChanged
         lstCharacterState.Items.Add(Database.CharacterState(viNewState))
-        If viNewState = viActualValue Then
+        If viNewState = viCurrentState Then
             lstCharacterState.SelectedIndex = lstCharacterState.Items.Count - 1
         End If
         AddHandler lstCharacterState.SelectedIndexChanged, AddressOf Me.lstCharacterState_SelectedIndexChanged
@@ -505,7 +504,7 @@ Public Class ucEquipmentModifier
         Try
             '------handle digit overflow (this should not happen!)-----------------------
             If Modifier.Type = ModifierType.Absorption Then
-                ' This undoes the display negation for DamageAbs. A box showing -3 stores 3.
+                ' This undoes the display negation for Absorption.
                 _oModifier.Value = -Convert.ToInt32(Val(txtValue.Text))
             Else
                 _oModifier.Value = Convert.ToInt32(Val(txtValue.Text))
@@ -531,9 +530,6 @@ Public Class ucEquipmentModifier
         _oModifier.AttributeType = CType(lstPlayerAttributeType.SelectedItem, PlayerAttributeType)
     End Sub
 
-    ''' <summary>
-    ''' This has no Handles clause, so the AddHandler calls are its only wiring.
-    ''' </summary>
     Private Sub lstDamageType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         _oModifier.DamageType = CType(lstDamageType.SelectedItem, DamageTypeInfo).Type
     End Sub
@@ -548,7 +544,6 @@ Public Class ucEquipmentModifier
 
     Private Sub txtReqLevel_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtReqLevel.TextChanged
         Try
-            ' CInt throws on text that is not a number, for example an empty box.
             Me._oModifier.ReqLevel = CInt(txtReqLevel.Text)
         Catch ex As Exception
             ' Sonst 0
