@@ -7,7 +7,7 @@ Public Class ucInformations
 
 #Region "Fields"
   Private Const X_POS_ICON As Int32 = 2
-  Private sLastSkill As String = String.Empty
+  Private sLastSkillCode As String = String.Empty
 #End Region
 
 #Region "Constructor"
@@ -136,26 +136,25 @@ Public Class ucInformations
   ''' </summary>
   Private Sub _HightlightText(ByVal vsHtmlValue As String)
     Me.lblDescriptionValue.Text = vsHtmlValue
-    Dim lStartPoint As Int32
+    Dim iStartPoint As Int32
     Dim alStart As New ArrayList
     Dim alLength As New ArrayList
     ' --- first remove the span-attributes
-    While lblDescriptionValue.Text.IndexOf("<span class=hlt>", lStartPoint) <> -1
-      lStartPoint = lblDescriptionValue.Text.IndexOf("<span class=hlt>")
-      Dim lMarkEnd As Int32 = lblDescriptionValue.Text.IndexOf("</span>")
-      ' The closing tag is removed before the opening tag because it lies after it, so lStartPoint
-      ' stays valid. Example: "ab<span class=hlt>15</span>" gives start 2, end 20, length 20 - 2 -
-      ' 16 = 2.
-      lblDescriptionValue.Text = lblDescriptionValue.Text.Remove(lMarkEnd, "</span>".Length)
-      lblDescriptionValue.Text = lblDescriptionValue.Text.Remove(lStartPoint, "<span class=hlt>".Length)
-      alStart.Add(lStartPoint)
-      alLength.Add(lMarkEnd - lStartPoint - "<span class=hlt>".Length)
+    While lblDescriptionValue.Text.IndexOf("<span class=hlt>", iStartPoint) <> -1
+      iStartPoint = lblDescriptionValue.Text.IndexOf("<span class=hlt>")
+      Dim iMarkEnd As Int32 = lblDescriptionValue.Text.IndexOf("</span>")
+      ' The closing tag is removed before the opening tag because it lies after it, so iStartPoint
+      ' stays valid.
+      lblDescriptionValue.Text = lblDescriptionValue.Text.Remove(iMarkEnd, "</span>".Length)
+      lblDescriptionValue.Text = lblDescriptionValue.Text.Remove(iStartPoint, "<span class=hlt>".Length)
+      alStart.Add(iStartPoint)
+      alLength.Add(iMarkEnd - iStartPoint - "<span class=hlt>".Length)
     End While
 
     ' --- then create the highlighting
-    For lHighlight As Int32 = 0 To alStart.Count - 1
-      Me.lblDescriptionValue.SelectionStart = CInt(alStart.Item(lHighlight))
-      Me.lblDescriptionValue.SelectionLength = CInt(alLength.Item(lHighlight))
+    For iHighlight As Int32 = 0 To alStart.Count - 1
+      Me.lblDescriptionValue.SelectionStart = CInt(alStart.Item(iHighlight))
+      Me.lblDescriptionValue.SelectionLength = CInt(alLength.Item(iHighlight))
       Me.lblDescriptionValue.SelectionColor = Color.LightGreen
       Me.lblDescriptionValue.SelectionFont = LorbeNor.Global.LabelTextFontBold
     Next
@@ -166,16 +165,16 @@ Public Class ucInformations
   ''' the current entries and selection.
   ''' </summary>
   Private Sub _BindLocations(ByVal voSkill As PriraFen.Skill)
-    If voSkill.Code <> sLastSkill Then
+    If voSkill.Code <> sLastSkillCode Then
       Try
         Me.lstPlace.SuspendLayout()
         Me.lstPlace.Items.Clear()
 
         For Each oPlaceNpc As PriraFen.PlaceNpc In voSkill.PlaceNpc
-          Dim oPlaceNpcCasts As New PlaceNpcSkill(oPlaceNpc.Place, oPlaceNpc.Npc, Nothing)
-          Me.lstPlace.Items.Add(oPlaceNpcCasts)
+          Dim oPlaceNpcSkill As New PlaceNpcSkill(oPlaceNpc.Place, oPlaceNpc.Npc, Nothing)
+          Me.lstPlace.Items.Add(oPlaceNpcSkill)
         Next
-        sLastSkill = voSkill.Code
+        sLastSkillCode = voSkill.Code
       Catch oEx As Exception
         LogError("_BindLocations", oEx)
       Finally
@@ -206,7 +205,6 @@ Public Class ucInformations
           voSkillOld.Code = voSkillNew.Code Then Exit Sub
       If voSkillNew Is Nothing Then Exit Sub
 
-      ' NumericUpDown throws outside 0 to 20, and that error ends in the log.
       Me.txtAttributeLevel.Value = CType(Current.Player.AttributeTotal(voSkillNew.LinkedAttribute), Decimal)
       _BindInformation()
     Catch oEx As Exception
@@ -265,7 +263,7 @@ Public Class ucInformations
   ''' MouseDown selects the item under the cursor so a right-click menu acts on it; a click below
   ''' the items sets -1 and clears the selection.
   ''' </summary>
-  Private Sub lstPlace_SelectedIndexChangedlstPlace_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstPlace.MouseDown
+  Private Sub lstPlace_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstPlace.MouseDown
     Try
       Me.lstPlace.SelectedIndex = Me.lstPlace.IndexFromPoint(New Point(e.X, e.Y))
       If Me.lstPlace.SelectedIndex <> -1 Then
@@ -286,7 +284,7 @@ Public Class ucInformations
         Dim oRect As Rectangle = e.Bounds
 
         Using oBrush As New SolidBrush(LorbeNor.Global.TextBoxColor)
-          e.Graphics.FillRectangle(oBrush, CType(e.Bounds, RectangleF))
+          e.Graphics.FillRectangle(oBrush, e.Bounds)
         End Using
         Dim oRectNotScaled As RectangleF = e.Bounds
         ' Text starts 18 pixels in so it clears the icon drawn at X_POS_ICON.
@@ -353,9 +351,7 @@ Public Class ucInformations
   End Sub
 
   ''' <summary>
-  ''' Mid is 1-based and LastIndexOf is 0-based, so "+ 3" starts just after ": ". Example: "Search
-  ''' for skill: Heal" has its colon at 16 and Mid starts at 19, which gives "Heal". Captions in
-  ''' oContextMenu_Popup must keep ": " before the name.
+  ''' Captions in oContextMenu_Popup must keep ": " before the name.
   ''' </summary>
   Private Sub _SkillSearch(ByVal sender As Object, ByVal e As System.EventArgs)
     Dim sSearchString As String = CType(sender, MenuItem).Text
