@@ -32,8 +32,7 @@ Public Class ucCurrent
             ' The labels are moved onto the bar images so that their Transparent back colour shows
             ' the bar behind them. Their locations are then relative to the bar.
             lblHealth.Parent = imgBarHealth
-            ' Centres the label on the bar. With a 191 px bar and a 34 px label this is 95.5 - 17
-            ' = 78.5, which CInt rounds to the even value 78.
+            ' Centres the label on the bar.
             lblHealth.Location = New Point(CInt((imgBarHealth.Width / 2) - (lblHealth.Width / 2)), 0)
             lblHealth.BackColor = Color.Transparent
             lblEnergy.Parent = imgBarEnergy
@@ -223,9 +222,7 @@ Public Class ucCurrent
                 ' the list.
                 txtNameValue.SelectedItem = Current.Player.Name
 
-                ' The Handles clause already subscribes this handler. Removing it before the
-                ' programmatic assignment keeps that assignment from being written back to the
-                ' player. Adding it afterwards restores exactly one subscription.
+                ' Detached so the programmatic assignment is not written back to the player.
                 RemoveHandler txtArenaNetTemplate.TextChanged, AddressOf txtArenaNetTemplate_TextChanged
                 txtArenaNetTemplate.Text = Current.Player.ArenaNetTemplate
                 AddHandler txtArenaNetTemplate.TextChanged, AddressOf txtArenaNetTemplate_TextChanged
@@ -234,10 +231,6 @@ Public Class ucCurrent
             LogError("_BindCurrent", ex)
         End Try
     End Sub
-    ''' <summary>
-    ''' This method has no Try block of its own. An exception here reaches the caller, which logs it
-    ''' from _BindCurrent.
-    ''' </summary>
     Private Sub _BindTranslatedRessource()
         lblAccount.Text = Language.GetText("globalAccount") & ":"
         lblName.Text = Language.GetText("globalName") & ":"
@@ -404,7 +397,7 @@ Public Class ucCurrent
             LogError("_CurrentAccountChanged", ex)
         End Try
     End Sub
-    Private Sub _CurrentModeChanged(ByVal voModeOld As AppMode, ByVal voModeNew As AppMode)
+    Private Sub _CurrentModeChanged(ByVal viModeOld As AppMode, ByVal viModeNew As AppMode)
         Try
             _BindMode()
             _BindLockCount()
@@ -414,7 +407,7 @@ Public Class ucCurrent
     End Sub
     Private Sub cmdSwitchMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSwitchMode.Click
         ' This depends on Tag having been set by _BindMode before the first click.
-        Current.Mode = CType(CInt(CType(sender, Button).Tag), AppMode)
+        Current.Mode = CType(CType(sender, Button).Tag, AppMode)
         ' The tab switches to Account after every mode change, whichever mode was chosen.
         Current.Tab = Tabs.Account
     End Sub
@@ -455,10 +448,6 @@ Public Class ucCurrent
     Private Sub txtNameValue_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNameValue.KeyUp
         bKeyPress = False
     End Sub
-    ''' <summary>
-    ''' When nothing is selected the index is -1. Items then throws, and the error is logged without
-    ''' changing the player.
-    ''' </summary>
     Private Sub txtNameValue_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNameValue.SelectedIndexChanged
         Try
             If Current.Mode = AppMode.Account Then

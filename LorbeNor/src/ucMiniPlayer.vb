@@ -59,14 +59,14 @@ Public Class ucMiniPlayer
 
             If Current.Mode = PriraFen.AppMode.Account Then
                 If Not IsNothing(Current.Account) Then
-                    _oPlayer = Current.Account.Player(value)
+                    _oPlayer = Current.Account.Player(Value)
                 Else
                     _oPlayer = Nothing
                 End If
             Else
                 ' team mode
                 If Not IsNothing(Current.Team) Then
-                    _oPlayer = Current.Team.Player(value)
+                    _oPlayer = Current.Team.Player(Value)
                 Else
                     _oPlayer = Nothing
                 End If
@@ -211,8 +211,7 @@ Public Class ucMiniPlayer
 
     Public Sub RegisterEvents()
         Try
-            ' This event is accessed through the Account class, not an instance. UnregisterEvents
-            ' must remove the same handler, or the control stays subscribed.
+            ' UnregisterEvents must remove the same handler, or the control stays subscribed.
             AddHandler Account.SkillLockChanged, AddressOf _CurrentSkillLockChanged
             AddHandler Current.CurrentPlayerChanged, AddressOf _CurrentPlayerChanged
             ' This handler is tied to the current player object, so _CurrentPlayerChanged attaches
@@ -374,9 +373,7 @@ Public Class ucMiniPlayer
     Private Sub _CenterImage(ByVal voImageBase As PictureBox, ByVal voImageToCenter As PictureBox)
         Try
 
-            ' Centres the larger highlight behind the skill image. Example: base 32x32 at
-            ' (104,18), highlight 35x35: (35-32)/2 = 1.5, which CInt rounds to 2, so the highlight
-            ' goes to (102,16).
+            ' Centres the larger highlight behind the skill image.
             voImageToCenter.Location = New Point(voImageBase.Location.X - CInt((voImageToCenter.Width - voImageBase.Width) / 2), voImageBase.Location.Y - CInt((voImageToCenter.Height - voImageBase.Height) / 2))
 
         Catch ex As Exception
@@ -398,13 +395,13 @@ Public Class ucMiniPlayer
     Private Sub _SelectToolBarSkillWithControlName(ByVal vsImgName As String)
         ' Every mini panel receives ImgSkillChanged. Only the panel showing the current player,
         ' matched by name, changes its highlight; the others keep theirs.
-        Dim minibarPlayer As Boolean = False
+        Dim bIsCurrentPlayer As Boolean = False
         If _oPlayer IsNot Nothing Then
             If _oPlayer.Name = Current.Player.Name Then
-                minibarPlayer = True
+                bIsCurrentPlayer = True
             End If
         End If
-        If minibarPlayer Then
+        If bIsCurrentPlayer Then
             Select Case vsImgName
                 Case imgToolbar1Skill1.Name
                     _SelectToolbarSkill(imgToolbar1Skill1)
