@@ -9,8 +9,8 @@ Public Class frmEquipmentBuilder
     Private Sub _Bind()
         If _bBind = False Then
             _BindResources()
-            For Each eWeaponType As PriraFen.WeaponType In System.Enum.GetValues(GetType(PriraFen.WeaponType))
-                lstWeaponType.Items.Add(eWeaponType)
+            For Each iWeaponType As PriraFen.WeaponType In System.Enum.GetValues(GetType(PriraFen.WeaponType))
+                lstWeaponType.Items.Add(iWeaponType)
             Next
 
             For Each oRarety As PriraFen.Rarety In PriraFen.Database.RaretyListing()
@@ -88,8 +88,8 @@ Public Class frmEquipmentBuilder
                 ' into the item.
                 RemoveHandler lstWeaponType.SelectedIndexChanged, AddressOf lstWeaponType_SelectedIndexChanged
                 Dim iIndex As Integer = 0
-                For Each eWeaponType As PriraFen.WeaponType In lstWeaponType.Items
-                    If eWeaponType = _oEquipment.WeaponType Then
+                For Each iWeaponType As PriraFen.WeaponType In lstWeaponType.Items
+                    If iWeaponType = _oEquipment.WeaponType Then
                         lstWeaponType.SelectedIndex = iIndex
                         Exit For
                     End If
