@@ -34,7 +34,7 @@ Public Class Npc
 #Region " Member variables - private "
     Private _sCode As String
     Private _sName As String = String.Empty
-    Private _sPlaces() As PlaceLocation
+    Private _oPlaces() As PlaceLocation
     Private _iType As NpcType = NpcType.Unknown
     Private _sClass As String = String.Empty
     Private _sSkills As Specialized.StringCollection
@@ -74,10 +74,10 @@ Public Class Npc
 
     Public Property Places() As PlaceLocation()
         Get
-            Return Me._sPlaces
+            Return Me._oPlaces
         End Get
         Set(ByVal Value As PlaceLocation())
-            Me._sPlaces = Value
+            Me._oPlaces = Value
         End Set
     End Property
 
@@ -143,9 +143,6 @@ Public Class Npc
 #End Region  ' Public Properties - Class features
 
 #Region " Public Properties - Cache "
-    ''' <summary>
-    ''' XmlSerializer does not write or read Name, so it must be set again after deserializing.
-    ''' </summary>
     <Xml.Serialization.XmlIgnoreAttribute()> _
     Public Property Name() As String
         Get
@@ -184,7 +181,7 @@ Public Class Npc
             If Me._sUrl Is Nothing Then
                 ' With that folder and a WebName of "guard", this gives
                 ' "/Library/Npc/Unknown/guard.aspx".
-                Me._sUrl = Me.Folder & Me.WebName & ".aspx"
+                Me._sUrl = Me.Folder & Me.WebName & Common.FILE_EXTENTION
             End If
             Return Me._sUrl
         End Get
@@ -206,29 +203,27 @@ Public Class Npc
     End Sub
 
     Public Sub AddPlace(ByVal voPlace As PlaceLocation)
-        If Me._sPlaces Is Nothing Then
+        If Me._oPlaces Is Nothing Then
             ' Each call grows the array by one slot and copies the existing entries. Duplicate
             ' codes are not checked.
-            ReDim Me._sPlaces(0)
+            ReDim Me._oPlaces(0)
         Else
-            ReDim Preserve Me._sPlaces(Me._sPlaces.Length)
+            ReDim Preserve Me._oPlaces(Me._oPlaces.Length)
         End If
 
         ' The new place always goes last, so places keep the order in which they were added.
-        Me._sPlaces(Me._sPlaces.Length - 1) = voPlace
+        Me._oPlaces(Me._oPlaces.Length - 1) = voPlace
     End Sub
 
     ' Search for all search token in the Name and the Class of the npc
     ' If all the search text is find then it return true.
     Public Function Match(ByVal vsSearchTokens() As String) As Boolean Implements ISearchable.Match
-        ' Starting at True means an empty token array matches every NPC.
         Dim bReturn As Boolean = True
         Dim sToken As String
 
         ' For every search token
         For Each sToken In vsSearchTokens
-            ' Tokens must already be lowercase, as Search.Filter provides. Name goes through
-            ' Me.Name, while Class reads the field directly.
+            ' Tokens must already be lowercase, as Search.Filter provides.
             If Me.Name.ToLower.IndexOf(sToken) <> -1 Then
                 ' DO a search on the Name property (case insensitive)
                 bReturn = True
@@ -242,8 +237,6 @@ Public Class Npc
             Else
                 ' No search text find, stop the search and return False
                 bReturn = False
-                ' Every token must be found in either Name or Class. The first token that is found
-                ' in neither ends the search with False.
                 Exit For
             End If
         Next

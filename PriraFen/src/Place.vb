@@ -2,11 +2,10 @@
 Public Class Place
     Implements PriraFen.ISearchable
     ''' <summary>
-    ''' Compared against the squared distance from _Distance, so this is a radius of 700 map units
-    ''' (700 * 700 = 490000).
+    ''' Compared against the squared distance from _Distance, so this is a radius of 700 map units.
     ''' </summary>
     Private Const MAX_DISTANCE_TO_BE_CLOSE As Double = 490000.0
-    Public Overloads ReadOnly Property Display() As String
+    Public ReadOnly Property Display() As String
         Get
             Return Name
         End Get
@@ -32,13 +31,10 @@ Public Class Place
     Private _sName As String = String.Empty
     Private _sFolder As String
     Private _sUrl As String
-    Private Const PAGE_PREFIX_NPC As String = "/Library/Place/"
+    Private Const PAGE_PREFIX_PLACE As String = "/Library/Place/"
 
-    ''' <summary>
-    ''' XmlSerializer skips Name, so it has to be filled some other way after deserialising.
-    ''' </summary>
     <System.Xml.Serialization.XmlIgnore()> _
-    Public Overloads Property Name() As String
+    Public Property Name() As String
         Get
             Return _sName
         End Get
@@ -47,7 +43,7 @@ Public Class Place
         End Set
     End Property
 
-    Public Overloads ReadOnly Property WebName() As String
+    Public ReadOnly Property WebName() As String
         Get
             Return Common.WebName(Name)
         End Get
@@ -57,10 +53,10 @@ Public Class Place
     ''' Folder is built on first read and then kept, so changing Type afterwards does not change
     ''' Folder or Url.
     ''' </summary>
-    Public Overloads ReadOnly Property Folder() As String
+    Public ReadOnly Property Folder() As String
         Get
             If _sFolder Is Nothing Then
-                _sFolder = PAGE_PREFIX_NPC & Me.Type.ToString & "/"
+                _sFolder = PAGE_PREFIX_PLACE & Me.Type.ToString & "/"
             End If
             Return _sFolder
         End Get
@@ -70,10 +66,10 @@ Public Class Place
     ''' Kept after the first read, like Folder, so it reflects Name and Type as they were at that
     ''' moment.
     ''' </summary>
-    Public Overloads ReadOnly Property Url() As String
+    Public ReadOnly Property Url() As String
         Get
             If _sUrl Is Nothing Then
-                _sUrl = Me.Folder & Me.WebName & ".aspx"
+                _sUrl = Me.Folder & Me.WebName & Common.FILE_EXTENTION
             End If
             Return _sUrl
         End Get
@@ -138,9 +134,6 @@ Public Class Place
             Me._iType = Value
         End Set
     End Property
-    ''' <summary>
-    ''' XmlSerializer leaves out ParentPlace when it equals "".
-    ''' </summary>
     <System.ComponentModel.DefaultValue("")> _
     Public Property ParentPlace() As String
         Get
@@ -199,9 +192,8 @@ Public Class Place
     End Function
 
     ''' <summary>
-    ''' Squared distance, so no square root is needed for the comparison. Example: (0,0) to
-    ''' (300,400) gives 90000 + 160000 = 250000. The products are Integer, so an axis gap above
-    ''' 46340 overflows before widening to Double.
+    ''' Squared distance, so no square root is needed for the comparison. The products are Integer,
+    ''' so an axis gap above 46340 overflows before widening to Double.
     ''' </summary>
     Private Function _Distance(ByVal voPlace As Place) As Double
         Return (Me.X - voPlace.X) * (Me.X - voPlace.X) + (Me.Y - voPlace.Y) * (Me.Y - voPlace.Y)
