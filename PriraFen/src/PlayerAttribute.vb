@@ -24,7 +24,7 @@ Public Class PlayerAttribute
       Get
          Return _iId
       End Get
-      Set(ByVal 	Value As Integer)
+      Set(ByVal Value As Integer)
          _iId = Value
       End Set
    End Property
@@ -33,7 +33,7 @@ Public Class PlayerAttribute
       Get
          Return _iType
       End Get
-      Set(ByVal 	Value As PlayerAttributeType)
+      Set(ByVal Value As PlayerAttributeType)
          _iType = Value
       End Set
    End Property
@@ -42,7 +42,7 @@ Public Class PlayerAttribute
       Get
          Return _iClassType
       End Get
-      Set(ByVal 	Value As PlayerClassType)
+      Set(ByVal Value As PlayerClassType)
          _iClassType = Value
       End Set
    End Property
@@ -53,10 +53,6 @@ Public Class PlayerAttribute
       End Get
    End Property
 
-   ''' <summary>
-   ''' With DefaultValue(False), XmlSerializer omits IsPrimary when it is False; IsSpecable has no
-   ''' default and is always written.
-   ''' </summary>
    <DefaultValue(False)> Public Property IsPrimary() As Boolean
       Get
          Return _bIsPrimary
@@ -86,7 +82,7 @@ Public Class PlayerAttribute
       Get
          Return _sName
       End Get
-      Set(ByVal 	Value As String)
+      Set(ByVal Value As String)
          _sName = Value
       End Set
    End Property
@@ -95,7 +91,7 @@ Public Class PlayerAttribute
       Get
          Return _sDescription
       End Get
-      Set(ByVal 	Value As String)
+      Set(ByVal Value As String)
          _sDescription = Value
       End Set
    End Property

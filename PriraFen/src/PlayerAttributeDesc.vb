@@ -1,7 +1,3 @@
-''' <summary>
-''' Plain holder of an attribute type with its name and description; unlike PlayerAttribute, nothing
-''' is XmlIgnore, so every property is serialized.
-''' </summary>
 Public Class PlayerAttributeDesc
 
 #Region " Member "
@@ -25,7 +21,7 @@ Public Class PlayerAttributeDesc
       Get
          Return _iType
       End Get
-      Set(ByVal 	Value As PlayerAttributeType)
+      Set(ByVal Value As PlayerAttributeType)
          _iType = Value
       End Set
    End Property
@@ -33,7 +29,7 @@ Public Class PlayerAttributeDesc
       Get
          Return _sName
       End Get
-      Set(ByVal 	Value As String)
+      Set(ByVal Value As String)
          _sName = Value
       End Set
    End Property
@@ -41,7 +37,7 @@ Public Class PlayerAttributeDesc
       Get
          Return _sDescription
       End Get
-      Set(ByVal 	Value As String)
+      Set(ByVal Value As String)
          _sDescription = Value
       End Set
    End Property

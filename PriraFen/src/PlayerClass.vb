@@ -1,16 +1,12 @@
 Imports System.Xml.Serialization
 
-''' <summary>
-''' Character class with serialized Id and Type; Name and Description are XmlIgnore and are not
-''' written.
-''' </summary>
 Public Class PlayerClass
 
 #Region " Member "
 
    Private _iType As PlayerClassType
-   Private _oPrimaryType As PlayerAttributeType
-   Private _oAttributeTypes() As PlayerAttribute
+   Private _iPrimaryType As PlayerAttributeType
+   Private _oAttributes() As PlayerAttribute
    Private _sName As String = String.Empty
    Private _sDescription As String = String.Empty
    Private _sFolder As String
@@ -78,14 +74,14 @@ Public Class PlayerClass
    <XmlIgnore()> Public ReadOnly Property PlayerAttributes() As PlayerAttribute()
       Get
          _LoadAttribute()
-         Return _oAttributeTypes
+         Return _oAttributes
       End Get
    End Property
 
    Public ReadOnly Property PrimaryAttribute() As PlayerAttributeType
       Get
          _LoadAttribute()
-         Return _oPrimaryType
+         Return _iPrimaryType
       End Get
    End Property
 
@@ -97,16 +93,16 @@ Public Class PlayerClass
    Private Sub _LoadAttribute()
       ' If no primary attribute matches, the scan repeats on every access and index 0 holds
       ' Nothing.
-      If _oPrimaryType = PlayerAttributeType.None Then
-         Dim oPrimaryAttributes As PlayerAttribute
+      If _iPrimaryType = PlayerAttributeType.None Then
+         Dim oPrimaryAttribute As PlayerAttribute
          Dim oArrayList As New ArrayList
          Dim oAttribute As PlayerAttribute
 
          For Each oAttribute In PlayerAttributeListing.Values
             If oAttribute.PlayerClassType = Type Then
                If oAttribute.IsPrimary Then
-                  oPrimaryAttributes = oAttribute
-                  _oPrimaryType = oAttribute.Type
+                  oPrimaryAttribute = oAttribute
+                  _iPrimaryType = oAttribute.Type
                Else
                   ' After two entries, specable attributes go before the last one: A, B, C (not
                   ' specable), D gives A, B, D, C.
@@ -120,17 +116,16 @@ Public Class PlayerClass
          Next
 
          ' The primary attribute always comes first in the array.
-         oArrayList.Insert(0, oPrimaryAttributes)
+         oArrayList.Insert(0, oPrimaryAttribute)
 
-         _oAttributeTypes = CType(oArrayList.ToArray(GetType(PlayerAttribute)), PlayerAttribute())
+         _oAttributes = CType(oArrayList.ToArray(GetType(PlayerAttribute)), PlayerAttribute())
       End If
    End Sub
 
 
    Public ReadOnly Property Folder() As String
       Get
-         ' Cached on first read; later changes to Name do not update it. Example: "/Library/" &
-         ' WebName & "/".
+         ' Cached on first read; later changes to Name do not update it.
          If _sFolder Is Nothing Then
             _sFolder = PAGE_PREFIX_CLASS & WebName & "/"
          End If

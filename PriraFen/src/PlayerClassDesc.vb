@@ -1,7 +1,3 @@
-''' <summary>
-''' Plain holder of a class type with its name and description; none of its properties carry
-''' XmlIgnore, so XmlSerializer writes all of them.
-''' </summary>
 Public Class PlayerClassDesc
 #Region " Member "
    Private _iType As PlayerClassType

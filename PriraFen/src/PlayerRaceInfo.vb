@@ -25,8 +25,7 @@ Public Class PlayerRaceInfo
 
    Public ReadOnly Property Name() As String
       Get
-         ' The text key is "race" plus the enum member name, so renaming a PlayerRace member
-         ' changes the key.
+         ' The text key is "race" plus the enum member name.
          Return GetText("race" & Type.ToString())
       End Get
    End Property
