@@ -1,18 +1,18 @@
 Public Module Language
-    Private _sAllText As New Hashtable
+    Private _oAllText As New Hashtable
     Public Function GetText(ByVal vsCode As String) As String
         ' Returns Nothing for an unknown code.
-        Return CStr(_sAllText(vsCode))
+        Return CStr(_oAllText(vsCode))
     End Function
     Public Sub SetText(ByVal vsCode As String, ByVal vsValue As String)
         ' If the same code is set more than once, the last value wins.
-        If _sAllText.ContainsKey(vsCode) Then
-            _sAllText(vsCode) = vsValue
+        If _oAllText.ContainsKey(vsCode) Then
+            _oAllText(vsCode) = vsValue
         Else
-            _sAllText.Add(vsCode, vsValue)
+            _oAllText.Add(vsCode, vsValue)
         End If
     End Sub
     Public Sub Clear()
-        _sAllText.Clear()
+        _oAllText.Clear()
     End Sub
 End Module

@@ -1,7 +1,3 @@
-Imports System.Globalization.CultureInfo
-Imports System.Globalization.NumberFormatInfo
-Imports System.Collections
-
 ''' <summary>
 ''' Holds a translated text and an optional description of it.
 ''' </summary>
@@ -83,16 +79,12 @@ Public Class LanguagePack
     End Property
     ReadOnly Property IsNeutral() As Boolean
         Get
-            ' In Visual Basic, a Nothing code equals String.Empty, so a pack with no code counts
-            ' as neutral.
             Return Me.Code = "English" OrElse Me.Code = String.Empty
         End Get
     End Property
     Public Sub Read(ByVal reader As Xml.XmlReader, ByVal addToDic As Boolean)
         Dim sKey, sDesc, sVal, sName As String
 
-        ' ReadElementString already moves past the element it reads. Only unmatched nodes,
-        ' including the root and Dictionnary, need reader.Read to move on.
         While reader.ReadState <> Xml.ReadState.EndOfFile
             Select Case reader.NodeType
                 Case Xml.XmlNodeType.Element
@@ -122,7 +114,6 @@ Public Class LanguagePack
         End While
     End Sub
     Public Sub Write(ByVal writer As Xml.XmlWriter)
-        Dim oSL As SortedList = _oTexts
         Dim sKey As String
         Dim oData As ValueDescription
 
@@ -131,15 +122,13 @@ Public Class LanguagePack
         writer.WriteElementString("LangName", Me.Code)
         writer.WriteElementString("LangNameInEnglish", Me.LangNameInEnglish)
         writer.WriteElementString("Authors", Me.Authors)
-        ' A Nothing value also counts as empty here, so TranslatedBy is left out in that case as
-        ' well. The other header elements are always written.
         If Me.TranslatedBy <> String.Empty Then writer.WriteElementString("TranslatedBy", Me.TranslatedBy)
         writer.WriteElementString("WebSite", Me.WebSite)
 
         writer.WriteStartElement("Dictionnary")
-        For Each sKey In oSL.Keys
+        For Each sKey In _oTexts.Keys
             If sKey <> String.Empty Then
-                oData = CType(oSL(sKey), ValueDescription)
+                oData = CType(_oTexts(sKey), ValueDescription)
                 ' Entries with an empty or Nothing value are not written.
                 If oData.Value <> String.Empty Then
                     writer.WriteStartElement("Text")
