@@ -1,7 +1,6 @@
 Public Class CampaignComparerInverse
     Implements IComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-        ' Negating reverses the order, and equal campaigns still give 0.
         Return 0 - New CampaignComparer().Compare(x, y)
     End Function
 End Class

@@ -7,14 +7,14 @@ Public Class EquipmentComparer
   ''' </summary>
   Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer _
     Implements IComparer.Compare
-    Dim voEquipment1 As Equipment = CType(x, Equipment)
-    Dim voEquipment2 As Equipment = CType(y, Equipment)
+    Dim oEquipment1 As Equipment = CType(x, Equipment)
+    Dim oEquipment2 As Equipment = CType(y, Equipment)
 
-    If voEquipment1.RaretyType <> voEquipment2.RaretyType Then
-      Return voEquipment1.RaretyType - voEquipment2.RaretyType
+    If oEquipment1.RaretyType <> oEquipment2.RaretyType Then
+      Return oEquipment1.RaretyType - oEquipment2.RaretyType
     End If
 
-    Return String.Compare(voEquipment1.Name, voEquipment2.Name, False)
+    Return String.Compare(oEquipment1.Name, oEquipment2.Name, False)
 
   End Function
 

@@ -7,10 +7,10 @@ Public Class Search
     ''' <summary>
     ''' Filter the Items by doing a Search on the Name property of every item
     ''' </summary>
-    ''' <param name="oItems">Original list of items</param>
+    ''' <param name="voItems">Original list of items</param>
     ''' <param name="vsSearchText">Search text to match</param>
     ''' <returns>Collection of items that match the search text</returns>
-    Public Shared Function Filter(ByVal oItems As IEnumerable, ByVal vsSearchText As String) As ArrayList
+    Public Shared Function Filter(ByVal voItems As IEnumerable, ByVal vsSearchText As String) As ArrayList
         Dim oResultList As New ArrayList
         Dim asSearchTokens() As String
         ' vsSearchText must not be Nothing, because Trim is called on it directly.
@@ -36,9 +36,7 @@ Public Class Search
         Next
 
         ' Add all items that match to the search string to the result list
-        For Each oItem In oItems
-            ' Each item is converted to ISearchable as the loop reaches it, and an item without
-            ' that interface throws. The result keeps the input order.
+        For Each oItem In voItems
             If oItem.Match(asSearchTokens) Then
                 oResultList.Add(oItem)
             End If
@@ -53,7 +51,7 @@ Public Class Search
     ''' This follows the same steps as Filter, but items must implement ISearchableEx and are tested
     ''' with MatchEx.
     ''' </summary>
-    Public Shared Function FilterEx(ByVal oItems As IEnumerable, ByVal vsSearchText As String) As ArrayList
+    Public Shared Function FilterEx(ByVal voItems As IEnumerable, ByVal vsSearchText As String) As ArrayList
         Dim oResultList As New ArrayList
         Dim asSearchTokens() As String
         Dim sSearchText As String
@@ -74,7 +72,7 @@ Public Class Search
         Next
 
         ' Add all items that match to the search string to the result list
-        For Each oItem In oItems
+        For Each oItem In voItems
             If oItem.MatchEx(asSearchTokens) Then
                 oResultList.Add(oItem)
             End If
