@@ -1,6 +1,3 @@
-''' <summary>
-''' Flags enum: Account and Teams may be combined, and None means neither bit is set.
-''' </summary>
 <Flags()> _
 Public Enum AppMode
 	None = 0

@@ -1,6 +1,3 @@
-''' <summary>
-''' Each value is a distinct power of two, so campaigns combine with Or.
-''' </summary>
 <Flags()> _
 Public Enum Campaign
     Core = 1

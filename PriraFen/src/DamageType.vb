@@ -1,20 +1,11 @@
 <Flags()> _
 Public Enum DamageType
-	''' <summary>
-	''' All is zero, so it sets no bit and a bitwise test against it selects nothing.
-	''' </summary>
 	All = 0
-	''' <summary>
-	''' Union of the four element bits: 1 Or 2 Or 4 Or 8 = 15.
-	''' </summary>
 	Elemental = Fire Or Ice Or Lightning Or Earth
 	Fire = 1
 	Ice = 2
 	Lightning = 4
 	Earth = 8
-	''' <summary>
-	''' Union of the three physical bits: 64 Or 128 Or 256 = 448.
-	''' </summary>
 	Physical = Blunt Or Slashing Or Piercing
 	Blunt = 64
 	Slashing = 128
@@ -58,9 +49,6 @@ Public Enum CharacterStateType As Long
 	Casting = 268435456
 	Enchanted = 536870912
 	Hex = 1073741824
-	''' <summary>
-	''' From here on the values pass Integer.MaxValue and need the L suffix.
-	''' </summary>
 	HealthAbove50 = 2147483648L
 	HealthBelow50 = 4294967296L
 	Stance = 8589934592L

@@ -1,18 +1,12 @@
 Option Explicit On
 Option Strict On
 
-''' <summary>
-''' Numbering starts at 1, so an unset LandType holds 0, which is no member.
-''' </summary>
 Public Enum LandType
     Range = 1
     Touch = 2
     Projectile = 3
 End Enum
 Public Enum RequirementType
-    ''' <summary>
-    ''' Brackets are needed because Class is a Visual Basic keyword.
-    ''' </summary>
     [Class]
     CastFasterOnCorpse
     DamageType
@@ -20,9 +14,6 @@ Public Enum RequirementType
     CharacterState
     Level
 End Enum
-''' <summary>
-''' Starts at 1 as well; 0 is no member.
-''' </summary>
 Public Enum UpdateType
     Always = 1
     OnceDay = 2
@@ -65,10 +56,6 @@ Public Enum ShieldType
     Foci = 0
     Shield = 1
 End Enum
-''' <summary>
-''' Numbered from 0 in listed order, so a default SkillType is Attack, not None (12). Inserting
-''' a member shifts all later values.
-''' </summary>
 Public Enum SkillType
     Attack
     AxeAttack
@@ -95,9 +82,6 @@ Public Enum SkillType
     Trap
     WeaponSpell
 End Enum
-''' <summary>
-''' Flag values: test membership with And, not equality. Ally is 4 Or 8 = 12.
-''' </summary>
 <Flags()> Public Enum Target
     Ennemy = 1
     Self = 4
@@ -105,9 +89,6 @@ End Enum
     Ally = Self Or OtherAlly
     Corpse = 16
     Other = 32
-    ''' <summary>
-    ''' All is 1+4+8+32 = 45; it leaves out Corpse (16).
-    ''' </summary>
     All = Ennemy Or Self Or OtherAlly Or Other
 End Enum
 <Flags()> Public Enum PlayerClassType
@@ -122,9 +103,6 @@ End Enum
     Dervish = 256
     Paragon = 512
     Cursed = 1024
-    ''' <summary>
-    ''' 2047 sets all eleven class bits, 1 through 1024.
-    ''' </summary>
     All = 2047
 End Enum
 Public Enum PlayerSex
@@ -134,10 +112,6 @@ End Enum
 Public Enum PlayerRace
     Human = 0
 End Enum
-''' <summary>
-''' Values are explicit, so reordering keeps each number. Each class's attributes end with that
-''' class's own None entry.
-''' </summary>
 <System.ComponentModel.DefaultValue(0)> Public Enum PlayerAttributeType As Integer
     None = 0
     EnergyStorage = 1
@@ -191,14 +165,8 @@ End Enum
     MobBoss = 16
     Mob = 32
     Priest = 64
-    ''' <summary>
-    ''' Unknown is 65536, well above the other bits, so it can still be combined with them.
-    ''' </summary>
     Unknown = 65536
 End Enum
-''' <summary>
-''' None is 0, so a default ModifierType is None.
-''' </summary>
 Public Enum ModifierType
     None
     Absorption

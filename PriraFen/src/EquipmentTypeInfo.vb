@@ -1,5 +1,3 @@
-'--------------------------------------------------
-
 Public Class EquipmentTypeInfo
 
   Private _iType As EquipmentType

@@ -10,9 +10,6 @@ Public Class Rarety
         End Set
     End Property
 
-    ''' <summary>
-    ''' Name is the enum member name of Type, so renaming a member changes it.
-    ''' </summary>
     Public ReadOnly Property Name() As String
         Get
             Return _iType.ToString

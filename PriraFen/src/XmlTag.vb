@@ -1,6 +1,5 @@
 ''' <summary>
-''' Tag names are kept as constants so every reader and writer uses one spelling. Values are used
-''' exactly as written, so changing a value changes which tag text is matched.
+''' Tag names are kept as constants so every reader and writer uses one spelling.
 ''' </summary>
 Public Class XmlTag
 
@@ -15,9 +14,6 @@ Public Class XmlTag
     ''' </summary>
     Public Const CharacterState As String = "CharacterStateType"
     Public Const Chance As String = "Chance"
-    ''' <summary>
-    ''' The brackets let the keyword Class serve as a member name.
-    ''' </summary>
     Public Const [Class] As String = "Class"
     Public Const Damage As String = "Damage"
     Public Const DamageType As String = "DamageType"
@@ -27,10 +23,6 @@ Public Class XmlTag
     Public Const Enhancement As String = "Enhancement"
     Public Const Health As String = "Health"
     Public Const ID As String = "ID"
-    ''' <summary>
-    ''' Maximun and Minimun have this spelling in both the name and the value, so code that refers
-    ''' to them must use the same spelling.
-    ''' </summary>
     Public Const Maximun As String = "Maximun"
     Public Const Minimun As String = "Minimun"
     Public Const Modifier As String = "Modifier"
