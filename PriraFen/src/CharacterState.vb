@@ -56,10 +56,6 @@ Public Class CharacterState
         End Set
     End Property
 
-    ''' <summary>
-    ''' Name and Description are not read or written by XmlSerializer, so they must be filled some
-    ''' other way.
-    ''' </summary>
     <System.Xml.Serialization.XmlIgnore()> _
     Public Property Name() As String
         Get

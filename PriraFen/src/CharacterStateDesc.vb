@@ -12,9 +12,6 @@ Public Class CharacterStateDesc
             _iType = value
         End Set
     End Property
-    ''' <summary>
-    ''' XmlSerializer omits Name when it equals "". The field itself starts as Nothing, not "".
-    ''' </summary>
     <System.ComponentModel.DefaultValueAttribute("")> Public Property Name() As String
         Get
             Return _sName

@@ -1,16 +1,11 @@
-Imports System.Text
-
 ''' <summary>
-''' Holds only shared helpers. The private constructor stops instances from being created.
+''' Holds only shared helpers.
 ''' </summary>
 Public Class Common
     Private Sub New()
     End Sub
 
     Public Const FILE_EXTENTION As String = ".aspx"
-    ''' <summary>
-    ''' The array has 13 entries, indexed 0 to 12.
-    ''' </summary>
     Private Shared _oAttributeCost(12) As Integer
 
     ''' <summary>
@@ -106,8 +101,7 @@ Public Class Common
         End Select
     End Function
     Private Shared Sub _InitAttributeCost()
-        ' Entry n is the total cost to reach rank n. Going from rank 11 to rank 12 costs 97 - 77 =
-        ' 20.
+        ' Entry n is the total cost to reach rank n.
         _oAttributeCost(0) = 0
         _oAttributeCost(1) = 1
         _oAttributeCost(2) = 3
@@ -133,7 +127,7 @@ Public Class Common
     End Property
     ''' <summary>
     ''' Gives 5 points per level up to level 10, 10 per level up to 15, and 15 per level up to 20.
-    ''' For example, level 12 gives 65. Any level outside 1 to 20 throws.
+    ''' Any level outside 1 to 20 throws.
     ''' </summary>
     Shared ReadOnly Property AttributePoint(ByVal viLevel As Integer) As Integer
         Get

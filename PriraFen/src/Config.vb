@@ -1,6 +1,5 @@
 ''' <summary>
-''' Holds the user's settings as plain read/write properties. Only Language changes the value it is
-''' given; the defaults come from the field initialisers below.
+''' Holds the user's settings as plain read/write properties.
 ''' </summary>
 Public Class Config
     Public Sub New()
@@ -35,9 +34,6 @@ Public Class Config
     ''' </summary>
     Private _sLanguage As String = Nothing
     Private _bIsMaximised As Boolean = False
-    ''' <summary>
-    ''' The start position and size fields have no initialiser, so they default to 0.
-    ''' </summary>
     Private _iStartPositionX As Integer
     Private _iStartPositionY As Integer
     Private _iStartSizeX As Integer
@@ -83,9 +79,6 @@ Public Class Config
             _iGridIconSize = value
         End Set
     End Property
-    ''' <summary>
-    ''' The members take the values 0, 1 and 2 in this order. Reordering them changes those values.
-    ''' </summary>
     Public Enum GridIconSize
         Small
         Medium
@@ -181,7 +174,7 @@ Public Class Config
             ' "Deutsch". Nothing passes through unchanged.
             If value IsNot Nothing AndAlso value.IndexOf(" "c) <> -1 Then value = value.Substring(0, value.IndexOf(" "c)).Trim
             ' This runs after the truncation, so "English (default)" is also stored as an empty
-            ' string. A Nothing value does not equal "English" here and stays Nothing.
+            ' string.
             If value = "English" Then value = String.Empty
             _sLanguage = value
         End Set

@@ -8,7 +8,7 @@ Public Class CurrentCampaign
 
     Public Shared Property Selected(ByVal exp As Campaign) As Boolean
         Get
-            ' True only when every flag in exp is set, so zero always matches.
+            ' True only when every flag in exp is set.
             Return (_CampaignSelected And exp) = exp
         End Get
 

@@ -32,7 +32,6 @@ Public Class LogFile
             If Not HttpContext.Current Is Nothing Then
                 sw.WriteLine(HttpContext.Current.Request.RawUrl)
             End If
-            ' The invariant culture gives the same date format whatever culture the server uses.
             sw.WriteLine(DateTime.Now.ToString(CultureInfo.InvariantCulture))
             If Not vsMessages Is Nothing Then
                 sw.WriteLine(vsMessages)

@@ -32,9 +32,6 @@ Public Class PlaceLocation
 		End Get
 	End Property
 
-	''' <summary>
-	''' 0 matches the Integer default, so an unset coordinate counts as default.
-	''' </summary>
 	<System.ComponentModel.DefaultValue(0)> _
 	Public Property X() As Integer
 		Get
