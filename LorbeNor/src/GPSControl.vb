@@ -1,6 +1,5 @@
 Imports PriraFen
 Imports PriraFen.Database
-Imports System.Drawing.Imaging
 
 
 Public Class GPSControl
@@ -48,11 +47,8 @@ Public Class GPSControl
     Private _X As Int32
     Private _Y As Int32
 
-    Private iLastZoom As Double
     Private dtLastDrawTime As Date = Date.Now
     Private iPaintCountAfterZoom As Integer = 0
-    Private oBackGroundColor As System.Drawing.Color = BackColorBox
-    Private oBrushBackGroundColor As System.Drawing.Brush = New System.Drawing.SolidBrush(oBackGroundColor)
     Private _LoadingThread As System.Threading.Thread
     ''' <summary>
     ''' Holds block indices as Points. It is filled by GetImage during paint and drained by
@@ -65,7 +61,6 @@ Public Class GPSControl
     Private oEmptyImage As Image = New Bitmap(MAP_BLOCK_SIZE, MAP_BLOCK_SIZE)
     Private _bDisplayName As Boolean = True
     Private oBackBuffer As Image
-    Private iCount As Integer
 
 
     ''' <summary>
@@ -97,21 +92,15 @@ Public Class GPSControl
                 Me._height = Value
             End Set
         End Property
-        Public Sub New(ByVal viWidth As Integer, ByVal viHeight As Integer, ByVal vsFilePrefix As String, ByVal vsMapName As PriraFen.MapName)
+        Public Sub New(ByVal viWidth As Integer, ByVal viHeight As Integer, ByVal vsFilePrefix As String, ByVal viMapName As PriraFen.MapName)
             Width = viWidth
             Height = viHeight
-            ' CInt rounds to the nearest whole number, and the -1 turns the count into an
-            ' upper bound. Tyria: 6122 / 200 = 30.61 rounds to 31, so NbBlockX = 30 and the
-            ' columns are 0 to 30. Cantha's 4000 by 3000 gives exactly 20 by 15 blocks, with
-            ' bounds 19 and 14.
             NbBlockX = CInt(Width / MAP_BLOCK_SIZE) - 1
             NbBlockY = CInt(Height / MAP_BLOCK_SIZE) - 1
-            ' ReDim takes upper bounds, so the grid has NbBlockX + 1 by NbBlockY + 1 cells,
-            ' each Nothing until the loader fills it.
             ReDim Map(NbBlockX, NbBlockY)
 
             FilePrefix = vsFilePrefix
-            Name = vsMapName
+            Name = viMapName
         End Sub
     End Class
 
@@ -131,7 +120,7 @@ Public Class GPSControl
             End If
             Dim ts As TimeSpan = Date.Now.Subtract(dtLastDrawTime)
             ' Otherwise the assignment is dropped and Zoom keeps its old value. Accepted
-            ' values are clamped to 1..10, so 0.5 becomes 1 and 12 becomes 10.
+            ' values are clamped to 1..10.
             If (ts.TotalMilliseconds > 200 OrElse iPaintCountAfterZoom > 1) Then
                 If Value < MIN_ZOOM Then
                     Value = MIN_ZOOM
@@ -176,8 +165,7 @@ Public Class GPSControl
 
     Public Property Position() As Point
         Get
-            Dim oPosition As New Point(Me.X, Me.Y)
-            Return oPosition
+            Return New Point(Me.X, Me.Y)
         End Get
         Set(ByVal oPosition As Point)
             Me.X = oPosition.X
@@ -186,15 +174,13 @@ Public Class GPSControl
     End Property
 
     ''' <summary>
-    ''' This is the map point under the control's centre. With X = 1000, Width 160 and Zoom 1.5,
-    ''' the centre X is 1000 + 80 * 1.5 = 1120.
+    ''' This is the map point under the control's centre.
     ''' </summary>
     <ComponentModel.Browsable(False)> _
     Public Property CenteredPosition() As Point
         Get
-            Dim oPosition As New Point(CType(Me.X + (Me.Width / 2) * Me.Zoom, Int32), _
-                                        CType(Me.Y + (Me.Height / 2) * Me.Zoom, Int32))
-            Return oPosition
+            Return New Point(CType(Me.X + (Me.Width / 2) * Me.Zoom, Int32), _
+                             CType(Me.Y + (Me.Height / 2) * Me.Zoom, Int32))
         End Get
         Set(ByVal oValue As Point)
             Dim iX As Integer = oValue.X - (Me.Width / 2) * Me.Zoom
@@ -214,7 +200,7 @@ Public Class GPSControl
         Get
             ' True only when names are enabled and Zoom is below 2. At 2 or more map pixels
             ' per screen pixel, names are hidden whatever the flag says.
-            Return Not (Not Me._bDisplayName OrElse Me.Zoom >= MIN_ZOOM * 2)
+            Return Me._bDisplayName AndAlso Me.Zoom < MIN_ZOOM * 2
         End Get
         Set(ByVal Value As Boolean)
             Me._bDisplayName = Value
@@ -227,14 +213,12 @@ Public Class GPSControl
 #Region " Méthodes "
 
     Public Sub ZoomIn()
-        ' Stops once Zoom reaches 3, so from 1 the steps are 1.5, 2.25 and 3.375. MAX_ZOOM is
-        ' never reached through this method.
+        ' Stops once Zoom reaches 3. MAX_ZOOM is never reached through this method.
         If Me.Zoom >= MIN_ZOOM * 3 Then
             Return
         End If
         Me.Zoom *= ZOOM_FACTOR
-        ' The shift uses the control size only, not the current zoom; with Width 160 it is
-        ' always 107 map pixels.
+        ' The shift uses the control size only, not the current zoom.
         Me.X -= CType(Me.Width / ZOOM_FACTOR, Int32)
         Me.Y -= CType(Me.Height / ZOOM_FACTOR, Int32)
         _AdjustPosition()
@@ -254,8 +238,7 @@ Public Class GPSControl
 
     ''' <summary>
     ''' Keeps the view inside the map. Max is applied last, so a map narrower than the view pins
-    ''' the position at 0. Example: Tyria with Width 160 and Zoom 1 gives X at most 6122 - 160 -
-    ''' 1 = 5961.
+    ''' the position at 0.
     ''' </summary>
     Private Sub _AdjustPosition()
         Me._X = Math.Min(Me._X, CurrentMap.Width - Me.Width * Me.Zoom - 1)
@@ -321,8 +304,7 @@ Public Class GPSControl
                 ' Clamp before computing blocks, because a resize or a map change may leave
                 ' the stored position beyond the map.
                 Me._AdjustPosition()
-                ' Block range in map pixels. Example: _X 450, Width 160 and Zoom 1.5 give
-                ' first column 2 and last column floor(690 / 200) = 3.
+                ' Block range in map pixels.
                 Dim blockXFirst As Int32 = Math.Floor(Me._X / MAP_BLOCK_SIZE)
                 Dim blockXLast As Int32 = Math.Floor((Me._X + Me.Width * Me.Zoom) / MAP_BLOCK_SIZE)
                 Dim blockYFirst As Int32 = Math.Floor(Me._Y / MAP_BLOCK_SIZE)
@@ -336,8 +318,7 @@ Public Class GPSControl
                 For blockY = blockYFirst To blockYLast
                     Dim imageYstart As Integer
                     If bFirstBlockY = True Then
-                        ' Only the first row starts inside its block. With _Y 450 it starts 50
-                        ' pixels down, leaving 150 pixels of that block.
+                        ' Only the first row starts inside its block.
                         imageYstart = Me._Y Mod MAP_BLOCK_SIZE
                         bFirstBlockY = False
                     Else
@@ -361,7 +342,7 @@ Public Class GPSControl
                             imageWidth = CInt(Me.Width * Me.Zoom) - oPoint.X
                         End If
                         ' The source rectangle is in map pixels and the destination is divided
-                        ' by Zoom, so 150 map pixels at Zoom 1.5 take 100 screen pixels.
+                        ' by Zoom.
                         oBackBufferGraphics.DrawImage(Me.GetImage(blockX, blockY), _
                                                     New Rectangle(oPoint.X, oPoint.Y, _
                                                                     CInt(imageWidth / Zoom), _
@@ -377,11 +358,9 @@ Public Class GPSControl
                     bFirstBlockX = True
                 Next blockY
 
-                If _oMark IsNot Nothing Then
-                    ' Point is a structure, so oMark is a copy; converting it to screen
-                    ' coordinates leaves the stored marks unchanged. Example: map X 900, view
-                    ' X 600 and Zoom 1.5 draw at 200.
-                    For Each oMark As Point In _oMark
+                If _oMarks IsNot Nothing Then
+                    ' Converts to screen coordinates.
+                    For Each oMark As Point In _oMarks
                         oMark.X -= Me.X
                         oMark.Y -= Me.Y
                         oMark.X = oMark.X / Me.Zoom
@@ -434,10 +413,9 @@ Public Class GPSControl
                 '---------------------------------------------------------------------------------------------
                 Me._PreCaching(blockXFirst, blockXLast, blockYFirst, blockYLast)
 
-            Catch ioex As NullReferenceException
+            Catch ex As NullReferenceException
                 'Shit happen... map have been fliped.
             End Try
-            iCount += 1
         End If
     End Sub
 
@@ -468,8 +446,8 @@ Public Class GPSControl
     ''' <remarks></remarks>
     Private Sub _PreCaching(ByVal iBlockStart As Integer, ByVal iBlockEnd As Integer, ByVal jBlockStart As Integer, ByVal jBlockEnd As Integer)
         ' With MapKeepLoaded off, whole columns and rows more than one block outside the
-        ' visible range are released; visible columns 2 to 3 keep columns 1 to 4. Only the
-        ' current map is trimmed, and other continents keep what they loaded.
+        ' visible range are released. Only the current map is trimmed, and other continents
+        ' keep what they loaded.
         If Database.CurrentConfig.MapKeepLoaded = False Then
             Dim i, j As Integer
 
@@ -492,8 +470,7 @@ Public Class GPSControl
     End Sub
 
     ''' <summary>
-    ''' Runs for the life of the process and checks the queue every 50 ms. As a background
-    ''' thread it does not keep the application open.
+    ''' Runs for the life of the process and checks the queue every 50 ms.
     ''' </summary>
     Private Sub _ThreadLoading()
         'Use his own "idle" thread to load picture instead of using a windows forms timer.
@@ -548,8 +525,7 @@ Public Class GPSControl
     Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
         ' Zero means no drag is in progress, so a press at x 0 or y 0 does not start a drag.
         If _ixStart <> 0 AndAlso _iyStart <> 0 Then
-            ' Screen movement times Zoom gives map pixels. Dragging 10 pixels right at Zoom
-            ' 1.5 moves the view 15 map pixels left.
+            ' Screen movement times Zoom gives map pixels.
             Me.X -= CInt((e.X - _ixStart) * Me.Zoom)
             Me.Y -= CInt((e.Y - _iyStart) * Me.Zoom)
             _ixStart = e.X
@@ -583,7 +559,6 @@ Public Class GPSControl
     End Sub
 
     Private Sub GPS_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
-        ' A negative delta calls ZoomIn, which raises Zoom; a positive one calls ZoomOut.
         If e.Delta < 0 Then
             Me.ZoomIn()
         Else
@@ -657,7 +632,7 @@ Public Class GPSControl
     ''' </summary>
     Public Sub AddUnknownMark(ByVal voPoint As Point)
         _oUnknowMark = voPoint
-        _oMark = Nothing
+        _oMarks = Nothing
     End Sub
 
     ''' <summary>
@@ -665,12 +640,12 @@ Public Class GPSControl
     ''' </summary>
     Public Sub AddMark(ByVal voPoint As Point)
         If voPoint.IsEmpty = False Then
-            If _oMark Is Nothing Then
-                ReDim _oMark(0)
+            If _oMarks Is Nothing Then
+                ReDim _oMarks(0)
             Else
-                ReDim Preserve _oMark(_oMark.Length)
+                ReDim Preserve _oMarks(_oMarks.Length)
             End If
-            _oMark(_oMark.Length - 1) = voPoint
+            _oMarks(_oMarks.Length - 1) = voPoint
             _oUnknowMark = Point.Empty
         End If
     End Sub
@@ -679,9 +654,9 @@ Public Class GPSControl
     ''' callers must invalidate.
     ''' </summary>
     Public Sub ClearMarks()
-        _oMark = Nothing
+        _oMarks = Nothing
     End Sub
-    Private _oMark As Point()
+    Private _oMarks As Point()
     Private _oUnknowMark As Point
 
 #End Region
