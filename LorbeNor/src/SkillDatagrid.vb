@@ -26,11 +26,12 @@ Public Class SkillDatagrid
 
 #Region "Constants"
 
-  ''' <summary>
-  ''' Offsets below are x positions measured from the end of the icon column (PixelPerSkill).
-  ''' </summary>
   Private Const positionHeaderHeight As Integer = 15
 
+  ''' <summary>
+  ''' This and the offsets below are x positions measured from the end of the icon column
+  ''' (PixelPerSkill).
+  ''' </summary>
   Private Const positionName As Integer = 5
   Private Const positionAttribute As Integer = 100
   Private Const positionEnergyCost As Integer = 200
@@ -64,14 +65,13 @@ Public Class SkillDatagrid
   Private bSortingAscending As Boolean = True
 
   Private _oSelectedSkill As Skill
-  Private _iSelectedSkillIndex As Integer
 
   Private _oPreviousCursor As Cursor
 
   Private oBackGroundColor As Color = [Global].BackColorBox
   Private oHighlightColor As Color = [Global].TextBoxColor
-  Private BrushDarkGrey As Brush = New SolidBrush(oBackGroundColor)
-  Private BrushLightGrey As Brush = New SolidBrush(oHighlightColor)
+  Private oBackGroundBrush As Brush = New SolidBrush(oBackGroundColor)
+  Private oHighlightBrush As Brush = New SolidBrush(oHighlightColor)
   Private _bAdjustEnergyCostAndCastTime As Boolean
 
   ' properties 
@@ -81,7 +81,7 @@ Public Class SkillDatagrid
     End Get
     Set(ByVal Value As Color)
       oBackGroundColor = Value
-      BrushDarkGrey = New SolidBrush(oBackGroundColor)
+      oBackGroundBrush = New SolidBrush(oBackGroundColor)
     End Set
   End Property
   Public Property HighlightColor() As Color
@@ -90,11 +90,11 @@ Public Class SkillDatagrid
     End Get
     Set(ByVal Value As Color)
       oHighlightColor = Value
-      BrushLightGrey = New SolidBrush(oHighlightColor)
+      oHighlightBrush = New SolidBrush(oHighlightColor)
     End Set
   End Property
   ''' <summary>
-  ''' The assigned value is discarded. The getter returns the current account only in user mode,
+  ''' The assigned value is discarded. The getter returns the current account only in account mode,
   ''' otherwise Nothing.
   ''' </summary>
   Public Property Account() As Account
@@ -182,12 +182,10 @@ Public Class SkillDatagrid
 
 #Region "Adjust image transparency"
   Private imageAttr As ImageAttributes
-  Private _oThreadTransparency As System.Threading.Thread
   Private fTransparencyLevel As Single
 
   Private Function _TransparencyAttribute() As ImageAttributes
     ' Identity matrix except the alpha scale, so image alpha is multiplied by TransparencyLevel.
-    ' At 0.5 the image is drawn half transparent.
     Dim ptsArray As Single()() = New Single()() { _
         New Single() {1, 0, 0, 0, 0}, _
         New Single() {0, 1, 0, 0, 0}, _
@@ -219,7 +217,7 @@ Public Class SkillDatagrid
 
     While DateTime.Now.Subtract(timStart).TotalSeconds < 0.5
       Threading.Thread.Sleep(10)
-      ' Level falls linearly with elapsed time. After 0.2 s it is 0.3.
+      ' Level falls linearly with elapsed time.
       Me.TransparencyLevel = 0.5 - DateTime.Now.Subtract(timStart).TotalSeconds
       Me.Refresh()
     End While
@@ -255,7 +253,7 @@ Public Class SkillDatagrid
   ''' </summary>
   Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
     If IsNothing(Me.DataSource) Then
-      pevent.Graphics.FillRectangle(BrushDarkGrey, pevent.ClipRectangle)
+      pevent.Graphics.FillRectangle(oBackGroundBrush, pevent.ClipRectangle)
       pevent.Graphics.DrawString("Loading skill database...", fontSkillInfoBold, Brushes.WhiteSmoke, 50, 50)
     End If
   End Sub
@@ -266,19 +264,19 @@ Public Class SkillDatagrid
 
   Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
 
-    Dim pcancelargs As New System.ComponentModel.CancelEventArgs
+    Dim cancelArgs As New System.ComponentModel.CancelEventArgs
     ' A handler can cancel the whole paint. If it does, nothing is copied to the screen and
     ' OnPainted is not raised.
-    RaiseEvent OnPainting(Me, pcancelargs)
+    RaiseEvent OnPainting(Me, cancelArgs)
     Try
-      If Not IsNothing(Me.DataSource) AndAlso pcancelargs.Cancel = False Then
+      If Not IsNothing(Me.DataSource) AndAlso cancelArgs.Cancel = False Then
         ' The buffer is only ever grown, never shrunk, so shrinking the control reuses the larger
         ' bitmap.
         If IsNothing(offScreenBmp) OrElse offScreenBmp.Width < Me.Width OrElse offScreenBmp.Height < Me.Height Then
           offScreenBmp = New Bitmap(Me.Width, Me.Height)
         End If
         Using g As Graphics = Graphics.FromImage(offScreenBmp)
-        g.FillRectangle(BrushDarkGrey, e.ClipRectangle)
+        g.FillRectangle(oBackGroundBrush, e.ClipRectangle)
 
 #Region "Draw selected skill image as background"
         ' The selected skill's image is drawn as a background only while a fade is in progress
@@ -324,8 +322,7 @@ Public Class SkillDatagrid
           g.DrawImage(ImageManager.GetImage("recharge", 16), PixelPerSkill + positionRechargeTime, 0)
         End If
         ' A header is drawn only if the control is wider than where the next column starts.
-        ' Example: damage needs Width > 60 + 450 = 510 at the default row size. The row values
-        ' below use the same thresholds.
+        ' The row values below use the same thresholds.
         If Me.Width > PixelPerSkill + positionDuration Then
           If Me.CursorPosition = ColumnSelected.Damage Then
             g.DrawString(Language.GetText("globalDamage"), Me.fontSkillInfoBold, Brushes.White, PixelPerSkill + positionDamage, 0)
@@ -362,14 +359,13 @@ Public Class SkillDatagrid
         Dim j As Integer = 0
 
         For i As Integer = _oScrollBar.Value To Me.DataSource.Count - 1
-          ' Row top sits below the 15 px header. Example: third visible row at 60 px is 2 * 60 +
-          ' 15 = 135.
+          ' Row top sits below the 15 px header.
           Dim position As Integer = j * Me.PixelPerSkill + positionHeaderHeight
           Dim oSkill As Skill = CType(Me.DataSource.Item(i), Skill)
           ' The highlight is matched by skill name, not by reference. It is skipped while the fade
           ' is running, so it never overlaps the faded background image.
           If Not IsNothing(Me.SelectedSkill) AndAlso Me.TransparencyLevel = 0 AndAlso oSkill.Name = Me.SelectedSkill.Name Then
-            g.FillRectangle(Me.BrushLightGrey, 0, position, Me.Width, Me.PixelPerSkill)
+            g.FillRectangle(Me.oHighlightBrush, 0, position, Me.Width, Me.PixelPerSkill)
           End If
           'draw image
           g.DrawImage(ImageManager.GetImage(oSkill.Code, Account), 0, position, Me.PixelPerSkill, Me.PixelPerSkill)
@@ -377,19 +373,19 @@ Public Class SkillDatagrid
           g.DrawLine(Pens.White, 0, position, Me.Width, position)
           'draw name
           If oSkill.Elite Then
-            g.DrawString(oSkill.Name, Me.fontSkillInfo, Brushes.Yellow, PixelPerSkill + 5, position)
+            g.DrawString(oSkill.Name, Me.fontSkillInfo, Brushes.Yellow, PixelPerSkill + positionName, position)
           Else
-            g.DrawString(oSkill.Name, Me.fontSkillInfo, Brushes.White, PixelPerSkill + 5, position)
+            g.DrawString(oSkill.Name, Me.fontSkillInfo, Brushes.White, PixelPerSkill + positionName, position)
           End If
 
           ' Row detail depends on height. At 60 px or more it shows the attribute and a
           ' description. From 30 to 59 px it shows only the attribute, and the figures below move
           ' down 10 px. Under 30 px it shows only the name.
           If Me.PixelPerSkill >= 60 Then
-            g.DrawString(Database.PlayerAttribute(oSkill.LinkedAttribute).Name, Me.fontSkillInfo, Brushes.White, PixelPerSkill + 5, position + positionHeaderHeight)
-            g.DrawString(oSkill.DescriptionWithValue(Current.Player), Me.fontSkillDescription, Brushes.LightGray, New RectangleF(PixelPerSkill + 5, position + 30, Me.Width - PixelPerSkill - 30, 27), StringFormat.GenericDefault)
+            g.DrawString(Database.PlayerAttribute(oSkill.LinkedAttribute).Name, Me.fontSkillInfo, Brushes.White, PixelPerSkill + positionName, position + positionHeaderHeight)
+            g.DrawString(oSkill.DescriptionWithValue(Current.Player), Me.fontSkillDescription, Brushes.LightGray, New RectangleF(PixelPerSkill + positionName, position + 30, Me.Width - PixelPerSkill - 30, 27), StringFormat.GenericDefault)
           ElseIf Me.PixelPerSkill >= 30 Then
-            g.DrawString(Database.PlayerAttribute(oSkill.LinkedAttribute).Name, Me.fontSkillInfo, Brushes.White, PixelPerSkill + 5, position + 20)
+            g.DrawString(Database.PlayerAttribute(oSkill.LinkedAttribute).Name, Me.fontSkillInfo, Brushes.White, PixelPerSkill + positionName, position + 20)
             ' Moves every following value in this row down 10 px, next to the attribute line.
             position += 10
           End If
@@ -430,7 +426,6 @@ Public Class SkillDatagrid
           End If
           j += 1
           ' Stops once a row starts below the bottom edge, so one partial row is still drawn.
-          ' Example: height 408, 60 px rows: offset 7 gives 420 > 408, so 8 rows are drawn.
           If (i - _oScrollBar.Value) * Me.PixelPerSkill > Me.Height Then Exit For
         Next
 #End Region
@@ -450,10 +445,8 @@ Public Class SkillDatagrid
       ' more than 6 skills at 60 px in 408 px.
       If Me.DataSource.Count * Me.PixelPerSkill > Me.Size.Height Then
         Me._oScrollBar.Visible = True
-        ' Highest top-row index the user can scroll to. VB rounds Height / PixelPerSkill to the
-        ' nearest whole row, and a scroll bar only reaches Maximum - LargeChange + 1. Example: 100
-        ' skills, height 408, 60 px rows: 408 / 60 = 6.8, which rounds to 7, so Maximum = 100 - 7
-        ' + 2 = 95.
+        ' Highest top-row index the user can scroll to. A scroll bar only reaches
+        ' Maximum - LargeChange + 1.
         Me._oScrollBar.Maximum = Me.DataSource.Count - CType((Me.Size.Height / Me.PixelPerSkill), System.Int32) + (Me._oScrollBar.LargeChange + 1)
       End If
     End If
@@ -462,37 +455,34 @@ Public Class SkillDatagrid
   Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
     ' Hover is ignored while none of the application's forms is active.
     If Not IsNothing(Me.DataSource) AndAlso Not IsNothing(Form.ActiveForm) Then
-      Dim tcursorposition As ColumnSelected = ColumnSelected.None
-      ' 15 equals positionHeaderHeight, so the header hit band matches the drawn underline.
-      If e.Y < 15 Then
+      Dim iNewCursorPosition As ColumnSelected = ColumnSelected.None
+      If e.Y < positionHeaderHeight Then
         ' Pointing over the icon column of the header selects no column. Anything right of the
         ' skill type column counts as Campaign.
-        If e.X >= Me.PixelPerSkill + 5 Then
+        If e.X >= Me.PixelPerSkill + positionName Then
           If e.X < Me.PixelPerSkill + positionAttribute Then
-            tcursorposition = ColumnSelected.Name
+            iNewCursorPosition = ColumnSelected.Name
           ElseIf e.X < Me.PixelPerSkill + positionEnergyCost Then
-            tcursorposition = ColumnSelected.Attribute
+            iNewCursorPosition = ColumnSelected.Attribute
           ElseIf e.X < Me.PixelPerSkill + positionCastTime Then
-            tcursorposition = ColumnSelected.EnergyCost
+            iNewCursorPosition = ColumnSelected.EnergyCost
           ElseIf e.X < Me.PixelPerSkill + positionRechargeTime Then
-            tcursorposition = ColumnSelected.CastTime
+            iNewCursorPosition = ColumnSelected.CastTime
           ElseIf e.X < Me.PixelPerSkill + positionDamage Then
-            tcursorposition = ColumnSelected.RechargeTime
+            iNewCursorPosition = ColumnSelected.RechargeTime
           ElseIf e.X < Me.PixelPerSkill + positionDuration Then
-            tcursorposition = ColumnSelected.Damage
+            iNewCursorPosition = ColumnSelected.Damage
           ElseIf e.X < Me.PixelPerSkill + positionSkillType Then
-            tcursorposition = ColumnSelected.Duration
+            iNewCursorPosition = ColumnSelected.Duration
           ElseIf e.X < Me.PixelPerSkill + positionCampaign Then
-            tcursorposition = ColumnSelected.SkillType
+            iNewCursorPosition = ColumnSelected.SkillType
           Else
-            tcursorposition = ColumnSelected.Campaign
+            iNewCursorPosition = ColumnSelected.Campaign
           End If
         End If
       Else
         'get the position
         Dim row As Integer = CInt(Math.Floor((e.Y - positionHeaderHeight) / Me.PixelPerSkill))
-        ' Example: Y = 100 at 60 px rows gives floor(85 / 60) = row 1, then the scroll offset is
-        ' added.
         Dim skillindex As Integer = row + Me._oScrollBar.Value
         'only select if position is in skill list
         If (skillindex >= 0 AndAlso skillindex < Me.DataSource.Count) Then
@@ -514,9 +504,9 @@ Public Class SkillDatagrid
       End If
 
       ' Repaints only when the hovered header column changes, not on every move.
-      If Me.CursorPosition <> tcursorposition Then
+      If Me.CursorPosition <> iNewCursorPosition Then
         'update cursor
-        Me.CursorPosition = tcursorposition
+        Me.CursorPosition = iNewCursorPosition
         Me.Refresh()
       End If
     End If
@@ -524,22 +514,22 @@ Public Class SkillDatagrid
 
   Protected Overrides Sub OnClick(ByVal e As System.EventArgs)
     If Me.CursorPosition <> ColumnSelected.None Then
-      Dim pcancelargs As New System.ComponentModel.CancelEventArgs
-      RaiseEvent OnSorting(Me, pcancelargs)
-      If pcancelargs.Cancel = False Then
+      Dim cancelArgs As New System.ComponentModel.CancelEventArgs
+      RaiseEvent OnSorting(Me, cancelArgs)
+      If cancelArgs.Cancel = False Then
         ' Clicking a new column sorts it in the current direction. Clicking the sorted column
         ' again flips the direction. Either setter re-sorts immediately.
         If Me.CursorPosition <> Me.SortedColumn Then
           Me.SortedColumn = Me.CursorPosition
         Else
-          Me.SortingAscending = If(Me.SortingAscending = True, False, True)
+          Me.SortingAscending = Not Me.SortingAscending
         End If
         RaiseEvent OnSorted(Me, New EventArgs)
       End If
     ElseIf Not IsNothing(Me.SelectedSkill) Then
-      Dim pcancelargs As New System.ComponentModel.CancelEventArgs
-      RaiseEvent OnSkillClicking(Me, pcancelargs)
-      If pcancelargs.Cancel = False Then
+      Dim cancelArgs As New System.ComponentModel.CancelEventArgs
+      RaiseEvent OnSkillClicking(Me, cancelArgs)
+      If cancelArgs.Cancel = False Then
         RaiseEvent OnSkillClicked(Me, New EventArgs)
       End If
     End If
@@ -565,10 +555,9 @@ Public Class SkillDatagrid
   End Sub
 
   Protected Overrides Sub OnMouseWheel(ByVal e As System.Windows.Forms.MouseEventArgs)
-    ' One wheel notch (Delta 120) gives -6, i.e. six rows up. A notch down gives +6.
+    ' One wheel notch moves six rows.
     Dim delta As Integer = CInt(-(e.Delta / 20))
-    ' A step that would pass either end is dropped whole, not clamped. Example: at Value 3, a
-    ' notch up does not move.
+    ' A step that would pass either end is dropped whole, not clamped.
     If delta <= 0 OrElse Me._oScrollBar.Value + delta <= Me._oScrollBar.Maximum Then
       If delta >= 0 OrElse Me._oScrollBar.Value + delta >= 0 Then
         Me._oScrollBar.Value += delta
