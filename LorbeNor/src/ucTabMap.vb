@@ -5,8 +5,6 @@ Public Class ucTabMap
 #Region "Declarations"
 
     Private Const X_POS_ICON As Integer = 2
-    Private oCurrentPlace As Place
-
 
 #End Region
 
@@ -124,8 +122,6 @@ Public Class ucTabMap
     End Sub
 
     Private Sub _Search()
-        Dim oPlaces As ArrayList = New ArrayList
-
         Try
             lstPlace.Items.Clear()
 
@@ -207,8 +203,6 @@ Public Class ucTabMap
                 ctype(sender, System.Windows.Forms.ListBox).ContextMenu = oContextMenu
                 oPlaceNpcSkill = lstPlace.Items(e.Index)
 
-                oPen = Pens.White
-
                 rc = e.Bounds
 
                 Using oBrush As New SolidBrush(TextBoxColor)
@@ -270,7 +264,7 @@ Public Class ucTabMap
         oGpsControl.ZoomIn()
     End Sub
 
-    Private Sub cmdZoom_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZoomOut.Click
+    Private Sub cmdZoomOut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZoomOut.Click
         ' Zoom 1 is the limit, so ZoomOut is not called there.
         If oGpsControl.Zoom <> 1 Then
             oGpsControl.ZoomOut()
@@ -278,28 +272,28 @@ Public Class ucTabMap
     End Sub
 
     ''' <summary>
-    ''' The menu is rebuilt from the selected item on every popup. With nothing selected, oPlace is
-    ''' Nothing, and the exception is logged after the menu has been cleared.
+    ''' The menu is rebuilt from the selected item on every popup. With nothing selected,
+    ''' oPlaceNpcSkill is Nothing, and the exception is logged after the menu has been cleared.
     ''' </summary>
     Private Sub oContextMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles oContextMenu.Popup
         Dim oMenuItem As MenuItem
         Try
-            Dim oPlace As PlaceNpcSkill = DirectCast(DirectCast(sender, ContextMenu).SourceControl, ListBox).SelectedItem
+            Dim oPlaceNpcSkill As PlaceNpcSkill = DirectCast(DirectCast(sender, ContextMenu).SourceControl, ListBox).SelectedItem
 
             oContextMenu.MenuItems.Clear()
 
-            If oPlace.Place IsNot Nothing Then
-                oMenuItem = New MenuItem("Search for skills at place: " & oPlace.Place.Name, AddressOf _SkillSearch)
+            If oPlaceNpcSkill.Place IsNot Nothing Then
+                oMenuItem = New MenuItem("Search for skills at place: " & oPlaceNpcSkill.Place.Name, AddressOf _SkillSearch)
                 oContextMenu.MenuItems.Add(oMenuItem)
             End If
 
-            If oPlace.Npc IsNot Nothing Then
-                oMenuItem = New MenuItem("Search for skills from npc: " & oPlace.Npc.Name, AddressOf _SkillSearch)
+            If oPlaceNpcSkill.Npc IsNot Nothing Then
+                oMenuItem = New MenuItem("Search for skills from npc: " & oPlaceNpcSkill.Npc.Name, AddressOf _SkillSearch)
                 oContextMenu.MenuItems.Add(oMenuItem)
             End If
 
-            If oPlace.Skill IsNot Nothing Then
-                oMenuItem = New MenuItem("Search for skill: " & oPlace.Skill.Name, AddressOf _SkillSearch)
+            If oPlaceNpcSkill.Skill IsNot Nothing Then
+                oMenuItem = New MenuItem("Search for skill: " & oPlaceNpcSkill.Skill.Name, AddressOf _SkillSearch)
                 oContextMenu.MenuItems.Add(oMenuItem)
             End If
 
@@ -310,14 +304,11 @@ Public Class ucTabMap
 
 
     Private Sub _SkillSearch(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim vstrName As String
+        Dim sMenuText As String
 
-        vstrName = CType(sender, MenuItem).Text
-        ' The skill name is read back from the menu text, so menu captions must keep the form
-        ' "label: name". LastIndexOf is 0-based and Mid is 1-based, so +3 skips the colon and the
-        ' space. For "Search for skill: Fire", the colon is at 16 and Mid starts at 19, giving
-        ' "Fire". The length argument runs past the end, so Mid returns the rest.
-        Call Current.RaiseSearchSkill(Mid(vstrName, vstrName.LastIndexOf(":") + 3, vstrName.Length - vstrName.LastIndexOf(":") + 3))
+        sMenuText = CType(sender, MenuItem).Text
+        ' The skill name is read back from the menu text, so menu captions must keep the form "label: name".
+        Call Current.RaiseSearchSkill(Mid(sMenuText, sMenuText.LastIndexOf(":") + 3, sMenuText.Length - sMenuText.LastIndexOf(":") + 3))
     End Sub
 
     ''' <summary>
