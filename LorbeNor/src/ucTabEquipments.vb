@@ -9,10 +9,8 @@ Public Class ucTabEquipments
 
 #Region " Variables "
     Private _oEquipment As Equipment
-    Private _iPlayerClassRuneBind As PlayerClassType = PlayerClassType.All
     Private _iEquipmentType As EquipmentType = EquipmentType.Head
     Private _oEquipementList As New ArrayList
-    Private _iImageSize As Integer
     Private _oRune As Equipment
 #End Region
 
@@ -248,31 +246,29 @@ Public Class ucTabEquipments
         ' The handler is detached so the selections made below do not overwrite the equipment's
         ' rune.
         RemoveHandler lstUpgrade1.SelectedIndexChanged, AddressOf lstUpgrade1_SelectedIndexChanged
-        Dim oEquipment As Equipment = _oEquipment.Upgrade1
+        Dim oCurrentUpgrade As Equipment = _oEquipment.Upgrade1
         Me.lstUpgrade1.Items.Clear()
         ' For armor the list shows runes, and entry 0 is a blank rune meaning "no rune". For
         ' weapons nothing is listed.
         If EquipmentTypeInfo.IsArmor(_iEquipmentType) Then
-            oEquipment = _oEquipment.Rune
+            oCurrentUpgrade = _oEquipment.Rune
             Me.lstUpgrade1.Items.Add(New Equipment(EquipmentType.Rune))
 
             ' With no rune defined, "None" is selected up front. The loop below then selects
             ' nothing more, because SelectedIndex is no longer -1.
-            If Not oEquipment.IsDefine Then
+            If Not oCurrentUpgrade.IsDefine Then
                 Me.lstUpgrade1.SelectedIndex = 0
             End If
 
-            Dim loadedRunes As Equipment
-            For Each loadedRunes In Database.Runes(Current.Player.PrimaryClass)
-                Me.lstUpgrade1.Items.Add(loadedRunes)
+            Dim oRune As Equipment
+            For Each oRune In Database.Runes(Current.Player.PrimaryClass)
+                Me.lstUpgrade1.Items.Add(oRune)
                 ' Only the first rune whose Code matches is selected. Later duplicates are added
                 ' but left unselected.
-                If Me.lstUpgrade1.SelectedIndex = -1 AndAlso oEquipment.Code = loadedRunes.Code Then
+                If Me.lstUpgrade1.SelectedIndex = -1 AndAlso oCurrentUpgrade.Code = oRune.Code Then
                     Me.lstUpgrade1.SelectedIndex = Me.lstUpgrade1.Items.Count - 1
                 End If
             Next
-
-        ElseIf EquipmentTypeInfo.IsWeapon(_iEquipmentType) Then
         End If
         AddHandler lstUpgrade1.SelectedIndexChanged, AddressOf lstUpgrade1_SelectedIndexChanged
     End Sub
@@ -351,12 +347,11 @@ Public Class ucTabEquipments
             e.Graphics.DrawString(oEquipment.Name, LabelTitleFont, If(EquipmentColor(oEquipment.RaretyType), Brushes.White), CSng(e.Bounds.X), CSng(e.Bounds.Y))
 
             Dim oModifier As Modifier
-            Dim iModifService As Integer = 1
+            Dim iModifierLine As Integer = 1
             For Each oModifier In oEquipment.Modifiers
-                ' Modifier n is drawn 13 pixels times n below the title. For example, the third
-                ' modifier starts at Y+39, and with ItemHeight 90 the sixth starts at Y+78.
-                e.Graphics.DrawString(oModifier.ToString, FontSmall, Brushes.White, e.Bounds.X + 10, e.Bounds.Y + iModifService * 13)
-                iModifService += 1
+                ' Modifier n is drawn 13 pixels times n below the title.
+                e.Graphics.DrawString(oModifier.ToString, FontSmall, Brushes.White, e.Bounds.X + 10, e.Bounds.Y + iModifierLine * 13)
+                iModifierLine += 1
             Next
         End If
     End Sub
@@ -387,8 +382,7 @@ Public Class ucTabEquipments
 
     Private Sub lstUpgrade1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstUpgrade1.DrawItem
         If e.Index >= 0 Then
-            ' The icon is a square as wide as the row is high. With ItemHeight 40, text starts 40
-            ' pixels in.
+            ' The icon is a square as wide as the row is high.
             Dim iImageSize As Integer = Me.lstUpgrade1.ItemHeight
             Dim iWidthImage As Integer = iImageSize
             Dim oHightlightBrush As Brush
@@ -421,10 +415,10 @@ Public Class ucTabEquipments
                 End If
                 e.Graphics.DrawString(oEquipment.Name, LabelTitleFont, Brushes.White, iWidthImage, e.Bounds.Y)
                 Dim oModifier As Modifier
-                Dim iModifService As Integer = 1
+                Dim iModifierLine As Integer = 1
                 For Each oModifier In oEquipment.Modifiers
-                    e.Graphics.DrawString(oModifier.ToString, FontSmall, Brushes.White, iWidthImage + 10, e.Bounds.Y + iModifService * 13)
-                    iModifService += 1
+                    e.Graphics.DrawString(oModifier.ToString, FontSmall, Brushes.White, iWidthImage + 10, e.Bounds.Y + iModifierLine * 13)
+                    iModifierLine += 1
                 Next
             End If
         End If
@@ -455,8 +449,7 @@ Public Class ucTabEquipments
         End If
         Dim oEquipBuild As New frmEquipmentBuilder()
         oEquipBuild.Equipment = oEquipment
-        Dim oResult As DialogResult = oEquipBuild.ShowDialog
-        If oResult = DialogResult.OK Then
+        If oEquipBuild.ShowDialog = DialogResult.OK Then
             ' A customized item with a name takes its Code from its cleaned name instead of the
             ' GUID.
             If oEquipment.RaretyType = RaretyType.Customized AndAlso oEquipment.Name.Length > 0 Then
@@ -480,8 +473,7 @@ Public Class ucTabEquipments
             ' afterwards.
             oEquipBuild.Equipment = DirectCast(Me.lstEquipment.SelectedItem, Equipment)
             Try
-                Dim oResult As DialogResult = oEquipBuild.ShowDialog
-                If oResult = DialogResult.OK Then
+                If oEquipBuild.ShowDialog = DialogResult.OK Then
                     Database.EquipmentsCustomListing.Sort(New EquipmentComparer)
                 End If
             Catch ex As Exception
@@ -499,7 +491,6 @@ Public Class ucTabEquipments
             oEquipBuild.Dispose()
         Catch ex As Exception
             LogError("cmdModify_Click", ex)
-            ' The exception is rethrown after logging, so the caller sees it.
             Throw
         End Try
     End Sub
@@ -523,13 +514,13 @@ Public Class ucTabEquipments
         Current.Account.IsRuneLock(_oRune.Code) = True
     End Sub
 
-    Private Sub _lockClass(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub _LockClass(ByVal sender As Object, ByVal e As EventArgs)
         If MessageBox.Show(String.Format("Are you sure you want to lock all runes for {0}?", Database.PlayerClass(Current.Player.PrimaryClass).Name), "Lock runes", MessageBoxButtons.OKCancel) = DialogResult.OK Then
             Current.Account.RuneLockAll(Current.Player.PrimaryClass)
         End If
     End Sub
 
-    Private Sub _lockAll(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub _LockAll(ByVal sender As Object, ByVal e As EventArgs)
         If MessageBox.Show("Are you sure you want to lock all runes?", "Lock runes", MessageBoxButtons.OKCancel) = DialogResult.OK Then
             Current.Account.RuneLockAll()
         End If
@@ -551,7 +542,7 @@ Public Class ucTabEquipments
         End If
     End Sub
 
-    Private Sub ucTabEquipments_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstUpgrade1.MouseDown
+    Private Sub lstUpgrade1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstUpgrade1.MouseDown
         ' The menu appears only for a right-click in account mode, and only when the click lands
         ' on an entry.
         If e.Button = MouseButtons.Right AndAlso Current.Mode = AppMode.Account Then
@@ -572,9 +563,9 @@ Public Class ucTabEquipments
                 Else
                     oMenuItem = New MenuItem("Lock rune " & _oRune.Name, AddressOf _Lock)
                     Me.oContextMenu.MenuItems.Add(oMenuItem)
-                    oMenuItem = New MenuItem("Lock all runes for " & Database.PlayerClass(Current.Player.PrimaryClass).Name, AddressOf _lockClass)
+                    oMenuItem = New MenuItem("Lock all runes for " & Database.PlayerClass(Current.Player.PrimaryClass).Name, AddressOf _LockClass)
                     Me.oContextMenu.MenuItems.Add(oMenuItem)
-                    oMenuItem = New MenuItem("Lock all runes ", AddressOf _lockAll)
+                    oMenuItem = New MenuItem("Lock all runes ", AddressOf _LockAll)
                     Me.oContextMenu.MenuItems.Add(oMenuItem)
                 End If
                 Me.oContextMenu.Show(Me.lstUpgrade1, New Point(e.X, e.Y))
