@@ -9,7 +9,7 @@ Public Class ucTabCharacter
 
 #Region "Private User Code"
 
-    Private Sub ucCharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ucTabCharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' These two subscriptions last for the control's whole lifetime. The player and
             ' tab-unload subscriptions are added and removed on each tab switch in _RegisterEvents
@@ -530,8 +530,7 @@ Public Class ucTabCharacter
 
     ''' <summary>
     ''' Characters that are invalid in file names are replaced. Assigning Text moves the caret, so
-    ''' its position is saved before the assignment and restored after it. When the cleaned text
-    ''' equals the current text, the assignment raises no further TextChanged.
+    ''' its position is saved before the assignment and restored after it.
     ''' </summary>
     Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
         Try
@@ -548,8 +547,6 @@ Public Class ucTabCharacter
 
     Private Sub lstPrimary_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstPrimary.SelectedValueChanged
         Try
-            ' With no selected item, the cast yields Nothing and reading Type throws. The
-            ' exception is caught and logged, and the player is left unchanged.
             Current.Player.PrimaryClass = CType(lstPrimary.SelectedItem, PlayerClass).Type
         Catch exc As Exception
             LogError("lstPrimary_SelectedValueChanged", exc)
@@ -616,21 +613,21 @@ Public Class ucTabCharacter
     Private Sub txtItemAttribute_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim oNumeric As NumericUpDown
-            Dim bCheck As Boolean
+            Dim bContinue As Boolean
 
             oNumeric = CType(sender, NumericUpDown)
             If oNumeric.Text = "" Then Exit Sub
 
-            bCheck = False
+            bContinue = False
             ' With custom equipment, changing an item score needs confirmation because it may
             ' replace equipment. Without custom equipment, the change is applied directly.
             If Current.Player.UseCustomEquipment Then
-                bCheck = MsgBox("By setting your rune here, this may cause your equipement to change. Want to continue?", MsgBoxStyle.OkCancel, "Delete equipment") = MsgBoxResult.Ok
+                bContinue = MsgBox("By setting your rune here, this may cause your equipement to change. Want to continue?", MsgBoxStyle.OkCancel, "Delete equipment") = MsgBoxResult.Ok
             Else
-                bCheck = True
+                bContinue = True
             End If
 
-            If bCheck Then
+            If bContinue Then
                 ' Item bonus scores are limited to the range 0 to 4, the same bound as the
                 ' designer Maximum of those boxes.
                 _ValidateAttribute(oNumeric, 4)
@@ -678,7 +675,6 @@ Public Class ucTabCharacter
     End Sub
 
     Private Sub cmdExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExport.Click
-        ' The export dialog is modal, so this tab is blocked until the dialog closes.
         Dim frm As New frmExport
         frm.ShowDialog()
         frm.Dispose()

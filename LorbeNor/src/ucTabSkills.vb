@@ -1,7 +1,6 @@
 Imports PriraFen
 Imports System.Globalization
 Imports System.Threading
-Imports System.Resources
 
 Public Class ucTabSkills
     Inherits System.Windows.Forms.UserControl
@@ -159,7 +158,7 @@ Public Class ucTabSkills
     End Sub
 
     Private Sub _BindPrimary()
-        Dim ixd As Int32 = 0
+        Dim iIndex As Int32 = 0
         Dim oAttribute As PlayerAttribute
         Try
             ' The handler is detached so that each SetSelected call does not launch a search.
@@ -170,9 +169,9 @@ Public Class ucTabSkills
             lstPrimary.Items.Clear()
             For Each oAttribute In Database.PlayerClass(_iPrimaryClass).PlayerAttributes
                 lstPrimary.Items.Add(oAttribute)
-                ' Every attribute starts selected; ixd is the index of the item just added.
-                lstPrimary.SetSelected(ixd, True)
-                ixd += 1
+                ' Every attribute starts selected; iIndex is the index of the item just added.
+                lstPrimary.SetSelected(iIndex, True)
+                iIndex += 1
             Next
 
             lstPrimary.DisplayMember = "Name"
@@ -184,7 +183,7 @@ Public Class ucTabSkills
     End Sub
 
     Private Sub _BindSecondary()
-        Dim ixd As Int32 = 0
+        Dim iIndex As Int32 = 0
         Dim oAttribute As PlayerAttribute
         Try
             RemoveHandler lstSecondary.SelectedIndexChanged, AddressOf Me.lstSecondary_SelectedIndexChanged
@@ -192,8 +191,8 @@ Public Class ucTabSkills
             lstSecondary.Items.Clear()
             For Each oAttribute In Database.PlayerClass(_iSecondaryClass).PlayerAttributes
                 lstSecondary.Items.Add(oAttribute)
-                lstSecondary.SetSelected(ixd, True)
-                ixd += 1
+                lstSecondary.SetSelected(iIndex, True)
+                iIndex += 1
             Next
 
             lstSecondary.DisplayMember = "Name"
@@ -321,7 +320,7 @@ Public Class ucTabSkills
         End Try
     End Sub
 
-    Private Sub _CurrentModeChanged(ByVal voModeOld As AppMode, ByVal voModeNew As AppMode)
+    Private Sub _CurrentModeChanged(ByVal viModeOld As AppMode, ByVal viModeNew As AppMode)
         Try
             _BindSearchControls()
             _PerformSearch()
@@ -477,7 +476,7 @@ Public Class ucTabSkills
     ''' check box changes.
     ''' </summary>
     Private Sub _Search()
-        Dim oSkillResult As ArrayList = New ArrayList
+        Dim oSkillResult As ArrayList
         Dim oSkills As IList
         Dim oSkillFilter As System.Collections.Specialized.StringCollection = New System.Collections.Specialized.StringCollection
         Dim oAttribute As PlayerAttribute
@@ -563,9 +562,7 @@ Public Class ucTabSkills
                 ' Passive skills are always displayed
                 oTmpHashTable.Add(PlayerClassType.All, Nothing)
 
-                ' Collects the attribute types of every checked class plus All. For example,
-                ' with only Monk checked the filter holds the Monk attribute types and the All
-                ' ones.
+                ' Collects the attribute types of every checked class plus All.
                 For Each oAttribute In Database.PlayerAttributeListing.Values
                     If oTmpHashTable.ContainsKey(oAttribute.PlayerClassType) Then
                         oSkillFilter.Add(oAttribute.Type.ToString)
@@ -591,9 +588,7 @@ Public Class ucTabSkills
     End Sub
 
     Private Sub _PerformSearch()
-        Static nCountSearch As Int32 = 0
         Try
-            nCountSearch += 1
             ' Any thread state other than Stopped counts as busy, so a request during a search
             ' only sets the restart flag. Several requests during one search collapse into a
             ' single rerun.
