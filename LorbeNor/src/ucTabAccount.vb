@@ -4,7 +4,6 @@ Imports PriraFen
 Imports PriraFen.Language
 Imports PriraFen.Database
 Imports PriraFen.Common
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' Account tab. It stays hidden until its tab is loaded in account mode, and it listens to account
@@ -90,7 +89,6 @@ Public Class ucTabAccount
     End Sub
 
     Private Sub _BindAccount()
-        Dim ala As New ArrayList
         Try
             ' Setting Text to a different value raises TextChanged, which writes the value back to
             ' the account. For fame it also refreshes the rank label.
@@ -287,15 +285,13 @@ Public Class ucTabAccount
                 Current.Account.SkillLockAll()
             End If
         End If
-        ' Runs on Cancel too. This is harmless, since it only re-reads the state.
         _BindUnlockAll()
     End Sub
 #End Region
 
 #Region "txtFame_TextChanged"
     Private Sub txtFame_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFame.TextChanged
-        ' Runs on every keystroke. MaxLength 9 limits entry to nine characters, for example at
-        ' most 999999999.
+        ' MaxLength 9 limits entry to nine characters.
         Current.Account.Fame = CleanNumber(txtFame.Text)
         lblRankValue.Text = Current.Account.Rank.ToString
     End Sub

@@ -1,9 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports PriraFen.frmMain
 Imports PriraFen
-Imports PriraFen.Resources
 
 Public Class ucTabTeams
 
