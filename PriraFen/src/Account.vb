@@ -15,7 +15,6 @@ Public Class Account
 	Private _sName As String
 	Private _sNote As String
 	Private _iFame As Integer
-	Private _iRank As Integer
 	Private _iFactionBaltazar As Integer
 
 	Private _oPlayer(NUMBER_PLAYER_PER_ACCOUNT - 1) As Player
@@ -428,7 +427,7 @@ Public Class Account
 		Dim vsCharacterLink As String
 		Dim vsRune As String
 		Dim vsUpgrade As String
-		Dim vsSkill As String
+		Dim vsCharacterName As String
 
 		' Every branch below must advance the reader, either through ReadElementString or Read, or
 		' the loops never end.
@@ -443,7 +442,6 @@ Public Class Account
 						Case "Note"
 							Note = reader.ReadElementString()
 						Case "Fame"
-							' CInt throws when the text is not numeric.
 							Fame = CInt(reader.ReadElementString())
 						Case "Faction"
 							Faction = CInt(reader.ReadElementString())
@@ -467,7 +465,6 @@ Public Class Account
 							End While
 
 						Case "Unlocks"
-							vi = 0
 							While Not (reader.NodeType = Xml.XmlNodeType.EndElement AndAlso reader.Name = "Unlocks") _
 							AndAlso reader.ReadState <> System.Xml.ReadState.EndOfFile
 								Select Case reader.Name
@@ -519,12 +516,10 @@ Public Class Account
 								End Select
 							End While
 						Case "PlayerName1", "PlayerName2", "PlayerName3", "PlayerName4"
-							If reader.Name.IndexOf("PlayerName") = 0 Then
-								' The trailing digit 1 to 4 selects slots 0 to 3.
-								vi = CInt(reader.Name.Substring(reader.Name.Length - 1))
-								vsSkill = reader.ReadElementString
-								_LoadPlayer(vi - 1, vsSkill)
-							End If
+							' The trailing digit 1 to 4 selects slots 0 to 3.
+							vi = CInt(reader.Name.Substring(reader.Name.Length - 1))
+							vsCharacterName = reader.ReadElementString
+							_LoadPlayer(vi - 1, vsCharacterName)
 						Case Else
 							reader.Read()
 					End Select
@@ -536,7 +531,7 @@ Public Class Account
 	End Sub
 
 	Public Sub Write(ByVal writer As System.Xml.XmlWriter)
-		Dim vc As Player
+		Dim oPlayer As Player
 
 		writer.WriteStartDocument(True)
 		writer.WriteStartElement("Account")
@@ -548,12 +543,12 @@ Public Class Account
 		End If
 		writer.WriteStartElement("Characters")
 		' A Character element is written for every slot, even an empty one.
-		For Each vc In Players
+		For Each oPlayer In Players
 			writer.WriteStartElement("Character")
 			' A player with an empty name is written like an empty slot.
-			If Not (vc Is Nothing) AndAlso vc.Name.Length > 0 Then
-				writer.WriteElementString("Name", vc.Name)
-				writer.WriteElementString("Link", vc.FileName)
+			If Not (oPlayer Is Nothing) AndAlso oPlayer.Name.Length > 0 Then
+				writer.WriteElementString("Name", oPlayer.Name)
+				writer.WriteElementString("Link", oPlayer.FileName)
 			End If
 			writer.WriteEndElement()
 		Next
