@@ -58,17 +58,17 @@ Public Class ImageManager
 #End Region  ' Member variables
 
 #Region " Public Function - Get "
-    Public Shared function GetImage(ByVal vsImageCode As String) As Image
-        Dim oImage as Object
+    Public Shared Function GetImage(ByVal vsImageCode As String) As Image
+        Dim oImage As Object
 
         ' If the image Hashtables have not been loaded then
         ' lets load the image path
         If _oImages Is Nothing Then
-            _LoadImagePath
+            _LoadImagePath()
         End If
 
         ' Case insensitivity
-        If vsImageCode is Nothing Then
+        If vsImageCode Is Nothing Then
             ' Nothing is looked up as an empty code, and like any unknown code it falls back to
             ' "na".
             vsImageCode = String.Empty
@@ -78,7 +78,7 @@ Public Class ImageManager
 
 
         SyncLock _oImages
-            If not _oImages.Contains(vsImageCode) Then
+            If Not _oImages.Contains(vsImageCode) Then
                 ' An unknown code returns the "na" image, and a missing "na" gives a new 1x1
                 ' bitmap, so the result is never Nothing. The nested call re-enters this lock on
                 ' the same thread, which Monitor allows.
@@ -98,8 +98,6 @@ Public Class ImageManager
                     ' load the image into memory now, as a 32 bpp copy: Mono draws no 24 bpp image
                     ' cut by a smaller picture box
                     oImage = New Bitmap(Image.FromFile(CType(oImage, String)))
-                    ' FYI the value inside a hashtable can be replace like any
-                    ' other without any problem
                     _oImages(vsImageCode) = oImage
                 End If
 
@@ -113,25 +111,25 @@ Public Class ImageManager
     End Function
 
     Public Shared Function GetImage(ByVal vsImageCode As String, ByVal viSize As Integer) As Image
-        Dim OrigImg As Image = GetImage(vsImageCode)
+        Dim oOriginalImage As Image = GetImage(vsImageCode)
         ' The result is always square, so non-square images are stretched. viSize must be greater
         ' than 0 or the Bitmap constructor throws.
-        Return New Bitmap(OrigImg, New Size(viSize, viSize))
+        Return New Bitmap(oOriginalImage, New Size(viSize, viSize))
     End Function
 
-    Public Shared Function GetCursor(ByVal voSkillName As String) As Cursor
+    Public Shared Function GetCursor(ByVal vsSkillCode As String) As Cursor
         ' With no account, the cursor uses the plain cached image.
-        Return GetCursor(voSkillName, Nothing)
+        Return GetCursor(vsSkillCode, Nothing)
     End Function
 
-    Public Shared Function GetCursor(ByVal voSkillName As String, ByVal voAccount As Account) As Cursor
-        Dim oCurserImage As Bitmap
+    Public Shared Function GetCursor(ByVal vsSkillCode As String, ByVal voAccount As Account) As Cursor
+        Dim oCursorImage As Bitmap
         Dim hCursor As IntPtr
 
-        oCurserImage = CType(GetImage(voSkillName, voAccount), Bitmap)
-        hCursor = oCurserImage.GetHicon
+        oCursorImage = CType(GetImage(vsSkillCode, voAccount), Bitmap)
+        hCursor = oCursorImage.GetHicon
         ' With an account the image is a tinted copy; without one it is the shared cached image.
-        If Not voAccount Is Nothing Then oCurserImage.Dispose()
+        If Not voAccount Is Nothing Then oCursorImage.Dispose()
 
         ' Under Mono an icon handle is no X cursor; the cursor is read back from the icon's bytes.
         If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
@@ -210,7 +208,6 @@ Public Class ImageManager
 
     Private Shared Sub _LoadAllImage()
         Dim iCount As Integer
-        Dim iEstimated As Integer = ESTIMATED_COUNT
 
         ' Notify the loading status ...
         ' We chained every knonw image.
@@ -246,10 +243,9 @@ Public Class ImageManager
 
                 ' Notify the loading status
                 iCount += 1
-                ' VB's / gives a Double, so 150 new loads report 150 / 600 = 0.25. Images already
-                ' loaded are not counted.
+                ' Images already loaded are not counted.
                 RaiseEvent LoadingStatus("ImageManager", _
-                    New StatusEventArgs(iCount / iEstimated))
+                    New StatusEventArgs(iCount / ESTIMATED_COUNT))
             End If
         Next
 
@@ -294,7 +290,7 @@ Public Class ImageManager
     ''' Draws the bitmap onto itself. Each output channel mixes R, G and B by its column, for
     ''' example red = 0.393R + 0.769G + 0.189B, and alpha passes through unchanged.
     ''' </summary>
-    Public Shared Sub BitmapToGrayScale(ByRef voBitmap As Bitmap)
+    Public Shared Sub BitmapToSepia(ByRef voBitmap As Bitmap)
         Dim oGraph As Graphics = Graphics.FromImage(voBitmap)
         Dim oAttr As ImageAttributes
         Dim oColorMatrix As ColorMatrix
@@ -331,7 +327,7 @@ Public Class ImageManager
         Return oResult
     End Function
 
-    ' Return the image with the option transparent set or not
+    ' Return the image with the option tinted set or not
     ' It the account is null let's call the least sophisticated method of all
     Public Shared Function GetImage(ByVal vsImageCode As String, ByVal voAccount As Account) As Image
         If voAccount Is Nothing Then
@@ -341,26 +337,26 @@ Public Class ImageManager
         End If
     End Function
 
-    Public Shared Function GetImage(ByVal vsImageCode As String, ByVal vbTransparent As Boolean) As Image
+    Public Shared Function GetImage(ByVal vsImageCode As String, ByVal vbTinted As Boolean) As Image
         ' Tinting works on this copy, so the cached image is never changed.
         Dim oBmp As New Bitmap(GetImage(vsImageCode))
 
-        If vbTransparent AndAlso Not vsImageCode Is Nothing AndAlso vsImageCode.Length > 0 Then
-            BitmapToGrayScale(oBmp)
+        If vbTinted AndAlso Not vsImageCode Is Nothing AndAlso vsImageCode.Length > 0 Then
+            BitmapToSepia(oBmp)
         End If
 
         Return oBmp
     End Function
 
-    Public Shared Function GetImage(ByVal vsImageCode As String, ByVal vbTransparent As Boolean, ByVal viSize As Integer) As Image
+    Public Shared Function GetImage(ByVal vsImageCode As String, ByVal vbTinted As Boolean, ByVal viSize As Integer) As Image
         ' The image is scaled to 60x60 before tinting, so any viSize above 60 is enlarged from
         ' those 60 pixels.
         Dim oSized As Image = GetImage(vsImageCode, 60)
         Dim oBmp As New Bitmap(oSized)
         oSized.Dispose()
 
-        If vbTransparent AndAlso Not vsImageCode Is Nothing AndAlso vsImageCode.Length > 0 Then
-            BitmapToGrayScale(oBmp)
+        If vbTinted AndAlso Not vsImageCode Is Nothing AndAlso vsImageCode.Length > 0 Then
+            BitmapToSepia(oBmp)
         End If
 
         Dim oResult As Image = _Resize(oBmp, viSize)
