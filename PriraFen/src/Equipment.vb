@@ -52,7 +52,7 @@ Partial Public Class Equipment
 	''' When False, CalculateModifierValue counts only negative Health modifiers; set per rune by
 	''' _SetInactiveBonus.
 	''' </summary>
-	Private ActiveBonus As Boolean = True
+	Private _bActiveBonus As Boolean = True
 	Private _bReadOnly As Boolean = True
 	Public Property [ReadOnly]() As Boolean
 		Get
@@ -333,18 +333,18 @@ Partial Public Class Equipment
 	''' </summary>
 	Private Sub _SetInactiveBonus()
 		If _oPlayer IsNot Nothing Then
-			Dim htClass As New Hashtable
+			Dim oClasses As New Hashtable
 			Dim iEquipmentType As EquipmentType
 			Dim oEquipment As Equipment
 			For Each iEquipmentType In System.Enum.GetValues(GetType(EquipmentType))
 				If EquipmentTypeInfo.IsArmor(iEquipmentType) Then
 					oEquipment = _oPlayer.Equipment(iEquipmentType).Rune
 					If oEquipment.[Class] <> String.Empty Then
-						If htClass.ContainsKey(oEquipment.[Class]) Then
-							oEquipment.ActiveBonus = False
+						If oClasses.ContainsKey(oEquipment.[Class]) Then
+							oEquipment._bActiveBonus = False
 						Else
-							htClass.Add(oEquipment.[Class], Nothing)
-							oEquipment.ActiveBonus = True
+							oClasses.Add(oEquipment.[Class], Nothing)
+							oEquipment._bActiveBonus = True
 						End If
 					End If
 				End If
@@ -435,7 +435,7 @@ Partial Public Class Equipment
 				If oMod.AttributeType = voModifier.AttributeType OrElse Not vbValidAttributeType Then
 					If oMod.DamageType = voModifier.DamageType OrElse Not vbValidDamageType Then
 						' An inactive item still counts negative Health modifiers.
-						If Me.ActiveBonus OrElse (oMod.Type = ModifierType.Health AndAlso oMod.Value < 0) Then
+						If Me._bActiveBonus OrElse (oMod.Type = ModifierType.Health AndAlso oMod.Value < 0) Then
 							' Modifiers tied to a character state or carrying Value2 are
 							' conditional and never added here.
 							If oMod.CharacterStateType = CharacterStateType.None AndAlso oMod.Value2 = 0 Then
@@ -652,7 +652,7 @@ Partial Public Class Equipment
 	''' Every non-empty token must occur in the lowercased name or in some modifier's lowercased
 	''' text. Tokens are not lowercased here, and an empty token list matches.
 	''' </summary>
-	Public Function Match1(ByVal vsSearchTokens() As String) As Boolean Implements ISearchable.Match
+	Public Function Match(ByVal vsSearchTokens() As String) As Boolean Implements ISearchable.Match
 		Dim bMatch As Boolean = True
 		Dim sToken As String
 		For Each sToken In vsSearchTokens
@@ -683,24 +683,24 @@ Partial Public Class Equipment
 	''' voPlayer must be set.
 	''' </summary>
 	Public Shared Function FilterRequirement(ByVal voEquipments As IEnumerable, ByVal voPlayer As Player) As ArrayList
-		Dim Results As New ArrayList
+		Dim oResults As New ArrayList
 		Dim iClass As PlayerClassType
-		For Each Equipment As Equipment In voEquipments
-			iClass = Equipment.RequirementClass
+		For Each oEquipment As Equipment In voEquipments
+			iClass = oEquipment.RequirementClass
 			If iClass = PlayerClassType.All OrElse iClass = voPlayer.PrimaryClass OrElse iClass = voPlayer.SecondaryClass Then
 				Dim bValid As Boolean = True
-				For Each oModifier As Modifier In Equipment.Modifiers
+				For Each oModifier As Modifier In oEquipment.Modifiers
 					If oModifier.ReqLevel <> 0 AndAlso oModifier.AttributeType <> PlayerAttributeType.None AndAlso oModifier.ReqLevel > voPlayer.AttributeTotal(oModifier.AttributeType) Then
 						bValid = False
 						Exit For
 					End If
 				Next
 				If bValid Then
-					Results.Add(Equipment)
+					oResults.Add(oEquipment)
 				End If
 			End If
 		Next
-		Return Results
+		Return oResults
 
 	End Function
 #End Region
