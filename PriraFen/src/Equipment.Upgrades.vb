@@ -11,9 +11,7 @@ Partial Public Class Equipment
   Private _oUpgrades() As Upgrade
   Private _iModifiedCount As Integer
 
-
 #Region " Constructor & Init "
-
 
   Private Sub _Init()
     _iRarety = RaretyType.White
@@ -69,19 +67,17 @@ Partial Public Class Equipment
 
 #Region " Properties "
 
-
-
   Public ReadOnly Property FullName() As String
     Get
       ' A Weapon has no genus here, so its FullName starts with "Unknown".
-      Return GENUS.ToString + " " + SpaceString(Type.ToString())
+      Return Genus.ToString + " " + SpaceString(Type.ToString())
     End Get
   End Property
 
   ''' <summary>
   ''' Weapon and any kind not listed map to Genus.Unknown.
   ''' </summary>
-  Public Readonly Property GENUS() As Genus
+  Public ReadOnly Property Genus() As Genus
     Get
       Select Case Type
         Case EquipmentType.Head
@@ -128,11 +124,6 @@ Partial Public Class Equipment
       End If
     End Set
   End Property
-
-
-
-
-
 
 #End Region
 
