@@ -27,13 +27,13 @@ Public Class Modifier
 #End Region
 
   ''' <summary>
-  ''' Assigning Nothing to an Integer stores 0. Type and the owner references are not reset here.
+  ''' Type and the owner references are not reset here.
   ''' </summary>
   Private Sub _Init()
     _iDamageType = DamageType.All
     _iCharacterState = CharacterStateType.None
-    _iValue = Nothing
-    _iValue2 = Nothing
+    _iValue = 0
+    _iValue2 = 0
     _iAttribute = PlayerAttributeType.None
     _oRequirement = New Requirement()
   End Sub
@@ -234,11 +234,11 @@ Public Class Modifier
   ''' </summary>
   Public ReadOnly Property EquipmentType() As EquipmentType
     Get
-      Dim loType As EquipmentType
+      Dim liType As EquipmentType
 
-      If _oEquipment IsNot Nothing Then loType = _oEquipment.Type
+      If _oEquipment IsNot Nothing Then liType = _oEquipment.Type
 
-      Return loType
+      Return liType
     End Get
   End Property
 
@@ -246,16 +246,16 @@ Public Class Modifier
   ''' Values, requirement level and state are ignored, so two Damage modifiers of the same damage
   ''' type are equal even with different ranges. A Nothing argument throws.
   ''' </summary>
-  Public Function Equals(ByVal voModifer As Modifier) As Boolean
-    Return voModifer.Type = Me.Type AndAlso voModifer.DamageType = Me.DamageType AndAlso voModifer.AttributeType = Me.AttributeType
+  Public Function Equals(ByVal voModifier As Modifier) As Boolean
+    Return voModifier.Type = Me.Type AndAlso voModifier.DamageType = Me.DamageType AndAlso voModifier.AttributeType = Me.AttributeType
   End Function
 
   ''' <summary>
   ''' Type is assigned first because its setter runs _Init, which would wipe anything copied before
   ''' it. The player reference is not carried over.
   ''' </summary>
-  Public Function Clone(ByVal viNewEquipment As Equipment) As Modifier
-    Dim loNew As New Modifier(Nothing, viNewEquipment)
+  Public Function Clone(ByVal voNewEquipment As Equipment) As Modifier
+    Dim loNew As New Modifier(Nothing, voNewEquipment)
 
     loNew.Type = Me.Type
     loNew._iCharacterState = Me._iCharacterState
@@ -496,7 +496,7 @@ Public Class Modifier
               Case (reader.Name = "Type")
                 ' Routed through DamageType, so for types other than Damage and ConvertDamage this
                 ' fills the requirement's damage type.
-                Me.DamageType = CInt([Enum].Parse(GetType(DamageType), reader.ReadElementString()))
+                Me.DamageType = CType([Enum].Parse(GetType(DamageType), reader.ReadElementString()), DamageType)
               Case (reader.Name = "Minimun")
                 Me.Value = CInt(reader.ReadElementString())
               Case (reader.Name = "Maximun")
@@ -511,7 +511,7 @@ Public Class Modifier
             Select Case True
               Case (reader.Name = "ID")
                 ' For Damage, Energy and Armor the parsed attribute lands in the requirement.
-                Me.AttributeType = [Enum].Parse(GetType(PlayerAttributeType), reader.ReadElementString())
+                Me.AttributeType = CType([Enum].Parse(GetType(PlayerAttributeType), reader.ReadElementString()), PlayerAttributeType)
               Case (reader.Name = "Value")
                 Me.Value = CInt(reader.ReadElementString())
               Case Else
@@ -522,8 +522,8 @@ Public Class Modifier
           ' Regeneration stores Value in a Pips attribute on an empty element, while plain Energy
           ' carries Value as text. The element name alone does not tell them apart.
           If reader.AttributeCount > 0 Then
-            Dim lsAttributes As String = reader.GetAttribute("Pips")
-            If lsAttributes IsNot Nothing Then Me.Value = CInt(lsAttributes)
+            Dim lsPips As String = reader.GetAttribute("Pips")
+            If lsPips IsNot Nothing Then Me.Value = CInt(lsPips)
             reader.Read()
           Else
             Me.Value = CInt(reader.ReadElementString())
@@ -531,9 +531,9 @@ Public Class Modifier
 
         Case (reader.Name = "Health" AndAlso reader.NodeType = XmlNodeType.Element)
           If reader.AttributeCount > 0 Then
-            Dim lsAttributes As String = reader.GetAttribute("Pips")
-            If lsAttributes IsNot Nothing Then
-              Me.Value = CInt(lsAttributes)
+            Dim lsPips As String = reader.GetAttribute("Pips")
+            If lsPips IsNot Nothing Then
+              Me.Value = CInt(lsPips)
               reader.Read()
             End If
           Else
@@ -554,10 +554,10 @@ Public Class Modifier
               Case (reader.Name = "Value" AndAlso reader.NodeType = XmlNodeType.Element)
                 Me.Value = CInt(reader.ReadElementString())
               Case (reader.Name = "TargetState" AndAlso reader.NodeType = XmlNodeType.Element)
-                Dim lsTmp As String = reader.ReadElementString()
+                Dim lsState As String = reader.ReadElementString()
                 ' An unknown state name falls back to KnockedDown instead of throwing.
-                If [Enum].IsDefined(GetType(CharacterStateType), lsTmp) Then
-                  Me.CharacterStateType = [Enum].Parse(GetType(CharacterStateType), (lsTmp))
+                If [Enum].IsDefined(GetType(CharacterStateType), lsState) Then
+                  Me.CharacterStateType = CType([Enum].Parse(GetType(CharacterStateType), lsState), CharacterStateType)
                 Else
                   Me.CharacterStateType = CharacterStateType.KnockedDown
                 End If
