@@ -8,9 +8,9 @@ Public Class Requirement
         MyBase.New()
     End Sub
 
-    Public Sub New(ByVal viRequirement As RequirementType)
+    Public Sub New(ByVal viRequirementType As RequirementType)
         MyBase.New()
-        _iType = viRequirement
+        _iType = viRequirementType
     End Sub
 
     Private _iType As RequirementType
@@ -156,7 +156,6 @@ Public Class Requirement
         loReq.CharacterStateType = Me.CharacterStateType
         loReq.ClassType = Me.ClassType
         loReq.DamageType = Me.DamageType
-        loReq.SpellType = Me.SpellType
         loReq.SpellType = Me.SpellType
         loReq.Type = Me.Type
         loReq.Value = Me.Value

@@ -56,11 +56,11 @@ Public Class Team
          Return _oPlayer(viPlayerNumber)
       End Get
       Set(ByVal value As Player)
-         Dim lChanged As Boolean
+         Dim bChanged As Boolean
          If value Is Nothing Then
             If _oPlayer(viPlayerNumber) IsNot Nothing Then
                _oPlayer(viPlayerNumber) = value
-               lChanged = True
+               bChanged = True
             End If
          Else
             ' When another slot already holds the same player, that existing instance is copied
@@ -69,7 +69,7 @@ Public Class Team
                If i <> viPlayerNumber Then
                   If PriraFen.Player.SamePlayer(_oPlayer(i), value) Then
                      _oPlayer(viPlayerNumber) = _oPlayer(i)
-                     lChanged = True
+                     bChanged = True
                   End If
                End If
             Next
@@ -79,11 +79,11 @@ Public Class Team
                _oPlayer(viPlayerNumber).Name <> value.Name Then
 
                _oPlayer(viPlayerNumber) = value
-               lChanged = True
+               bChanged = True
             End If
          End If
 
-         If lChanged Then
+         If bChanged Then
             ' Listeners get TeamChanged before SaveTeam runs.
             Dirty = True
             SaveTeam(Me)
