@@ -3,7 +3,6 @@
 ''' not by the order in which runes are added.
 ''' </summary>
 Public Class Rune
-    ' Methods
     Public Shared Function LoadRun() As SortedList
         Dim loSortedList As New SortedList
 
@@ -17,7 +16,7 @@ Public Class Rune
                 loRune.Name = "Rune of Minor " & loAttrib.Name
                 loRune.Modifier(0).Type = ModifierType.Attribute
                 loRune.Modifier(0).AttributeType = loAttrib.Type
-                loRune.Modifiers(0).Value = 1
+                loRune.Modifier(0).Value = 1
                 loRune.RequirementClass = loAttrib.PlayerClassType
                 ' The image depends only on the owning class and the tier, so all runes of one
                 ' class and tier share an image.
@@ -31,9 +30,9 @@ Public Class Rune
                 loRune.Name = "Rune of Major " & loAttrib.Name
                 loRune.Modifier(0).Type = ModifierType.Attribute
                 loRune.Modifier(0).AttributeType = loAttrib.Type
-                loRune.Modifiers(0).Value = 2
+                loRune.Modifier(0).Value = 2
                 loRune.Modifier(1).Type = ModifierType.Health
-                loRune.Modifiers(1).Value = -50
+                loRune.Modifier(1).Value = -50
                 loRune.RequirementClass = loAttrib.PlayerClassType
                 loRune.ImageCode = loAttrib.PlayerClass.Type.ToString.ToLower & "_major"
                 loRune.Code = "rune2" & loAttrib.Type.ToString
@@ -45,9 +44,9 @@ Public Class Rune
                 loRune.Name = "Rune of Superior " & loAttrib.Name
                 loRune.Modifier(0).Type = ModifierType.Attribute
                 loRune.Modifier(0).AttributeType = loAttrib.Type
-                loRune.Modifiers(0).Value = 3
+                loRune.Modifier(0).Value = 3
                 loRune.Modifier(1).Type = ModifierType.Health
-                loRune.Modifiers(1).Value = -75
+                loRune.Modifier(1).Value = -75
                 loRune.RequirementClass = loAttrib.PlayerClassType
                 loRune.ImageCode = loAttrib.PlayerClass.Type.ToString.ToLower & "_superior"
                 loRune.Code = "rune3" & loAttrib.Type.ToString
@@ -74,7 +73,6 @@ Public Class Rune
         loRunePieceAbsorption.Name = "Rune of Major Absorption"
         loRunePieceAbsorption.Modifier(0).Type = ModifierType.Absorption
         loRunePieceAbsorption.Modifier(0).Value = 2
-        loRunePieceAbsorption.Modifiers(0).Value = 2
         loRunePieceAbsorption.RequirementClass = PlayerClassType.Warrior
         loRunePieceAbsorption.ImageCode = "absorption_major"
         loRunePieceAbsorption.Code = "runeXAbsorption2"
@@ -86,7 +84,6 @@ Public Class Rune
         loRunePieceAbsorption.Name = "Rune of Superior Absorption"
         loRunePieceAbsorption.Modifier(0).Type = ModifierType.Absorption
         loRunePieceAbsorption.Modifier(0).Value = 3
-        loRunePieceAbsorption.Modifiers(0).Value = 3
         loRunePieceAbsorption.RequirementClass = PlayerClassType.Warrior
         loRunePieceAbsorption.ImageCode = "absorption_superior"
         loRunePieceAbsorption.Code = "runeXAbsorption3"
@@ -109,7 +106,7 @@ Public Class Rune
         loRunePieceVigor.Type = EquipmentType.Rune
         loRunePieceVigor.Name = "Rune of Major Vigor"
         loRunePieceVigor.Modifier(0).Type = ModifierType.Health
-        loRunePieceVigor.Modifiers(0).Value = 41
+        loRunePieceVigor.Modifier(0).Value = 41
         loRunePieceVigor.ImageCode = "vigor_major"
         loRunePieceVigor.Code = "runeXVigor2"
         loRunePieceVigor.Class = "Vigor"
@@ -119,7 +116,7 @@ Public Class Rune
         loRunePieceVigor.Type = EquipmentType.Rune
         loRunePieceVigor.Name = "Rune of Superior Vigor"
         loRunePieceVigor.Modifier(0).Type = ModifierType.Health
-        loRunePieceVigor.Modifiers(0).Value = 50
+        loRunePieceVigor.Modifier(0).Value = 50
         loRunePieceVigor.ImageCode = "vigor_superior"
         loRunePieceVigor.Code = "runeXVigor3"
         loRunePieceVigor.Class = "Vigor"

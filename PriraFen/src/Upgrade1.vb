@@ -13,14 +13,6 @@ Public Class Upgrade1
         ' Keeps two threads from adding to the shared list at the same time.
         SyncLock "Upgrade"
             oUpgrade = New SortedList()
-            Dim loEquip As Equipment
-            loEquip = New Equipment()
-            loEquip.Type = EquipmentType.Upgrade1
-            loEquip.WeaponType = WeaponType.Axe
-            Dim loMod As Modifier
-            loMod = loEquip.Modifier(0)
-            loMod.Type = ModifierType.Lengthen
-            loMod.CharacterStateType = CharacterStateType.Bleeding
 
             ' The same name can appear under several weapon types because the weapon type is part
             ' of the key. Two names that clean to the same text under one weapon type would
