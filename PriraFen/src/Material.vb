@@ -1,5 +1,5 @@
 ''' <summary>
-''' Equipment's constructor gives each item an empty Material, so Code and Name may both be Nothing.
+''' A crafting material: code and display name.
 ''' </summary>
 Public Class Material
 
