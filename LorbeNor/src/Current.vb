@@ -14,7 +14,7 @@ Public Class Current
     Public Shared Event CurrentPlaceChanged(ByVal voPlaceOld As Place, ByVal voPlaceNew As Place)
     Public Shared Event CurrentSkillSelectedChanged(ByVal vsImgName As String)
     Public Shared Event CurrentTeamChanged(ByVal voTeamOld As Team, ByVal voTeamNew As Team)
-    Public Shared Event CurrentModeChanged(ByVal voModeOld As AppMode, ByVal voModeNew As AppMode)
+    Public Shared Event CurrentModeChanged(ByVal viModeOld As AppMode, ByVal viModeNew As AppMode)
 
     Private Shared _oPlace As Place
     Private Shared _oTeam As Team
@@ -38,9 +38,9 @@ Public Class Current
     Public Shared Property Place() As Place
         Set(ByVal Value As Place)
             ' Unlike Team, this always raises, even when the value is unchanged.
-            Dim oo As Place = _oPlace
+            Dim oOld As Place = _oPlace
             _oPlace = Value
-            RaiseEvent CurrentPlaceChanged(oo, Value)
+            RaiseEvent CurrentPlaceChanged(oOld, Value)
         End Set
         Get
             Return _oPlace
@@ -51,10 +51,10 @@ Public Class Current
             ' A Nothing value always passes and can raise the event again. An equal team is
             ' skipped.
             If Value Is Nothing OrElse Not Value.Equals(_oTeam) Then
-                Dim voOldTeam As Team = _oTeam
+                Dim oOld As Team = _oTeam
                 _oTeam = Value
                 If Not vbDontRaiseEvent Then
-                    RaiseEvent CurrentTeamChanged(voOldTeam, Value)
+                    RaiseEvent CurrentTeamChanged(oOld, Value)
                 End If
             End If
         End Set
@@ -78,10 +78,10 @@ Public Class Current
 
     Public Shared Property Skill() As Skill
 		Set(ByVal Value As Skill)
-            Dim voOld As Skill = _oSkill
+            Dim oOld As Skill = _oSkill
 			_oSkill = Value
 			' Always raises, even for the same skill.
-			RaiseEvent CurrentSkillChanged(voOld, Value)
+			RaiseEvent CurrentSkillChanged(oOld, Value)
 		End Set
 		Get
 			Return _oSkill
@@ -111,10 +111,10 @@ Public Class Current
             ' Nothing is ignored, so once a player is set it can only be replaced, never cleared.
             ' The previous player is saved before handlers run, so they never see unsaved state.
             If Not Value Is Nothing AndAlso Not Value.Equals(_oPlayer) Then
-                Dim voOld As Player = _oPlayer
+                Dim oOld As Player = _oPlayer
                 _oPlayer = Value
-                If Not voOld Is Nothing Then Database.SaveCharacter(voOld)
-                RaiseEvent CurrentPlayerChanged(voOld, Value)
+                If Not oOld Is Nothing Then Database.SaveCharacter(oOld)
+                RaiseEvent CurrentPlayerChanged(oOld, Value)
             End If
         End Set
         Get
@@ -135,7 +135,7 @@ Public Class Current
     End Property
     Public Shared Property Mode() As AppMode
         Set(ByVal Value As AppMode)
-            Dim ifOLD As AppMode = _iModeCurrent
+            Dim iOld As AppMode = _iModeCurrent
             If Not Value = _iModeCurrent Then
                 _iModeCurrent = Value
                 ' The config is saved only when its stored mode differs, so setting a mode the
@@ -144,7 +144,7 @@ Public Class Current
                     Database.CurrentConfig.Mode = Value
                     Database.SaveConfig()
                 End If
-                RaiseEvent CurrentModeChanged(ifOLD, Value)
+                RaiseEvent CurrentModeChanged(iOld, Value)
             End If
         End Set
         Get
@@ -201,13 +201,13 @@ Public Class Current
         ' Restoring first keeps images replaced by the previous language from lingering when the
         ' new pack lacks them.
         ImageManager.RestoreImages()
-        Dim odirLang As New System.IO.DirectoryInfo(Application.StartupPath & "\lang\" & _oPack.CodeTruncated & "\images\")
+        Dim oDirLang As New System.IO.DirectoryInfo(Application.StartupPath & "\lang\" & _oPack.CodeTruncated & "\images\")
         Try
-            If odirLang.Exists Then
+            If oDirLang.Exists Then
                 ' Only .jpg files are applied. Any IO error stops the loop, leaving earlier
                 ' replacements in place.
-                For Each of2 As System.IO.FileInfo In odirLang.GetFiles("*.jpg")
-                    ImageManager.ReplaceImage(ImageManager.GetFileNameCode(of2), of2.FullName)
+                For Each oFile As System.IO.FileInfo In oDirLang.GetFiles("*.jpg")
+                    ImageManager.ReplaceImage(ImageManager.GetFileNameCode(oFile), oFile.FullName)
                 Next
             End If
         Catch ex As Exception
