@@ -22,10 +22,10 @@ Partial Public Class frmMain
             ' ------------ Language Stuff --------------
             Try
                 ''Parse the available language pack
-                Dim loLanguagePack As String() = PriraFen.Database.LanguagePackListing()
-                For Each loLanguage As String In loLanguagePack
-                    If loLanguage <> String.Empty Then
-                        oMenuLanguage.MenuItems.Add(loLanguage, AddressOf oMenuLanguage_Click)
+                Dim sLanguages As String() = PriraFen.Database.LanguagePackListing()
+                For Each sLanguage As String In sLanguages
+                    If sLanguage <> String.Empty Then
+                        oMenuLanguage.MenuItems.Add(sLanguage, AddressOf oMenuLanguage_Click)
                     End If
                 Next
 
@@ -107,10 +107,8 @@ Partial Public Class frmMain
         System.Management.ManagementObjectSearcher("Select * from Win32_Processor")
         Dim moCollection As System.Management.ManagementObjectCollection = moSearcher.Get
         Dim mo As System.Management.ManagementObject
-        Dim ProcessorId As String
         For Each mo In moCollection
-            ProcessorId = mo("ProcessorID")
-            Return ProcessorId
+            Return mo("ProcessorID")
         Next
         Return String.Empty
     End Function
@@ -140,13 +138,13 @@ Partial Public Class frmMain
             _RegisterEvents()
 
             '-- Bind Characters Selection and Skill --
-            Dim viMode As PriraFen.AppMode = Current.Mode
-            ' The mode is set to 0 and then back to the saved value so that it changes twice.
+            Dim iMode As PriraFen.AppMode = Current.Mode
+            ' The mode is set to None and then back to the saved value so that it changes twice.
             ' _RegisterEvents has already run, so _CurrentModeChanged binds the mode menus, the
             ' player and the toolbars for the real mode. Moving this above _RegisterEvents would
             ' leave nothing listening.
-            Current.Mode = CType(0, Integer)
-            Current.Mode = viMode
+            Current.Mode = AppMode.None
+            Current.Mode = iMode
 
             '-- Set Current Tab --
             _BindTabs()
@@ -195,9 +193,6 @@ Partial Public Class frmMain
                         oMenuToolsUpdates_Click(Nothing, Nothing)
                     End If
                 Case PriraFen.UpdateType.OnceMonth
-                    ' AddMonths keeps the day of month where possible and otherwise clamps it to
-                    ' the last day of the target month. A check made on the 31st is due again on
-                    ' the last day of a shorter month.
                     If Not PriraFen.Database.CurrentConfig.LastUpdate.AddMonths(1) > Date.Now.Date Then
                         oMenuToolsUpdates_Click(Nothing, Nothing)
                     End If
@@ -354,22 +349,22 @@ Partial Public Class frmMain
 
     Private Sub _BindRecent()
         Try
-            Dim oIcon As MenuItem
+            Dim oMenuItem As MenuItem
             For Each sPlayerName As String In PriraFen.Database.LastCharacter
                 ' The menu text is the stored name. _OpenPlayerWithName loads by that text, so it
                 ' must not be changed for display.
-                oIcon = New MenuItem(sPlayerName, New EventHandler(AddressOf _OpenPlayerWithName))
-                Me.oMenuFileRecentCharacter.MenuItems.Add(oIcon)
+                oMenuItem = New MenuItem(sPlayerName, New EventHandler(AddressOf _OpenPlayerWithName))
+                Me.oMenuFileRecentCharacter.MenuItems.Add(oMenuItem)
             Next
 
             For Each sAccountName As String In PriraFen.Database.LastAccount
-                oIcon = New MenuItem(sAccountName, New EventHandler(AddressOf _OpenAccountWithName))
-                Me.oMenuFileRecentAccount.MenuItems.Add(oIcon)
+                oMenuItem = New MenuItem(sAccountName, New EventHandler(AddressOf _OpenAccountWithName))
+                Me.oMenuFileRecentAccount.MenuItems.Add(oMenuItem)
             Next
 
             For Each sTeamName As String In PriraFen.Database.LastTeam
-                oIcon = New MenuItem(sTeamName, New EventHandler(AddressOf _OpenTeamWithName))
-                Me.oMenuFileRecentTeam.MenuItems.Add(oIcon)
+                oMenuItem = New MenuItem(sTeamName, New EventHandler(AddressOf _OpenTeamWithName))
+                Me.oMenuFileRecentTeam.MenuItems.Add(oMenuItem)
             Next
         Catch moEx As Exception
             LogError("frmMain", moEx)
@@ -490,13 +485,13 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Change the selected player
     ''' </summary>
-    ''' <param name="voModeOld">Old Mode used</param>
-    ''' <param name="voModeNew">New Mode used</param>
-    Private Sub _CurrentModeChanged(ByVal voModeOld As AppMode, ByVal voModeNew As AppMode)
+    ''' <param name="viModeOld">Old Mode used</param>
+    ''' <param name="viModeNew">New Mode used</param>
+    Private Sub _CurrentModeChanged(ByVal viModeOld As AppMode, ByVal viModeNew As AppMode)
         Try
             ' Nothing is saved when leaving None, because there was no previous mode's data to
             ' store.
-            If Not voModeOld = AppMode.None Then
+            If Not viModeOld = AppMode.None Then
 
                 SaveAll()
             End If
@@ -560,32 +555,32 @@ Partial Public Class frmMain
     End Function
 
     Private Sub _SetTabsPictureBox(ByVal viTabs As Tabs, ByVal vbSelected As Boolean)
-        Dim vsSelected As String = ""
+        Dim sSuffix As String = ""
         ' The "_r" suffix selects the highlighted image of the same button.
-        If vbSelected Then vsSelected = "_r"
+        If vbSelected Then sSuffix = "_r"
 
         Select Case viTabs
             Case Tabs.Account
                 If Current.Mode = AppMode.Account Then
-                    oTabAccount.Image = PriraFen.ImageManager.GetImage("btn_account" & vsSelected)
+                    oTabAccount.Image = PriraFen.ImageManager.GetImage("btn_account" & sSuffix)
                     ' Each box takes its image's width so that _OrderTabs can place the buttons
                     ' edge to edge.
                     oTabAccount.Width = oTabAccount.Image.Width
                 Else
-                    oTabTeam.Image = PriraFen.ImageManager.GetImage("btn_teams" & vsSelected)
+                    oTabTeam.Image = PriraFen.ImageManager.GetImage("btn_teams" & sSuffix)
                     oTabTeam.Width = oTabTeam.Image.Width
                 End If
             Case Tabs.Character
-                oTabCharacter.Image = PriraFen.ImageManager.GetImage("btn_character" & vsSelected)
+                oTabCharacter.Image = PriraFen.ImageManager.GetImage("btn_character" & sSuffix)
                 oTabCharacter.Width = oTabCharacter.Image.Width
             Case Tabs.Equipments
-                oTabEquipments.Image = PriraFen.ImageManager.GetImage("btn_equipments" & vsSelected)
+                oTabEquipments.Image = PriraFen.ImageManager.GetImage("btn_equipments" & sSuffix)
                 oTabEquipments.Width = oTabEquipments.Image.Width
             Case Tabs.Skills
-                oTabSkills.Image = PriraFen.ImageManager.GetImage("btn_skills" & vsSelected)
+                oTabSkills.Image = PriraFen.ImageManager.GetImage("btn_skills" & sSuffix)
                 oTabSkills.Width = oTabSkills.Image.Width
             Case Tabs.Map
-                oTabMap.Image = PriraFen.ImageManager.GetImage("btn_map" & vsSelected)
+                oTabMap.Image = PriraFen.ImageManager.GetImage("btn_map" & sSuffix)
                 oTabMap.Width = oTabMap.Image.Width
         End Select
     End Sub
@@ -614,16 +609,16 @@ Partial Public Class frmMain
         ' Tabs are laid out left to right from x 20 at y 2, each starting where the previous one
         ' ends. For example, widths 80 and 90 put the first two at x 20 and x 100, and the third
         ' at x 190.
-        Dim viX As Integer = 20
-        Dim viY As Integer = 2
+        Dim iX As Integer = 20
+        Dim iY As Integer = 2
 
         Try
-            For Each viTabs As Tabs In voTabs
-                Dim oPicture As PictureBox = Me._GetTabsPictureBox(viTabs)
+            For Each iTab As Tabs In voTabs
+                Dim oPicture As PictureBox = Me._GetTabsPictureBox(iTab)
                 ' The Tag holds the Tabs value that oTab_Click reads back.
-                oPicture.Tag = viTabs
-                oPicture.Location = New System.Drawing.Point(viX, viY)
-                viX += oPicture.Width
+                oPicture.Tag = iTab
+                oPicture.Location = New System.Drawing.Point(iX, iY)
+                iX += oPicture.Width
             Next
 
             ' The account and team boxes share the Account slot, so exactly one of them is shown,
@@ -661,17 +656,17 @@ Partial Public Class frmMain
         Me.SelectToolbarSkill(Nothing)
     End Sub
 
-    Private Sub SetCursor(ByVal voSkillCode As String)
+    Private Sub SetCursor(ByVal vsSkillCode As String)
         ' A missing or empty code restores the default cursor.
-        If IsNothing(voSkillCode) OrElse voSkillCode.Length = 0 Then
+        If IsNothing(vsSkillCode) OrElse vsSkillCode.Length = 0 Then
             Me.Cursor = Cursors.Default
         Else
             If Current.Mode = AppMode.Account Then
                 ' Only account mode passes the account to GetCursor. Team mode calls it with the
                 ' code alone.
-                Me.Cursor = PriraFen.ImageManager.GetCursor(voSkillCode, Current.Account(False))
+                Me.Cursor = PriraFen.ImageManager.GetCursor(vsSkillCode, Current.Account(False))
             Else
-                Me.Cursor = PriraFen.ImageManager.GetCursor(voSkillCode)
+                Me.Cursor = PriraFen.ImageManager.GetCursor(vsSkillCode)
             End If
         End If
     End Sub

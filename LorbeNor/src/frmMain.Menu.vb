@@ -13,9 +13,6 @@ Imports System.Xml
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
-#Region " Windows Form Designer generated code "
-
-#End Region
 
     Public Function OpenTeam() As Team
         Try
@@ -69,10 +66,10 @@ Partial Public Class frmMain
                     Current.Mode = AppMode.Account
 
                 Else
-                    ' save current team if needed
+                    ' save current account
                     SaveAll()
                 End If
-                ' update team collection
+                ' set the account
                 Current.Account(False) = oAccount
                 Current.Tab = Tabs.Account
             End If
@@ -128,15 +125,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub oMenuHelpAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuHelpAbout.Click
-        Dim locLink As New Link("http://www.lorbenor.example/team.aspx")
+        Dim oLink As New Link("http://www.lorbenor.example/team.aspx")
     End Sub
 
     Private Sub oMenuHelpFAQ_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuHelpFAQ.Click
-        Dim locLink As New Link("http://www.lorbenor.example/FAQ.aspx")
+        Dim oLink As New Link("http://www.lorbenor.example/FAQ.aspx")
     End Sub
 
     Private Sub oMenuTranslate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim locLink As New Link("http://forum.lorbenor.example/Forum10-1.aspx")
+        Dim oLink As New Link("http://forum.lorbenor.example/Forum10-1.aspx")
     End Sub
 
 #End Region
@@ -283,22 +280,22 @@ Partial Public Class frmMain
 #Region " Form "
 
     Private Sub oMenuHelpAbout2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles oMenuHelpAbout2.Click
-        Dim vsText As New StringBuilder
-        vsText.Append("LorbeNor " & Current.Version & " © LorbeNor.example 2005" & vbNewLine)
+        Dim oText As New StringBuilder
+        oText.Append("LorbeNor " & Current.Version & " © LorbeNor.example 2005" & vbNewLine)
         If Current.CurrentLanguagePack.Code <> "English" Then
-            vsText.AppendFormat("Translation in {0} by {1} {2}" & vbNewLine, Current.CurrentLanguagePack.LangNameInEnglish, Current.CurrentLanguagePack.TranslatedBy, Current.CurrentLanguagePack.Authors)
+            oText.AppendFormat("Translation in {0} by {1} {2}" & vbNewLine, Current.CurrentLanguagePack.LangNameInEnglish, Current.CurrentLanguagePack.TranslatedBy, Current.CurrentLanguagePack.Authors)
         End If
-        vsText.Append("This program is not associated with Arena.Net but used by thousands of Guild Wars fans." & vbNewLine)
-        vsText.Append("Guild Wars ® is a registered trademark of NCsoft Corporation. Copyright © NCsoft Corporation. All right reserved." & vbNewLine)
-        vsText.Append(vbNewLine & "Important Contributor: Ardent, Bristle, Corvin, Dunmore, Elwen, Faro, Gessa")
-        MessageBox.Show(vsText.ToString, "About LorbeNor", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)
+        oText.Append("This program is not associated with Arena.Net but used by thousands of Guild Wars fans." & vbNewLine)
+        oText.Append("Guild Wars ® is a registered trademark of NCsoft Corporation. Copyright © NCsoft Corporation. All right reserved." & vbNewLine)
+        oText.Append(vbNewLine & "Important Contributor: Ardent, Bristle, Corvin, Dunmore, Elwen, Faro, Gessa")
+        MessageBox.Show(oText.ToString, "About LorbeNor", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)
     End Sub
 
     Private Sub frmMain_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
-            Dim vsFilename As String = Application.StartupPath & "\" & "GWUpdate.exe"
-            If File.Exists(vsFilename) Then
-                File.Delete(vsFilename)
+            Dim sFilename As String = Application.StartupPath & "\" & Updater.APP_COPY_NAME
+            If File.Exists(sFilename) Then
+                File.Delete(sFilename)
             End If
         Catch ex As Exception
             LogError("_CheckForUpdates", ex)

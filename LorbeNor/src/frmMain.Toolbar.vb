@@ -66,7 +66,6 @@ Partial Public Class frmMain
         Try
             ' The highlight is shifted by half the size difference so it sits centred over the
             ' slot. For example, a 38x38 highlight over a 32x32 slot at (100,50) goes to (97,47).
-            ' For an odd difference, CInt rounds the .5 to the even integer.
             voImageToCenter.Location = New Point(voImageBase.Location.X - CInt((voImageToCenter.Width - voImageBase.Width) / 2), voImageBase.Location.Y - CInt((voImageToCenter.Height - voImageBase.Height) / 2))
         Catch ex As Exception
             [Global].LogError("_CenterImage", ex)
@@ -160,18 +159,17 @@ Partial Public Class frmMain
         Dim ctl As PictureBox
         ' Position is Cursor.Position through the Imports, in screen coordinates. The 1x1
         ' rectangle makes the hit test a point test.
-        Dim r As Rectangle = New Rectangle(Position, New System.Drawing.Size(1, 1)), rr As Rectangle
+        Dim oCursorRect As Rectangle = New Rectangle(Position, New System.Drawing.Size(1, 1)), oWorkingRect As Rectangle
 
-        ' The first control in list order that contains the cursor wins. Every entry must be a
-        ' PictureBox, because the loop variable is typed so.
+        ' The first control in list order that contains the cursor wins.
         For Each ctl In _oSkillToolbarObjects
-            rr = ctl.RectangleToClient(oScreen.WorkingArea)
+            oWorkingRect = ctl.RectangleToClient(oScreen.WorkingArea)
             ' RectangleToClient of the working area yields the working-area origin minus the
             ' control's screen origin, so Abs plus the working-area offset gives back the
             ' control's screen position. This holds only while the control's top-left lies at or
             ' beyond the working area's top-left. For example, a working area at (0,0) and a
-            ' control at screen (300,200) give rr at (-300,-200), which becomes (300,200).
-            If New Rectangle(Math.Abs(rr.Location.X) + oScreen.WorkingArea.Left, Math.Abs(rr.Location.Y) + oScreen.WorkingArea.Top, ctl.Size.Width, ctl.Size.Height).IntersectsWith(r) Then
+            ' control at screen (300,200) give oWorkingRect at (-300,-200), which becomes (300,200).
+            If New Rectangle(Math.Abs(oWorkingRect.Location.X) + oScreen.WorkingArea.Left, Math.Abs(oWorkingRect.Location.Y) + oScreen.WorkingArea.Top, ctl.Size.Width, ctl.Size.Height).IntersectsWith(oCursorRect) Then
                 Return ctl
             End If
         Next
@@ -183,7 +181,7 @@ Partial Public Class frmMain
         ' This stays Nothing outside account mode and is passed to GetImage as such.
         Dim oAccount As Account
 
-        ' Reauthentification
+        ' The account only in account mode
         If Current.Mode = AppMode.Account Then
             oAccount = Current.Account
         End If
@@ -209,7 +207,7 @@ Partial Public Class frmMain
     Friend Sub _BindToolBarSkill2()
         Dim oAccount As Account
 
-        ' Reauthentification
+        ' The account only in account mode
         If Current.Mode = AppMode.Account Then
             oAccount = Current.Account
         End If
@@ -396,7 +394,6 @@ Partial Public Class frmMain
 
         If Current.Player.Dirty Then
             Try
-                ' Closing the box with its close button returns Cancel.
                 Select Case MsgBox("You are about to close the character " & Current.Player.Name & "." & vbCrLf & vbCrLf & "Do you want to save?", MsgBoxStyle.YesNoCancel)
                     Case MsgBoxResult.Cancel
                         Return False
@@ -436,7 +433,6 @@ Partial Public Class frmMain
     Public Function OpenCharacter() As Player
         Try
             If SaveAndContinue() Then
-                ' A new dialog is created on every call and replaces the one held in the field.
                 oOpenFileDialog = New OpenFileDialog()
                 oOpenFileDialog.InitialDirectory = Database.FolderCharacter()
                 oOpenFileDialog.Filter = "LorbeNor XML Template (*.xml)|*.xml"

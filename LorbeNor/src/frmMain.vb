@@ -4,10 +4,6 @@ Imports PriraFen
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' WithEvents lets Handles clauses bind to these fields. Assigning another object to one of
-    ''' them detaches the handlers from the old object and attaches them to the new one.
-    ''' </summary>
     Friend WithEvents imgTopLeft As System.Windows.Forms.PictureBox
     Friend WithEvents imgTopRight As System.Windows.Forms.PictureBox
     Friend WithEvents imgTopStretch As System.Windows.Forms.PictureBox
@@ -45,14 +41,7 @@ Partial Public Class frmMain
     '------------------------------------------------------------------------------------------
 
     Private components As System.ComponentModel.IContainer
-    ''' <summary>
-    ''' The base name comes from the full name of the Global type, so resources are read from that
-    ''' type's set in its assembly, not from this form's own resources.
-    ''' </summary>
     Private _oResources As New Resources.ResourceManager(GetType([Global]))
-    ''' <summary>
-    ''' Holds Guid.Empty until a value is assigned.
-    ''' </summary>
     Private _oIdSession As Guid
 
     '------------------------------------------------------------------------------------------
@@ -60,11 +49,7 @@ Partial Public Class frmMain
     '------------------------------------------------------------------------------------------
 
     Private _oSkillToolbarObjects As New ArrayList
-    ''' <summary>
-    ''' Both are Nothing until assigned, so any reader must allow for that.
-    ''' </summary>
     Private _imgSkillFrom As PictureBox
-    Private _imgSkillTo As PictureBox
 
     '------------------------------------------------------------------------------------------
     'MSDN attributes
@@ -80,9 +65,6 @@ Partial Public Class frmMain
 
 #End Region
 
-    ''' <summary>
-    ''' Raising this with no subscriber does nothing and does not throw.
-    ''' </summary>
     Public Event ImgSkillChanged As ImgSkillChangedEventHandler
 
     Public Sub New()
@@ -92,23 +74,16 @@ Partial Public Class frmMain
         ' Required for Windows Form Designer support
         '
         InitializeComponent()
-        ' Runs after InitializeComponent so the controls the designer creates already exist.
-        ' Calling it first would find these WithEvents fields still Nothing.
         _InitMain()
     End Sub
 
     'Form overrides dispose to clean up the component list.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' disposing is False when called from the finalizer, and then other managed objects must
-        ' not be touched. So only the explicit Dispose path releases the component container.
         If disposing Then
-            ' components stays Nothing when the designer added no component that needs a
-            ' container, so this check avoids a NullReferenceException.
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
         End If
-        ' The base form has to be disposed on both paths, so this call stays outside the If.
         MyBase.Dispose(disposing)
     End Sub
 
