@@ -6,9 +6,6 @@ Imports PriraFen
 ''' </summary>
 Public Class [Global]
 #Region " Color "
-    ''' <summary>
-    ''' Three-argument FromArgb gives fully opaque colours.
-    ''' </summary>
     Public Shared BackColorApp As System.Drawing.Color = Drawing.Color.FromArgb(58, 58, 58)
     Public Shared BorderColorApp As System.Drawing.Color = Drawing.Color.FromArgb(59, 70, 88)
 
@@ -55,19 +52,19 @@ Public Class [Global]
     Public Shared Sub SetFormBaseColor(ByVal voControls As Windows.Forms.Control.ControlCollection)
         ' Only direct children are visited; controls nested inside a GroupBox or panel keep their
         ' own style.
-        For Each _ctrl As System.Windows.Forms.Control In voControls
+        For Each oControl As System.Windows.Forms.Control In voControls
             ' Exact type comparison means subclasses of these controls are not restyled.
-            If _ctrl.GetType.Equals(GetType(Windows.Forms.Label)) OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.CheckBox)) _
-            OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.GroupBox)) OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.RadioButton)) Then
-                _ctrl.ForeColor = Drawing.Color.White
-                _ctrl.BackColor = BackColorBox
-                _ctrl.Font = LabelTextFont
-            ElseIf _ctrl.GetType.Equals(GetType(Windows.Forms.TextBox)) OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.NumericUpDown)) _
-            OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.ListBox)) OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.ComboBox)) _
-            OrElse _ctrl.GetType.Equals(GetType(Windows.Forms.Button)) Then
-                _ctrl.ForeColor = Drawing.Color.White
-                _ctrl.BackColor = TextBoxColor
-                _ctrl.Font = LabelTextFont
+            If oControl.GetType.Equals(GetType(Windows.Forms.Label)) OrElse oControl.GetType.Equals(GetType(Windows.Forms.CheckBox)) _
+            OrElse oControl.GetType.Equals(GetType(Windows.Forms.GroupBox)) OrElse oControl.GetType.Equals(GetType(Windows.Forms.RadioButton)) Then
+                oControl.ForeColor = Drawing.Color.White
+                oControl.BackColor = BackColorBox
+                oControl.Font = LabelTextFont
+            ElseIf oControl.GetType.Equals(GetType(Windows.Forms.TextBox)) OrElse oControl.GetType.Equals(GetType(Windows.Forms.NumericUpDown)) _
+            OrElse oControl.GetType.Equals(GetType(Windows.Forms.ListBox)) OrElse oControl.GetType.Equals(GetType(Windows.Forms.ComboBox)) _
+            OrElse oControl.GetType.Equals(GetType(Windows.Forms.Button)) Then
+                oControl.ForeColor = Drawing.Color.White
+                oControl.BackColor = TextBoxColor
+                oControl.Font = LabelTextFont
             End If
         Next
     End Sub
@@ -76,18 +73,16 @@ Public Class [Global]
     ''' Like SetFormBaseColor, this changes only direct children, not nested controls.
     ''' </summary>
     Public Shared Sub SetFormControlVisible(ByVal voControls As Windows.Forms.Control.ControlCollection, ByVal vbVisible As Boolean)
-        For Each _ctrl As System.Windows.Forms.Control In voControls
-            _ctrl.Visible = vbVisible
+        For Each oControl As System.Windows.Forms.Control In voControls
+            oControl.Visible = vbVisible
         Next
     End Sub
 
     Public Shared Sub LogError(ByVal vsMessages As String, ByVal voEx As Exception)
         Dim oStream As System.IO.StreamWriter = Nothing
 
-        ' Any failure while writing is swallowed so logging never throws into the caller, and the
-        ' Finally block still closes the stream.
+        ' Any failure while writing is swallowed so logging never throws into the caller.
         Try
-            ' Append mode keeps earlier entries and creates the file if it is absent.
             oStream = New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath & "/trace.log", True)
             oStream.WriteLine(ControlChars.CrLf & " ------------------------------------------- ")
             ' Invariant culture keeps the timestamp format the same under any user locale.

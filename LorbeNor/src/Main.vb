@@ -6,7 +6,7 @@ Module Main
     Dim _mtx As Mutex
     Dim _oLock As IO.FileStream
 
-    Private Sub _StartLorbeNor(ByVal voidSession As Guid)
+    Private Sub _StartLorbeNor(ByVal voIdSession As Guid)
         Database.PreLoadXml(False)
 
         Current.LoadLang()
@@ -41,14 +41,14 @@ Module Main
 
     <STAThread()>
     Public Sub Main(ByVal arg() As String)
-        Dim voidSession As Guid
+        Dim oIdSession As Guid
         Try
             _mtx = New Mutex(False, "LorbeNor.com")
             GC.KeepAlive(_mtx)
 
-            ' Zero timeout returns at once; False means another process holds this named mutex, so
-            ' this copy exits. Mono keeps a named mutex inside its process, so a lock on a file
-            ' beside the exe, which another process cannot take, is held as well.
+            ' False means another process holds this named mutex, so this copy exits. Mono keeps a
+            ' named mutex inside its process, so a lock on a file beside the exe, which another
+            ' process cannot take, is held as well.
             If _mtx.WaitOne(0, False) AndAlso _LockInstance() Then
                 ' Set before any data loads, so culture-sensitive parsing ignores the user's
                 ' regional settings.
@@ -56,7 +56,7 @@ Module Main
 
                 ' True skips startup entirely.
                 If Not Updater.CheckForUpdate(arg) Then
-                    _StartLorbeNor(voidSession)
+                    _StartLorbeNor(oIdSession)
                 End If
             Else
                 MsgBox("Another instance of LorbeNor is already running.")

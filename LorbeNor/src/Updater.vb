@@ -28,8 +28,8 @@ Public Class Updater
         ' False.
         If Not arg Is Nothing AndAlso arg.Length > 0 AndAlso arg(0) = "Update" Then
             Try
-                Dim _f As New frmUpdaterProgressBar
-                _f.ShowDialog()
+                Dim frm As New frmUpdaterProgressBar
+                frm.ShowDialog()
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical, "Error while updating")
             End Try
