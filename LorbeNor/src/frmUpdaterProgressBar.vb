@@ -8,8 +8,6 @@ Imports System.Threading
 Imports System.Xml.Serialization
 
 Public Class frmUpdaterProgressBar
-    Private Const APP_NAME As String = "LorbeNor.exe"
-    Private Const APP_COPY_NAME As String = "GWUpdate.exe"
 
     Public Sub New()
         MyBase.New()
@@ -23,7 +21,6 @@ Public Class frmUpdaterProgressBar
 
     Private iMax As Integer
     Private iCurrent As Integer
-    Private oUpdateThread As Thread
     Private _oUpdateThread As Thread
 
     Public Property MaxValue() As Integer
@@ -124,17 +121,17 @@ Public Class frmUpdaterProgressBar
 
     Private Sub _Download(ByVal vsUrl As String, ByVal vsServiceUrl As String)
         Dim oMemoryStream As MemoryStream
-        Dim obBuffer As Byte()
+        Dim oBuffer As Byte()
         Dim iRead As Integer
         Dim oWriter As BinaryWriter
         Dim oWebResponse As WebResponse
 
-        obBuffer = New Byte(1023) {}
+        oBuffer = New Byte(1023) {}
         iRead = 1
 
         Try
             Dim oWebRequest As System.Net.WebRequest
-            Dim msReadStream As BufferedStream
+            Dim oReadStream As BufferedStream
 
             ' The files come over https; plain http only from a service itself reached over plain http
             ' (such as the stand-in that UpdateServiceUrl names in LorbeNor.exe.config).
@@ -150,14 +147,14 @@ Public Class frmUpdaterProgressBar
             oWebRequest = Nothing
 
             If oWebResponse.ContentType.ToUpper.IndexOf("application/octetstream".ToUpper) <> -1 Then
-                msReadStream = New BufferedStream(oWebResponse.GetResponseStream)
+                oReadStream = New BufferedStream(oWebResponse.GetResponseStream)
                 Me.MaxValue = CType(oWebResponse.ContentLength, Integer)
 
                 oMemoryStream = New MemoryStream
 
                 Do While iRead > 0
-                    iRead = msReadStream.Read(obBuffer, 0, obBuffer.Length)
-                    oMemoryStream.Write(obBuffer, 0, iRead)
+                    iRead = oReadStream.Read(oBuffer, 0, oBuffer.Length)
+                    oMemoryStream.Write(oBuffer, 0, iRead)
 
                     ' The bar is moved on the window's own thread, which keeps drawing it meanwhile.
                     If Me.IsHandleCreated Then Me.BeginInvoke(New Action(Of Integer)(Sub(viRead As Integer) Me.CurrentValue += viRead), iRead)
@@ -178,21 +175,21 @@ Public Class frmUpdaterProgressBar
 
             If Me.Visible = True Then
                 Dim oFile As FileSizeDate
-                Dim osFilePath As String
+                Dim sFilePath As String
 
                 For Each oFile In oResults
-                    osFilePath = Application.StartupPath & oFile.FolderAndFileName
+                    sFilePath = Application.StartupPath & oFile.FolderAndFileName
 
                     Try
                         If oFile.Folder.Length > 0 AndAlso Not Directory.Exists(Application.StartupPath & oFile.Folder) Then
                             System.IO.Directory.CreateDirectory(Application.StartupPath & oFile.Folder)
                         End If
 
-                        If File.Exists(osFilePath) Then
-                            File.SetAttributes(osFilePath, FileAttributes.Normal)
+                        If File.Exists(sFilePath) Then
+                            File.SetAttributes(sFilePath, FileAttributes.Normal)
                         End If
 
-                        oWriter = New BinaryWriter(File.Open(osFilePath, FileMode.Create))
+                        oWriter = New BinaryWriter(File.Open(sFilePath, FileMode.Create))
                         oWriter.Write(oFile.GetData)
 
                     Catch oEx As UnauthorizedAccessException
@@ -207,7 +204,7 @@ Public Class frmUpdaterProgressBar
                         End If
                     End Try
 
-                    File.SetLastWriteTime(osFilePath, oFile.CreatedDate)
+                    File.SetLastWriteTime(sFilePath, oFile.CreatedDate)
                 Next
             End If
 
