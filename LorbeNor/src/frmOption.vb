@@ -40,9 +40,7 @@ Partial Public Class frmOption
             Me.imgButtonRight.Image = PriraFen.ImageManager.GetImage("box_main_c_bRight")
 
             Me.imgTitle.Image = PriraFen.ImageManager.GetImage("title_options")
-            ' The title box is resized to the loaded image, replacing its Designer size. Any
-            ' exception in this block skips every step after it, including the translations, since
-            ' they share one Try.
+            ' The title box is resized to the loaded image, replacing its Designer size.
             Me.imgTitle.Width = Me.imgTitle.Image.Width
             Me.imgTitle.Height = Me.imgTitle.Image.Height
 
@@ -117,8 +115,7 @@ Partial Public Class frmOption
             ElseIf oRadMontly.Checked Then
                 oConfig.CheckForUpdate = PriraFen.UpdateType.OnceMonth
             Else
-                ' Reached when none of the other four radio buttons is checked, so an empty
-                ' selection is saved as Never.
+                ' An empty selection is saved as Never.
                 oConfig.CheckForUpdate = PriraFen.UpdateType.Never
             End If
 
@@ -127,7 +124,6 @@ Partial Public Class frmOption
 
             oConfig.SaveTemplateInGuildWars = chkTemplateArenaNetFolder.Checked
 
-            ' If saving throws, the Catch skips Close and the dialog stays open.
             PriraFen.Database.SaveConfig()
 
             Me.Close()

@@ -32,19 +32,18 @@ Public Class frmReport
     End Sub
 
     Private Sub lnkForum_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkForum.LinkClicked
-        Dim forumLink As New Link(lnkForum.Text)
+        Dim oLink As New Link(lnkForum.Text)
     End Sub
 
     Private Sub lnkEmail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEmail.LinkClicked
         ' The address is fixed here, not read from lnkEmail.Text, so changing the label text does
         ' not change where mail goes.
-        Dim oLnk As New Link("mailto:support@fansite.example")
+        Dim oLink As New Link("mailto:support@fansite.example")
     End Sub
 
     Private Sub cmdCheckVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCheckVersion.Click
-        ' Shown modally, so this dialog waits until the update window closes.
-        Using updt As New frmUpdate
-            updt.ShowDialog()
+        Using frm As New frmUpdate
+            frm.ShowDialog()
         End Using
     End Sub
 End Class

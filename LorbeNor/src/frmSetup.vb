@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Imports PriraFen
 Public Class frmSetup
 
-    Private Sub frmOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim sLang As String
             Dim aLang As String()

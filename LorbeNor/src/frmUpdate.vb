@@ -8,7 +8,7 @@ Public Class frmUpdate
         InitializeComponent()
     End Sub
 
-    Private Sub frmOption_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUpdate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Opening this window counts as an update check: the date is saved before the notes are
         ' fetched, so a failed download still records it.
         PriraFen.Database.CurrentConfig.LastUpdate = Now.Date
@@ -47,8 +47,7 @@ Public Class frmUpdate
             _ShowPatchNote("Downloading patch note...")
             Dim oWs As ws.LorbeNorWS = WebService.GetWebService
 
-            ' Asks for notes from one month back; AddMonths clamps the day, so on 31 March the
-            ' start date is the last day of February.
+            ' Asks for notes from one month back.
             _ShowPatchNote(oWs.UpdateNote(Date.Now.AddMonths(-1), "en", "2.3"))
             oWs.Dispose()
             oWs = Nothing
