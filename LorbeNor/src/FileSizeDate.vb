@@ -60,14 +60,10 @@ Public Class FileSizeDate
             sBase64Data = Value
         End Set
     End Property
-    ''' <summary>
-    ''' Base64 turns every 3 bytes into 4 characters, so 300 bytes are stored as 400.
-    ''' </summary>
     Public Sub SetData(ByVal voData() As Byte)
         sBase64Data = Convert.ToBase64String(voData)
     End Sub
     Public Function GetData() As Byte()
-        ' Throws FormatException when Base64Data is not valid Base64.
         Return Convert.FromBase64String(sBase64Data)
     End Function
 End Class

@@ -10,16 +10,13 @@ Public Class ListItem
 
     Private _iIconSize As GridIconSize
 
-    ''' <summary>
-    ''' Leaves Name as Nothing, Size as 0 and IconSize at its default value.
-    ''' </summary>
     Public Sub New()
 
     End Sub
-    Public Sub New(ByVal vsName As String, ByVal viSize As Integer, ByVal voIconSize As GridIconSize)
+    Public Sub New(ByVal vsName As String, ByVal viSize As Integer, ByVal viIconSize As GridIconSize)
         _sName = vsName
         _iSize = viSize
-        _iIconSize = voIconSize
+        _iIconSize = viIconSize
     End Sub
 
     Public Property Name() As String
