@@ -1,5 +1,3 @@
-Imports PriraFen
-
 Public Class WebService
     Public Shared Function GetWebService() As ws.LorbeNorWS
         ' Uses the system's default proxy settings for every web service call.

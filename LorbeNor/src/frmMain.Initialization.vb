@@ -1,4 +1,3 @@
-Imports System.Resources
 Imports System.Management
 Imports PriraFen
 

@@ -1,15 +1,10 @@
 Imports System
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports System.ComponentModel
-Imports System.Threading
 Imports System.IO
 Imports System.Text
-Imports Microsoft.Win32
-Imports System.Xml.Serialization
 
 Imports PriraFen
-Imports System.Xml
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,3 @@
-Imports System.Resources
-
 Partial Public Class frmOption
 
     Public Sub New()

@@ -1,7 +1,6 @@
 Option Strict On
 Option Explicit On 
 
-Imports System.ComponentModel
 Imports System.IO
 Imports System.Net
 Imports System.Threading
