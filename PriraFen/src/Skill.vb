@@ -25,9 +25,9 @@ Public Class Skill
     Private _iId As Integer
     Private _sName As String = String.Empty
     Private _sDescription As String = String.Empty
-    Private _iEnergyCost As Single
+    Private _fEnergyCost As Single
     Private _iEnergyArrow As Integer
-    Private _iCastTime As Single
+    Private _fCastTime As Single
     Private _iRechargeTime As Integer
     Private _iAdrenaline As Integer
     Private _iLinkedAttribute As PlayerAttributeType = PlayerAttributeType.None
@@ -289,7 +289,7 @@ Public Class Skill
     Public ReadOnly Property Url() As String
         Get
             If (_sUrl Is Nothing) Then
-                _sUrl = Folder & WebName & ".aspx"
+                _sUrl = Folder & WebName & Common.FILE_EXTENTION
             End If
             Return _sUrl
         End Get
@@ -318,7 +318,7 @@ Public Class Skill
 
     Public ReadOnly Property EnergyCostAdjusted(ByVal viExpertiseLevel As Integer) As Single
         Get
-            Dim iFactor As Double = 1
+            Dim dFactor As Double = 1
 
             ' Only these skill types get cheaper with Expertise. All other types keep the base
             ' cost.
@@ -336,23 +336,22 @@ Public Class Skill
                 OrElse Me.SkillType = SkillType.HammerAttack _
                 OrElse Me.SkillType = SkillType.Trap Then
 
-                ' Each level takes off 4%, with no clamping. Example: cost 10 at level 5 gives 10
-                ' * 0.8 = 8. Level 25 gives 0, and higher levels give a negative cost.
-                iFactor = iFactor - (0.04 * viExpertiseLevel)
+                ' Each level takes off 4%, with no clamping. Level 25 gives 0, and higher levels
+                ' give a negative cost.
+                dFactor = dFactor - (0.04 * viExpertiseLevel)
             End If
 
-            ' Rounds to two decimals by scaling to hundredths. CInt rounds to nearest, with halves
-            ' going to even.
-            Return (CInt((_iEnergyCost * iFactor) * 100)) / 100
+            ' Rounds to two decimals by scaling to hundredths.
+            Return (CInt((_fEnergyCost * dFactor) * 100)) / 100
         End Get
     End Property
 
     Public Property EnergyCost() As Single
         Get
-            Return _iEnergyCost
+            Return _fEnergyCost
         End Get
         Set(ByVal Value As Single)
-            _iEnergyCost = Value
+            _fEnergyCost = Value
         End Set
     End Property
 
@@ -378,44 +377,43 @@ Public Class Skill
 
     Public ReadOnly Property CastTimeAdjusted(ByVal viAttributeFastCastingLevel As Integer) As Single
         Get
-            Dim iFactor As Single = 1
+            Dim fFactor As Single = 1
 
             ' Signets ignore Fast Casting.
             If Me.SkillType <> SkillType.Signet Then
-                ' Levels outside 1 to 16, including 0, leave the cast time unchanged. Example: a 2
-                ' s cast at level 10 gives 2 * 0.68 = 1.36.
+                ' Levels outside 1 to 16, including 0, leave the cast time unchanged.
                 Select Case viAttributeFastCastingLevel
-                    Case 1 : iFactor = 1.0
-                    Case 2 : iFactor = 0.96
-                    Case 3 : iFactor = 0.92
-                    Case 4 : iFactor = 0.88
-                    Case 5 : iFactor = 0.84
-                    Case 6 : iFactor = 0.81
-                    Case 7 : iFactor = 0.77
-                    Case 8 : iFactor = 0.74
-                    Case 9 : iFactor = 0.71
-                    Case 10 : iFactor = 0.68
-                    Case 11 : iFactor = 0.65
-                    Case 12 : iFactor = 0.62
-                    Case 13 : iFactor = 0.59
-                    Case 14 : iFactor = 0.57
-                    Case 15 : iFactor = 0.55
-                    Case 16 : iFactor = 0.52
-                    Case Else : iFactor = 1
+                    Case 1 : fFactor = 1.0
+                    Case 2 : fFactor = 0.96
+                    Case 3 : fFactor = 0.92
+                    Case 4 : fFactor = 0.88
+                    Case 5 : fFactor = 0.84
+                    Case 6 : fFactor = 0.81
+                    Case 7 : fFactor = 0.77
+                    Case 8 : fFactor = 0.74
+                    Case 9 : fFactor = 0.71
+                    Case 10 : fFactor = 0.68
+                    Case 11 : fFactor = 0.65
+                    Case 12 : fFactor = 0.62
+                    Case 13 : fFactor = 0.59
+                    Case 14 : fFactor = 0.57
+                    Case 15 : fFactor = 0.55
+                    Case 16 : fFactor = 0.52
+                    Case Else : fFactor = 1
                 End Select
             End If
 
             ' Because it is Single we are sure that rounding up will give the correct result
-            Return (CInt((_iCastTime * iFactor) * 100)) / 100
+            Return (CInt((_fCastTime * fFactor) * 100)) / 100
         End Get
     End Property
 
     Public Property CastTime() As Single
         Get
-            Return _iCastTime
+            Return _fCastTime
         End Get
         Set(ByVal Value As Single)
-            _iCastTime = Value
+            _fCastTime = Value
         End Set
     End Property
 
@@ -449,10 +447,10 @@ Public Class Skill
     ''' <param name="viCondition">Condition to check</param>
     Public Property ConditionAffected(ByVal viCondition As CharacterStateType) As Boolean
         Get
-            Dim voEffect As Effect
+            Dim oEffect As Effect
 
-            For Each voEffect In _oEffects
-                If voEffect.ConditionAffected(viCondition) Then
+            For Each oEffect In _oEffects
+                If oEffect.ConditionAffected(viCondition) Then
                     Return True
                 End If
             Next
@@ -460,10 +458,10 @@ Public Class Skill
             Return False
         End Get
         Set(ByVal Value As Boolean)
-            Dim voEffect As Effect
+            Dim oEffect As Effect
 
-            For Each voEffect In _oEffects
-                voEffect.ConditionAffected(viCondition) = Value
+            For Each oEffect In _oEffects
+                oEffect.ConditionAffected(viCondition) = Value
             Next
         End Set
     End Property
@@ -514,14 +512,14 @@ Public Class Skill
                 Return 0
             End If
 
-            Dim voEffect As Effect
+            Dim oEffect As Effect
             Dim iDamage As Integer
 
-            For Each voEffect In _oEffects
+            For Each oEffect In _oEffects
                 ' Only effects aimed at an enemy count toward damage. Damage from other effects is
                 ' ignored.
-                If voEffect.Affect = Target.Ennemy Then
-                    iDamage += voEffect.EffectValue(EffectValueType.Damage, viAttributeLevel)
+                If oEffect.Affect = Target.Ennemy Then
+                    iDamage += oEffect.EffectValue(EffectValueType.Damage, viAttributeLevel)
                 End If
             Next
 
@@ -543,12 +541,12 @@ Public Class Skill
 
     Public ReadOnly Property Duration(ByVal viAttributeLevel As Integer) As Integer
         Get
-            Dim voEffect As Effect
+            Dim oEffect As Effect
             Dim iDuration As Integer
 
-            For Each voEffect In _oEffects
+            For Each oEffect In _oEffects
                 ' Takes the longest duration among the effects. With no effects, the result is 0.
-                iDuration = Math.Max(iDuration, voEffect.EffectValue(EffectValueType.Duration, viAttributeLevel))
+                iDuration = Math.Max(iDuration, oEffect.EffectValue(EffectValueType.Duration, viAttributeLevel))
             Next
 
             Return iDuration
@@ -560,24 +558,24 @@ Public Class Skill
     ''' effects in list order, then value types in enum order, skipping types with no array.
     ''' </summary>
     Private Function _SkillLevel(ByVal viAttributeLevel As Integer) As Object()
-        Dim ovValues As New ArrayList
-        Dim voEffect As Effect
+        Dim oValues As New ArrayList
+        Dim oEffect As Effect
         Dim iEffectValueType As EffectValueType
         Dim iValue As Integer
 
-        For Each voEffect In _oEffects
+        For Each oEffect In _oEffects
             For Each iEffectValueType In System.Enum.GetValues(GetType(EffectValueType))
-                If Not voEffect.EffectValues(iEffectValueType) Is Nothing Then
+                If Not oEffect.EffectValues(iEffectValueType) Is Nothing Then
                     ' Every array indexed here must have more than viAttributeLevel entries, or
                     ' EffectValue throws. Signs are dropped, so negative values show as positive
                     ' numbers.
-                    iValue = Math.Abs(voEffect.EffectValue(iEffectValueType, viAttributeLevel))
-                    ovValues.Add(iValue.ToString)
+                    iValue = Math.Abs(oEffect.EffectValue(iEffectValueType, viAttributeLevel))
+                    oValues.Add(iValue.ToString)
                 End If
             Next
         Next
 
-        Return ovValues.ToArray
+        Return oValues.ToArray
     End Function
 #End Region
 
@@ -590,9 +588,9 @@ Public Class Skill
             If _oNpcs Is Nothing Then
                 _oNpcs = New ArrayList
 
-                For Each voNpc As Npc In Database.NpcListing.Values
-                    If voNpc.Skills.Contains(Code) Then
-                        _oNpcs.Add(voNpc)
+                For Each oNpc As Npc In Database.NpcListing.Values
+                    If oNpc.Skills.Contains(Code) Then
+                        _oNpcs.Add(oNpc)
                     End If
                 Next
             End If
@@ -605,34 +603,34 @@ Public Class Skill
     Public ReadOnly Property PlaceNpc() As PlaceNpc()
         Get
             If _oLocation Is Nothing Then
-                Dim ovPlaceNpcs As New ArrayList
-                Dim vsLastPlaceCode As String = String.Empty
-                Dim voNpc As Npc
-                Dim voPlaceNpc As PlaceNpc
+                Dim oPlaceNpcs As New ArrayList
+                Dim sLastPlaceCode As String = String.Empty
+                Dim oNpc As Npc
+                Dim oPlaceNpc As PlaceNpc
                 Dim iIndex As Integer
 
-                For Each voNpc In Me.Npcs
-                    For iIndex = 0 To voNpc.Places.Length - 1
+                For Each oNpc In Me.Npcs
+                    For iIndex = 0 To oNpc.Places.Length - 1
                         ' Only consecutive repeats of the same place code within one NPC are
                         ' collapsed. Repeats that are not next to each other are kept.
-                        If vsLastPlaceCode <> voNpc.Places(iIndex).Code Then
-                            voPlaceNpc = New PlaceNpc
-                            voPlaceNpc.Npc = voNpc
-                            voPlaceNpc.Place = voNpc.Places(iIndex).Place
+                        If sLastPlaceCode <> oNpc.Places(iIndex).Code Then
+                            oPlaceNpc = New PlaceNpc
+                            oPlaceNpc.Npc = oNpc
+                            oPlaceNpc.Place = oNpc.Places(iIndex).Place
 
-                            ovPlaceNpcs.Add(voPlaceNpc)
+                            oPlaceNpcs.Add(oPlaceNpc)
                         End If
-                        vsLastPlaceCode = voNpc.Places(iIndex).Code
+                        sLastPlaceCode = oNpc.Places(iIndex).Code
                     Next
 
                     ' The reset per NPC lets the same place appear once for each NPC that has the
                     ' skill.
-                    vsLastPlaceCode = String.Empty
+                    sLastPlaceCode = String.Empty
                 Next
 
                 ' The list is sorted once here, and the sorted array is cached for later reads.
-                ovPlaceNpcs.Sort(New PlaceNpcComparer)
-                _oLocation = ovPlaceNpcs.ToArray(GetType(PlaceNpc))
+                oPlaceNpcs.Sort(New PlaceNpcComparer)
+                _oLocation = oPlaceNpcs.ToArray(GetType(PlaceNpc))
             End If
 
             Return _oLocation
@@ -685,12 +683,12 @@ Public Class Skill
             Return True
         End If
 
-        Dim voLocation As PlaceNpc
+        Dim oLocation As PlaceNpc
 
         ' Reading PlaceNpc builds the Npcs and location caches on first use.
-        For Each voLocation In Me.PlaceNpc
-            If voLocation.Npc.Match(vsSearchTokens) _
-                OrElse voLocation.Place.Match(vsSearchTokens) Then
+        For Each oLocation In Me.PlaceNpc
+            If oLocation.Npc.Match(vsSearchTokens) _
+                OrElse oLocation.Place.Match(vsSearchTokens) Then
 
                 Return True
             End If
@@ -713,18 +711,17 @@ End Class
 ''' </summary>
 <Serializable()> _
 Public Class Effect
-    Dim oSkill As Skill
+    Private _oParentSkill As Skill
 
     Private _iTarget As Target = Target.Ennemy
     Private _iLandType As LandType = LandType.Range
     Private _iAreaOfEffect As AreaOfEffect = AreaOfEffect.Target
     Private _oEffectWithValue As New Hashtable
-    Private _Condition As CharacterStateType
-    Private _Effect As EffectType
+    Private _iCondition As CharacterStateType
+    Private _iEffect As EffectType
     
     ''' <summary>
-    ''' The XML serializer needs a parameterless constructor. ParentSkill stays Nothing until it is
-    ''' set.
+    ''' ParentSkill stays Nothing until it is set.
     ''' </summary>
     Public Sub New()
     End Sub
@@ -736,15 +733,15 @@ Public Class Effect
     <Xml.Serialization.XmlIgnore()> _
     Public Property ParentSkill() As Skill
         Get
-            Return oSkill
+            Return _oParentSkill
         End Get
         Set(ByVal Value As Skill)
-            oSkill = Value
+            _oParentSkill = Value
         End Set
     End Property
 
     Public Sub New(ByVal voSkill As Skill)
-        oSkill = voSkill
+        _oParentSkill = voSkill
     End Sub
 
     <System.ComponentModel.DefaultValue(Target.Ennemy)> _
@@ -779,13 +776,13 @@ Public Class Effect
 
     ''' <summary>
     ''' This is the default property. It returns 0 for a value type with no array. Otherwise the
-    ''' array must have more than iAttributeLevel entries.
+    ''' array must have more than viAttributeLevel entries.
     ''' </summary>
     Default Public ReadOnly Property EffectValue(ByVal viEffectValueType As EffectValueType, _
-                                                 ByVal iAttributeLevel As Integer) As Integer
+                                                 ByVal viAttributeLevel As Integer) As Integer
         Get
             If _oEffectWithValue.ContainsKey(viEffectValueType) Then
-                Return CType(Me._oEffectWithValue(viEffectValueType), Integer())(iAttributeLevel)
+                Return CType(Me._oEffectWithValue(viEffectValueType), Integer())(viAttributeLevel)
             End If
 
             Return 0
@@ -989,13 +986,13 @@ Public Class Effect
     ''' </summary>
     Public Property EffectAffected(ByVal viEffectType As EffectType) As Boolean
         Get
-            Return (_Effect And viEffectType) = viEffectType
+            Return (_iEffect And viEffectType) = viEffectType
         End Get
         Set(ByVal Value As Boolean)
             If Value Then
-                _Effect = _Effect Or viEffectType
+                _iEffect = _iEffect Or viEffectType
             Else
-                _Effect = CType(_Effect And (Not viEffectType), EffectType)
+                _iEffect = _iEffect And (Not viEffectType)
             End If
         End Set
     End Property
@@ -1041,13 +1038,13 @@ Public Class Effect
     ''' </summary>
     Public Property ConditionAffected(ByVal viCondition As CharacterStateType) As Boolean
         Get
-            Return (_Condition And viCondition) = viCondition
+            Return (_iCondition And viCondition) = viCondition
         End Get
         Set(ByVal Value As Boolean)
             If Value Then
-                _Condition = _Condition Or viCondition
+                _iCondition = _iCondition Or viCondition
             Else
-                _Condition = CType(_Condition And (Not viCondition), CharacterStateType)
+                _iCondition = _iCondition And (Not viCondition)
             End If
         End Set
     End Property
@@ -1055,10 +1052,10 @@ Public Class Effect
     <System.ComponentModel.DefaultValue(CharacterStateType.None)> _
     Public Property AllCondition() As CharacterStateType
         Get
-            Return _Condition
+            Return _iCondition
         End Get
         Set(ByVal Value As CharacterStateType)
-            _Condition = Value
+            _iCondition = Value
         End Set
     End Property
 #End Region
