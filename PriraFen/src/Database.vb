@@ -347,25 +347,25 @@ Public Class Database
         If Not oPlayerClassList Is Nothing Then
             ' With an empty list the upper bound is -1, which gives a zero-length array, so an
             ' empty file is written rather than raising an error.
-            Dim loPlayerClass(oPlayerClassList.Count - 1) As PlayerClass
-            oPlayerClassList.Values.CopyTo(loPlayerClass, 0)
+            Dim loPlayerClassArray(oPlayerClassList.Count - 1) As PlayerClass
+            oPlayerClassList.Values.CopyTo(loPlayerClassArray, 0)
             ' Both the data and the description file go to the xml folder here;
             ' PlayerClassDescriptionSave writes the description to the language pack folder
             ' instead.
-            _Save(DatabaseFileNamePlayerClass, loPlayerClass)
+            _Save(DatabaseFileNamePlayerClass, loPlayerClassArray)
 
-            Dim loPlayerClassDesc(oPlayerClassList.Count - 1) As PlayerClassDesc
+            Dim loPlayerClassDescArray(oPlayerClassList.Count - 1) As PlayerClassDesc
             Dim liIndex As Integer
-            Dim loPlayerClass2 As PlayerClass
-            For Each loPlayerClass2 In oPlayerClassList.Values
+            Dim loPlayerClass As PlayerClass
+            For Each loPlayerClass In oPlayerClassList.Values
                 Dim loPlayerClassDesc0 As New PlayerClassDesc
-                loPlayerClassDesc0.Type = loPlayerClass2.Type
-                loPlayerClassDesc0.Name = loPlayerClass2.Name
-                loPlayerClassDesc0.Description = loPlayerClass2.Description
-                loPlayerClassDesc(liIndex) = loPlayerClassDesc0
+                loPlayerClassDesc0.Type = loPlayerClass.Type
+                loPlayerClassDesc0.Name = loPlayerClass.Name
+                loPlayerClassDesc0.Description = loPlayerClass.Description
+                loPlayerClassDescArray(liIndex) = loPlayerClassDesc0
                 liIndex += 1
             Next
-            _Save(DatabaseFileNamePlayerClassDesc, loPlayerClassDesc)
+            _Save(DatabaseFileNamePlayerClassDesc, loPlayerClassDescArray)
         End If
     End Sub
     ''' <summary>
@@ -374,7 +374,7 @@ Public Class Database
     Public Shared Sub PlayerClassDescriptionSave()
         ' Reads the backing list directly, so the classes must have been loaded first. The
         ' file goes to the pack of the current language.
-        Dim loPlayerClassDesc(oPlayerClassList.Count - 1) As PlayerClassDesc
+        Dim loPlayerClassDescArray(oPlayerClassList.Count - 1) As PlayerClassDesc
         Dim liIndex As Integer
         Dim loPlayerClass As PlayerClass
         For Each loPlayerClass In oPlayerClassList.Values
@@ -382,10 +382,10 @@ Public Class Database
             loPlayerClassDesc0.Type = loPlayerClass.Type
             loPlayerClassDesc0.Name = loPlayerClass.Name
             loPlayerClassDesc0.Description = loPlayerClass.Description
-            loPlayerClassDesc(liIndex) = loPlayerClassDesc0
+            loPlayerClassDescArray(liIndex) = loPlayerClassDesc0
             liIndex += 1
         Next
-        _SaveFullPath(_Path(True) + DatabaseFileNamePlayerClassDesc, loPlayerClassDesc)
+        _SaveFullPath(_Path(True) + DatabaseFileNamePlayerClassDesc, loPlayerClassDescArray)
     End Sub
 
 #End Region
@@ -481,22 +481,22 @@ Public Class Database
     ''' </summary>
     Public Shared Sub PlayerAttributeListingSave()
         If Not oPlayerAttributeList Is Nothing Then
-            Dim loPlayerAttribute(oPlayerAttributeList.Count - 1) As PlayerAttribute
-            oPlayerAttributeList.Values.CopyTo(loPlayerAttribute, 0)
-            _Save(DatabaseFileNamePlayerAttribute, loPlayerAttribute)
+            Dim loPlayerAttributeArray(oPlayerAttributeList.Count - 1) As PlayerAttribute
+            oPlayerAttributeList.Values.CopyTo(loPlayerAttributeArray, 0)
+            _Save(DatabaseFileNamePlayerAttribute, loPlayerAttributeArray)
 
-            Dim loPlayerAttributeDesc(oPlayerAttributeList.Count - 1) As PlayerAttributeDesc
+            Dim loPlayerAttributeDescArray(oPlayerAttributeList.Count - 1) As PlayerAttributeDesc
             Dim liIndex As Integer
-            Dim loPlayerAttribute2 As PlayerAttribute
-            For Each loPlayerAttribute2 In oPlayerAttributeList.Values
+            Dim loPlayerAttribute As PlayerAttribute
+            For Each loPlayerAttribute In oPlayerAttributeList.Values
                 Dim loPlayerAttributeDesc0 As New PlayerAttributeDesc
-                loPlayerAttributeDesc0.Type = loPlayerAttribute2.Type
-                loPlayerAttributeDesc0.Name = loPlayerAttribute2.Name
-                loPlayerAttributeDesc0.Description = loPlayerAttribute2.Description
-                loPlayerAttributeDesc(liIndex) = loPlayerAttributeDesc0
+                loPlayerAttributeDesc0.Type = loPlayerAttribute.Type
+                loPlayerAttributeDesc0.Name = loPlayerAttribute.Name
+                loPlayerAttributeDesc0.Description = loPlayerAttribute.Description
+                loPlayerAttributeDescArray(liIndex) = loPlayerAttributeDesc0
                 liIndex += 1
             Next
-            _Save(DatabaseFileNamePlayerAttributeDesc, loPlayerAttributeDesc)
+            _Save(DatabaseFileNamePlayerAttributeDesc, loPlayerAttributeDescArray)
         End If
     End Sub
     ''' <summary>
@@ -504,7 +504,7 @@ Public Class Database
     ''' </summary>
     Public Shared Sub PlayerAttributeDescriptionSave()
         ' Reads the backing list directly, so the attributes must have been loaded first.
-        Dim loPlayerAttributeDesc(oPlayerAttributeList.Count - 1) As PlayerAttributeDesc
+        Dim loPlayerAttributeDescArray(oPlayerAttributeList.Count - 1) As PlayerAttributeDesc
         Dim liIndex As Integer
         Dim loPlayerAttribute As PlayerAttribute
         For Each loPlayerAttribute In oPlayerAttributeList.Values
@@ -514,10 +514,10 @@ Public Class Database
             loPlayerAttributeDesc0.Name = loPlayerAttribute.Name
             loPlayerAttributeDesc0.Description = loPlayerAttribute.Description
 
-            loPlayerAttributeDesc(liIndex) = loPlayerAttributeDesc0
+            loPlayerAttributeDescArray(liIndex) = loPlayerAttributeDesc0
             liIndex += 1
         Next
-        _SaveFullPath(_Path(True) + DatabaseFileNamePlayerAttributeDesc, loPlayerAttributeDesc)
+        _SaveFullPath(_Path(True) + DatabaseFileNamePlayerAttributeDesc, loPlayerAttributeDescArray)
 
     End Sub
 #End Region
@@ -549,13 +549,13 @@ Public Class Database
     End Property
 
     Private Shared Sub _LoadSkill()
-        Dim laArrayPlacholder As ArrayList
+        Dim laValues As ArrayList
         Dim loEffect As Effect
         Dim loSkill As Skill
         Dim lsArrayValue As String
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Dim loReader As New XmlTextReader(_XmlPath() + DatabaseFileNameSkill)
-        laArrayPlacholder = New ArrayList(21)
+        laValues = New ArrayList(21)
 
         Try
             loReader.WhitespaceHandling = WhitespaceHandling.None
@@ -624,7 +624,7 @@ Public Class Database
                                 Next
                             ' The values of a number list collect here until the list's
                             ' closing tag is met below.
-                            Case "int" : laArrayPlacholder.Add(CInt(loReader.ReadElementString))
+                            Case "int" : laValues.Add(CInt(loReader.ReadElementString))
                             Case "CureCondition" : loEffect.CureCondition = CBool(loReader.ReadElementString)
                             Case "IgnoreArmor" : loEffect.IgnoreArmor = CBool(loReader.ReadElementString)
                             Case "ExploitCorpse" : loEffect.ExploitCorpse = CBool(loReader.ReadElementString)
@@ -639,12 +639,12 @@ Public Class Database
                             ' HitMiss, Special2s gives Special2. A new value type needs its
                             ' plural tag added here and a matching enum member.
                             Case "EnergyGains", "EnergyArrowGains", "HealthGains", "HealthArrows", "HitsPSacrifices", "Adrenalines", "Durations", "Movements", "Damages", "AdditionalDamages", "Armors", "Blocks", "Evades", "Parrys", "HitMisss", "Specials", "Special2s"
-                                Dim loType As EffectValueType
-                                loType = CType([Enum].Parse(GetType(EffectValueType), loReader.Name.Remove(loReader.Name.Length - 1, 1)), EffectValueType)
-                                loEffect.EffectValues(loType) = DirectCast(laArrayPlacholder.ToArray(GetType(Integer)), Integer())
+                                Dim liValueType As EffectValueType
+                                liValueType = CType([Enum].Parse(GetType(EffectValueType), loReader.Name.Remove(loReader.Name.Length - 1, 1)), EffectValueType)
+                                loEffect.EffectValues(liValueType) = DirectCast(laValues.ToArray(GetType(Integer)), Integer())
                                 ' A fresh buffer for each list, so the next list does not
                                 ' start with these values.
-                                laArrayPlacholder = New ArrayList(21)
+                                laValues = New ArrayList(21)
                                 loReader.Read()
                             Case Else : loReader.Read()
                         End Select
@@ -733,7 +733,7 @@ Public Class Database
     End Sub
     Public Shared Sub SkillDescriptionSave()
         ' Reads the backing list directly, so the skills must have been loaded first.
-        Dim loSkillDesc(oSkillList.Count - 1) As SkillDesc
+        Dim loSkillDescArray(oSkillList.Count - 1) As SkillDesc
         Dim liIndex As Integer
         Dim loSkill As Skill
         Dim loSkillDesc0 As SkillDesc
@@ -742,10 +742,10 @@ Public Class Database
             loSkillDesc0.Code = loSkill.Code
             loSkillDesc0.Name = loSkill.Name
             loSkillDesc0.Description = loSkill.Description
-            loSkillDesc(liIndex) = loSkillDesc0
+            loSkillDescArray(liIndex) = loSkillDesc0
             liIndex += 1
         Next
-        _SaveFullPath(_Path(True) + DatabaseFileNameSkillDesc, loSkillDesc)
+        _SaveFullPath(_Path(True) + DatabaseFileNameSkillDesc, loSkillDescArray)
     End Sub
 
 #End Region
@@ -910,8 +910,8 @@ Public Class Database
 #End Region
 
 #Region "Team"
-    Public Shared Function LoadTeam(ByVal vsCharacterName As String) As Team
-        Return LoadTeamFromFile(FolderTeam() + "\" + vsCharacterName + ".xml")
+    Public Shared Function LoadTeam(ByVal vsTeamName As String) As Team
+        Return LoadTeamFromFile(FolderTeam() + "\" + vsTeamName + ".xml")
     End Function
     Public Shared Function LoadTeamFromFile(ByVal vsTeamFileName As String) As Team
         Dim loReader As New XmlTextReader(vsTeamFileName)
@@ -941,9 +941,9 @@ Public Class Database
                                 ' only, counting from 1: PlayerName3 goes to slot index 2.
                                 ' Only slots 1 to 9 can be expressed.
                                 If loReader.Name.IndexOf("PlayerName") = 0 Then
-                                    Dim liIndex2 As Integer
-                                    liIndex2 = CInt(loReader.Name.Substring(loReader.Name.Length - 1))
-                                    loTeam._LoadPlayer(liIndex2 - 1, loReader.ReadElementString)
+                                    Dim liPlayerNumber As Integer
+                                    liPlayerNumber = CInt(loReader.Name.Substring(loReader.Name.Length - 1))
+                                    loTeam._LoadPlayer(liPlayerNumber - 1, loReader.ReadElementString)
                                 Else
                                     loReader.Read()
                                 End If
@@ -1540,60 +1540,60 @@ Public Class Database
         If oEquipmentTypeInfos Is Nothing Then oEquipmentTypeInfos = New SortedList
         If oModifierTypeInfos Is Nothing Then oModifierTypeInfos = New SortedList
         If oDamageTypeInfos Is Nothing Then oDamageTypeInfos = New SortedList
-        Dim loReaderEquipmentsTools As XmlTextReader
-        loReaderEquipmentsTools = New XmlTextReader(lsPath)
+        Dim loReader As XmlTextReader
+        loReader = New XmlTextReader(lsPath)
         If Not File.Exists(lsPath) Then Exit Sub
-        loReaderEquipmentsTools.WhitespaceHandling = WhitespaceHandling.None
+        loReader.WhitespaceHandling = WhitespaceHandling.None
         ' Ends only at end of file. Each record loop below stops on its own closing tag, and
         ' the next pass reads past it.
-        While (loReaderEquipmentsTools.ReadState <> ReadState.EndOfFile)
-            If loReaderEquipmentsTools.Name = "ModifierTypeInfo" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
+        While (loReader.ReadState <> ReadState.EndOfFile)
+            If loReader.Name = "ModifierTypeInfo" AndAlso loReader.NodeType = XmlNodeType.Element Then
                 Dim loModifierTypeInfo As New ModifierTypeInfo
-                While (loReaderEquipmentsTools.Name <> "ModifierTypeInfo" OrElse loReaderEquipmentsTools.NodeType <> XmlNodeType.EndElement) AndAlso loReaderEquipmentsTools.ReadState <> ReadState.EndOfFile
-                    If loReaderEquipmentsTools.Name = "Type" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
-                        loModifierTypeInfo.Type = CType([Enum].Parse(GetType(ModifierType), loReaderEquipmentsTools.ReadElementString()), ModifierType)
+                While (loReader.Name <> "ModifierTypeInfo" OrElse loReader.NodeType <> XmlNodeType.EndElement) AndAlso loReader.ReadState <> ReadState.EndOfFile
+                    If loReader.Name = "Type" AndAlso loReader.NodeType = XmlNodeType.Element Then
+                        loModifierTypeInfo.Type = CType([Enum].Parse(GetType(ModifierType), loReader.ReadElementString()), ModifierType)
                         ' The entry is registered as soon as Type is read and filled by
                         ' reference, so Name may come before or after Type. Item assignment
                         ' replaces an existing entry, which lets the language pack pass
                         ' override the base names.
                         oModifierTypeInfos.Item(loModifierTypeInfo.Type) = loModifierTypeInfo
-                    ElseIf loReaderEquipmentsTools.Name = "Name" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
-                        loModifierTypeInfo.Name = loReaderEquipmentsTools.ReadElementString()
+                    ElseIf loReader.Name = "Name" AndAlso loReader.NodeType = XmlNodeType.Element Then
+                        loModifierTypeInfo.Name = loReader.ReadElementString()
                     Else
-                        loReaderEquipmentsTools.Read()
+                        loReader.Read()
                     End If
                 End While
 
-            ElseIf loReaderEquipmentsTools.Name = "EquipmentTypeInfo" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
+            ElseIf loReader.Name = "EquipmentTypeInfo" AndAlso loReader.NodeType = XmlNodeType.Element Then
                 Dim loEquipmentTypeInfo As New EquipmentTypeInfo
-                While (loReaderEquipmentsTools.Name <> "EquipmentTypeInfo" OrElse loReaderEquipmentsTools.NodeType <> XmlNodeType.EndElement) AndAlso loReaderEquipmentsTools.ReadState <> ReadState.EndOfFile
-                    If loReaderEquipmentsTools.Name = "Type" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
-                        loEquipmentTypeInfo.Type = CType([Enum].Parse(GetType(EquipmentType), loReaderEquipmentsTools.ReadElementString()), EquipmentType)
+                While (loReader.Name <> "EquipmentTypeInfo" OrElse loReader.NodeType <> XmlNodeType.EndElement) AndAlso loReader.ReadState <> ReadState.EndOfFile
+                    If loReader.Name = "Type" AndAlso loReader.NodeType = XmlNodeType.Element Then
+                        loEquipmentTypeInfo.Type = CType([Enum].Parse(GetType(EquipmentType), loReader.ReadElementString()), EquipmentType)
                         oEquipmentTypeInfos.Item(loEquipmentTypeInfo.Type) = loEquipmentTypeInfo
-                    ElseIf loReaderEquipmentsTools.Name = "Name" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
-                        loEquipmentTypeInfo.Name = loReaderEquipmentsTools.ReadElementString()
+                    ElseIf loReader.Name = "Name" AndAlso loReader.NodeType = XmlNodeType.Element Then
+                        loEquipmentTypeInfo.Name = loReader.ReadElementString()
                     Else
-                        loReaderEquipmentsTools.Read()
+                        loReader.Read()
                     End If
                 End While
 
-            ElseIf loReaderEquipmentsTools.Name = "DamageTypeInfo" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
+            ElseIf loReader.Name = "DamageTypeInfo" AndAlso loReader.NodeType = XmlNodeType.Element Then
                 Dim loDamageTypeInfo As New DamageTypeInfo
-                While (loReaderEquipmentsTools.Name <> "DamageTypeInfo" OrElse loReaderEquipmentsTools.NodeType <> XmlNodeType.EndElement) AndAlso loReaderEquipmentsTools.ReadState <> ReadState.EndOfFile
-                    If loReaderEquipmentsTools.Name = "Type" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
-                        loDamageTypeInfo.Type = CType([Enum].Parse(GetType(DamageType), loReaderEquipmentsTools.ReadElementString()), DamageType)
+                While (loReader.Name <> "DamageTypeInfo" OrElse loReader.NodeType <> XmlNodeType.EndElement) AndAlso loReader.ReadState <> ReadState.EndOfFile
+                    If loReader.Name = "Type" AndAlso loReader.NodeType = XmlNodeType.Element Then
+                        loDamageTypeInfo.Type = CType([Enum].Parse(GetType(DamageType), loReader.ReadElementString()), DamageType)
                         oDamageTypeInfos.Item(loDamageTypeInfo.Type) = loDamageTypeInfo
-                    ElseIf loReaderEquipmentsTools.Name = "Name" AndAlso loReaderEquipmentsTools.NodeType = XmlNodeType.Element Then
-                        loDamageTypeInfo.Name = loReaderEquipmentsTools.ReadElementString()
+                    ElseIf loReader.Name = "Name" AndAlso loReader.NodeType = XmlNodeType.Element Then
+                        loDamageTypeInfo.Name = loReader.ReadElementString()
                     Else
-                        loReaderEquipmentsTools.Read()
+                        loReader.Read()
                     End If
                 End While
             Else
-                loReaderEquipmentsTools.Read()
+                loReader.Read()
             End If
         End While
-        loReaderEquipmentsTools.Close()
+        loReader.Close()
     End Sub
     Private Shared oEquipmentTypeInfos As SortedList
     Private Shared oModifierTypeInfos As SortedList
@@ -1603,44 +1603,44 @@ Public Class Database
         ' The modifier and damage lists are created together with this one, so checking it
         ' covers all three.
         If Not oEquipmentTypeInfos Is Nothing Then
-            Dim loEquipmentsTools As New XmlTextWriter(_Path(vbLanguagePack) + DatabaseFileNameEquipmentDesc, System.Text.Encoding.UTF8)
-            loEquipmentsTools.Formatting = Formatting.Indented
+            Dim loWriter As New XmlTextWriter(_Path(vbLanguagePack) + DatabaseFileNameEquipmentDesc, System.Text.Encoding.UTF8)
+            loWriter.Formatting = Formatting.Indented
             ' The three groups sit under one root. The reader matches record element names
             ' only, so the group elements are passed over on reading.
-            loEquipmentsTools.WriteStartElement("Equipment")
+            loWriter.WriteStartElement("Equipment")
 
             Dim loModifierTypeInfo As ModifierTypeInfo
-            loEquipmentsTools.WriteStartElement("ModifierTypeInfos")
+            loWriter.WriteStartElement("ModifierTypeInfos")
             For Each loModifierTypeInfo In oModifierTypeInfos.Values
-                loEquipmentsTools.WriteStartElement("ModifierTypeInfo")
-                loEquipmentsTools.WriteElementString("Type", loModifierTypeInfo.Type.ToString)
-                loEquipmentsTools.WriteElementString("Name", loModifierTypeInfo.Name)
-                loEquipmentsTools.WriteEndElement()
+                loWriter.WriteStartElement("ModifierTypeInfo")
+                loWriter.WriteElementString("Type", loModifierTypeInfo.Type.ToString)
+                loWriter.WriteElementString("Name", loModifierTypeInfo.Name)
+                loWriter.WriteEndElement()
             Next
-            loEquipmentsTools.WriteEndElement()
+            loWriter.WriteEndElement()
 
             Dim loEquipmentTypeInfo As EquipmentTypeInfo
-            loEquipmentsTools.WriteStartElement("EquipmentTypeInfos")
+            loWriter.WriteStartElement("EquipmentTypeInfos")
             For Each loEquipmentTypeInfo In oEquipmentTypeInfos.Values
-                loEquipmentsTools.WriteStartElement("EquipmentTypeInfo")
-                loEquipmentsTools.WriteElementString("Type", loEquipmentTypeInfo.Type.ToString)
-                loEquipmentsTools.WriteElementString("Name", loEquipmentTypeInfo.Name)
-                loEquipmentsTools.WriteEndElement()
+                loWriter.WriteStartElement("EquipmentTypeInfo")
+                loWriter.WriteElementString("Type", loEquipmentTypeInfo.Type.ToString)
+                loWriter.WriteElementString("Name", loEquipmentTypeInfo.Name)
+                loWriter.WriteEndElement()
             Next
-            loEquipmentsTools.WriteEndElement()
+            loWriter.WriteEndElement()
 
             Dim loDamageTypeInfo As DamageTypeInfo
-            loEquipmentsTools.WriteStartElement("DamageTypeInfos")
+            loWriter.WriteStartElement("DamageTypeInfos")
             For Each loDamageTypeInfo In oDamageTypeInfos.Values
-                loEquipmentsTools.WriteStartElement("DamageTypeInfo")
-                loEquipmentsTools.WriteElementString("Type", loDamageTypeInfo.Type.ToString)
-                loEquipmentsTools.WriteElementString("Name", loDamageTypeInfo.Name)
-                loEquipmentsTools.WriteEndElement()
+                loWriter.WriteStartElement("DamageTypeInfo")
+                loWriter.WriteElementString("Type", loDamageTypeInfo.Type.ToString)
+                loWriter.WriteElementString("Name", loDamageTypeInfo.Name)
+                loWriter.WriteEndElement()
             Next
-            loEquipmentsTools.WriteEndElement()
+            loWriter.WriteEndElement()
 
-            loEquipmentsTools.WriteEndElement()
-            loEquipmentsTools.Close()
+            loWriter.WriteEndElement()
+            loWriter.Close()
         End If
     End Sub
 #End Region
@@ -1752,12 +1752,12 @@ Public Class Database
 
             Dim loConditionDescArray(oConditionList.Count - 1) As CharacterStateDesc
             Dim liIndex As Integer
-            Dim loConditionDesc As CharacterState
-            For Each loConditionDesc In oConditionList.Values
+            Dim loCondition As CharacterState
+            For Each loCondition In oConditionList.Values
                 Dim loConditionDesc0 As New CharacterStateDesc
-                loConditionDesc0.Type = loConditionDesc.Type
-                loConditionDesc0.Name = loConditionDesc.Name
-                loConditionDesc0.Description = loConditionDesc.Description
+                loConditionDesc0.Type = loCondition.Type
+                loConditionDesc0.Name = loCondition.Name
+                loConditionDesc0.Description = loCondition.Description
                 loConditionDescArray(liIndex) = loConditionDesc0
                 liIndex += 1
             Next
@@ -1880,17 +1880,17 @@ Public Class Database
     ''' A new filtered array is built on every call from the cached rune list.
     ''' </summary>
     Public Shared Function Runes(ByVal viPlayerClass As PlayerClassType) As Equipment()
-        Dim RuneArray() As Equipment
-        If RuneArray Is Nothing Then
+        Dim loRuneArray() As Equipment
+        If loRuneArray Is Nothing Then
             Dim laRune As New ArrayList
             Dim loRune As Equipment
             For Each loRune In RuneListing().Values
                 If loRune.IsValidForClass(viPlayerClass) Then laRune.Add(loRune)
             Next
-            RuneArray = DirectCast(laRune.ToArray(GetType(Equipment)), Equipment())
+            loRuneArray = DirectCast(laRune.ToArray(GetType(Equipment)), Equipment())
         End If
 
-        Return RuneArray
+        Return loRuneArray
     End Function
 
     Public Shared Function Rune(ByVal vsCode As String) As Equipment
@@ -1912,16 +1912,16 @@ Public Class Database
     ''' A new filtered array is built on every call from the cached upgrade list.
     ''' </summary>
     Public Shared Function Upgrades(ByVal viWeaponType As WeaponType) As Equipment()
-        Dim UpgradeArray1() As Equipment
-        If UpgradeArray1 Is Nothing Then
+        Dim loUpgrade1Array() As Equipment
+        If loUpgrade1Array Is Nothing Then
             Dim laUpgrade1 As New ArrayList
             Dim loUpgrade1 As Equipment
             For Each loUpgrade1 In UpgradeListing().Values
                 If loUpgrade1.IsValidForWeapon(viWeaponType) Then laUpgrade1.Add(loUpgrade1)
             Next
-            UpgradeArray1 = DirectCast(laUpgrade1.ToArray(GetType(Equipment)), Equipment())
+            loUpgrade1Array = DirectCast(laUpgrade1.ToArray(GetType(Equipment)), Equipment())
         End If
-        Return UpgradeArray1
+        Return loUpgrade1Array
     End Function
 
     Public Shared Function Upgrade(ByVal vsCode As String) As Equipment
@@ -1934,15 +1934,15 @@ Public Class Database
     Public Shared Function RaretyListing() As Rarety()
         If _oRareties Is Nothing Then
             Dim laList As New ArrayList
-            Dim loRaretyType As RaretyType
+            Dim liRaretyType As RaretyType
             Dim loRarety As Rarety
 
             ' Enum.GetValues orders the values by their underlying number, so the list follows
             ' that order.
-            For Each loRaretyType In System.Enum.GetValues(GetType(RaretyType))
+            For Each liRaretyType In System.Enum.GetValues(GetType(RaretyType))
 
                 loRarety = New Rarety
-                loRarety.Type = loRaretyType
+                loRarety.Type = liRaretyType
                 laList.Add(loRarety)
             Next
             _oRareties = DirectCast(laList.ToArray(GetType(Rarety)), Rarety())
@@ -2018,10 +2018,10 @@ Public Class Database
     ''' Same as _Save but takes a complete path; used for the language pack description files.
     ''' </summary>
     Private Shared Sub _SaveFullPath(ByVal vsFullPath As String, ByVal voData As Array)
-        Dim loTypeFormatter As New XmlSerializer(voData.GetType())
+        Dim loSerializer As New XmlSerializer(voData.GetType())
         Dim loStreamWriter As New StreamWriter(vsFullPath)
         Try
-            loTypeFormatter.Serialize(loStreamWriter, voData)
+            loSerializer.Serialize(loStreamWriter, voData)
         Catch ex As Exception
             Throw New Exception(String.Format("Seems that the file {0} cannot be saved. Make sure you have the lastest version of the the program. http://lorbenor.com", vsFullPath))
         Finally
@@ -2033,10 +2033,10 @@ Public Class Database
         ' The serializer is built for the runtime array type. A Skill() array is written under
         ' the root ArrayOfSkill and a Place() array under ArrayOfPlace, the names the loaders
         ' stop at. The target file is overwritten.
-        Dim loTypeFormatter As New XmlSerializer(voData.GetType())
+        Dim loSerializer As New XmlSerializer(voData.GetType())
         Dim loStreamWriter As New StreamWriter(_XmlPath() + vsFileName)
         Try
-            loTypeFormatter.Serialize(loStreamWriter, voData)
+            loSerializer.Serialize(loStreamWriter, voData)
         Catch ex As Exception
             ' The original exception is replaced; only the file name reaches the caller.
             Throw New Exception(String.Format("Seems that the file {0} cannot be saved. Make sure you have the lastest version of the the program. http://lorbenor.com", vsFileName))
