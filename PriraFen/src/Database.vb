@@ -1,7 +1,5 @@
 #Region "Imports"
 Imports System
-Imports System.Web
-Imports System.Web.Security
 Imports System.IO
 Imports System.Xml
 Imports System.Xml.Serialization
@@ -46,7 +44,6 @@ Public Class Database
     ''' </summary>
     Public Shared Function PreLoadXml(Optional ByVal vbLoadDescription As Boolean = True) As Integer
         Dim liCount As Integer
-        Dim ldBegin As Date = Date.Now
         liCount += PlayerClassListing.Count
         liCount += PlayerAttributeListing.Count
         liCount += SkillListing.Count
@@ -57,7 +54,6 @@ Public Class Database
         ' number of entries loaded. Descriptions are applied only after all lists exist, which
         ' the NPC descriptions rely on.
         If vbLoadDescription Then LoadDescription()
-        Dim ts As TimeSpan = Date.Now.Subtract(ldBegin)
         Return liCount
     End Function
 
@@ -177,7 +173,6 @@ Public Class Database
                                         Case "StartPositionY" : oConfig.StartPositionY = CInt(loReader.ReadElementString)
                                         Case "StartSizeX" : oConfig.StartSizeX = CInt(loReader.ReadElementString)
                                         Case "StartSizeY" : oConfig.StartSizeY = CInt(loReader.ReadElementString)
-                                        Case "IsMaximised" : oConfig.IsMaximised = CBool(loReader.ReadElementString)
                                         Case "Language" : oConfig.Language = loReader.ReadElementString
                                         Case "DisplayNameOnMap" : oConfig.DisplayNameOnMap = CBool(loReader.ReadElementString)
                                         Case "SkillAllClass" : oConfig.SkillAllClass = CBool(loReader.ReadElementString)
@@ -275,7 +270,7 @@ Public Class Database
             Else
                 ' Keys are PlayerClassType values. A lookup with a plain Integer does not
                 ' match, because comparing a boxed Integer with a boxed enum throws.
-                loPlayerClass = DirectCast(PlayerClassListing(CType(viPlayerClassType, Object)), PlayerClass)
+                loPlayerClass = DirectCast(PlayerClassListing(viPlayerClassType), PlayerClass)
                 Debug.Assert(Not loPlayerClass Is Nothing)
                 Return loPlayerClass
             End If
@@ -405,7 +400,7 @@ Public Class Database
             Dim loPlayerAttribute As PlayerAttribute
             ' Keys are PlayerAttributeType values, so the lookup must pass the enum, not its
             ' Integer value.
-            loPlayerAttribute = DirectCast(PlayerAttributeListing(CType(viPlayerAttributeType, Object)), PlayerAttribute)
+            loPlayerAttribute = DirectCast(PlayerAttributeListing(viPlayerAttributeType), PlayerAttribute)
             Debug.Assert(Not loPlayerAttribute Is Nothing)
             Return loPlayerAttribute
         End Get
@@ -469,7 +464,6 @@ Public Class Database
                         End Select
                 End Select
             End While
-            loReader.Close()
         Catch ex As Exception
             LogFile.Log("Reading " + Database.DatabaseFileNamePlayerClassDesc, ex)
         Finally
@@ -552,7 +546,6 @@ Public Class Database
         Dim laValues As ArrayList
         Dim loEffect As Effect
         Dim loSkill As Skill
-        Dim lsArrayValue As String
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Dim loReader As New XmlTextReader(_XmlPath() + DatabaseFileNameSkill)
         laValues = New ArrayList(21)
@@ -619,8 +612,7 @@ Public Class Database
                                 ' ends the whole skill load at that point.
                                 lsAllConditionArray = lsAllCondition.Split()
                                 For liIndex = 0 To lsAllConditionArray.Length - 1
-                                    lsArrayValue = lsAllConditionArray(liIndex)
-                                    loEffect.AllCondition = CType(loEffect.AllCondition Or CType([Enum].Parse(GetType(CharacterStateType), lsArrayValue), CharacterStateType), CharacterStateType)
+                                    loEffect.AllCondition = loEffect.AllCondition Or CType([Enum].Parse(GetType(CharacterStateType), lsAllConditionArray(liIndex)), CharacterStateType)
                                 Next
                             ' The values of a number list collect here until the list's
                             ' closing tag is met below.
@@ -927,9 +919,7 @@ Public Class Database
                             Case "Name" : loTeam.Name = loReader.ReadElementString
                             Case "Note" : loTeam.Note = loReader.ReadElementString
                             Case "Character"
-                                Dim lsPlayerName As String
                                 Dim loPlayer As Player
-                                lsPlayerName = loReader.GetAttribute("Link")
                                 loPlayer = New Player(False)
                                 loPlayer.Read(loReader)
                                 ' Embedded characters fill the slots in file order.
@@ -1129,7 +1119,7 @@ Public Class Database
             Dim loPlace As Place
             ' Unlike Npc, an empty or unknown code throws instead of returning Nothing.
             If vsCodePlace Is Nothing OrElse vsCodePlace.Length = 0 Then Throw New ArgumentNullException("Place code is null")
-            loPlace = DirectCast(PlaceListing(CStr(vsCodePlace)), Place)
+            loPlace = DirectCast(PlaceListing(vsCodePlace), Place)
             If loPlace Is Nothing Then
                 Throw New ArgumentOutOfRangeException("Cannot find place " + vsCodePlace)
             Else
@@ -1150,9 +1140,7 @@ Public Class Database
                 Case XmlNodeType.Element
                     Select Case loReader.Name
                         Case "Place"
-                            If loReader.NodeType = XmlNodeType.Element Then
-                                loPlace = New Place
-                            End If
+                            loPlace = New Place
                             loReader.Read()
                         Case "ParentPlace" : loPlace.ParentPlace = loReader.ReadElementString
                         Case "Code"
@@ -1160,7 +1148,7 @@ Public Class Database
                             ' The place is indexed at Code, and later fields reach it by
                             ' reference. A duplicate code makes Add throw.
                             oPlaceList.Add(loPlace.Code, loPlace)
-                        Case "X" : loPlace.X = CInt(CStr(loReader.ReadElementString))
+                        Case "X" : loPlace.X = CInt(loReader.ReadElementString)
                         Case "Y" : loPlace.Y = CInt(loReader.ReadElementString)
                         Case "NameX" : loPlace.NameX = CInt(loReader.ReadElementString)
                         Case "NameY" : loPlace.NameY = CInt(loReader.ReadElementString)
@@ -1259,13 +1247,9 @@ Public Class Database
     ''' </summary>
     Public Shared ReadOnly Property Npc(ByVal vsCodeNpc As String) As Npc
         Get
-            Dim loNpc As Npc
-
             ' Reads the backing field, so the NPC list must be loaded first. An unknown code
             ' returns Nothing rather than throwing.
-            loNpc = DirectCast(oNpcList(vsCodeNpc), Npc)
-
-            Return loNpc
+            Return DirectCast(oNpcList(vsCodeNpc), Npc)
         End Get
     End Property
     Public Shared Sub RemoveNpc(ByVal vsNpcCode As String)
@@ -1438,7 +1422,7 @@ Public Class Database
                 ' A damage type missing from the description file is created on first lookup,
                 ' named from its enum name, and added to the list. The next
                 ' EquipmentTypeInfoListingSave therefore writes it too.
-                loDamageTypeInfo.Name = Common.SpaceString(CType(viDamageType, System.Enum).ToString)
+                loDamageTypeInfo.Name = Common.SpaceString(viDamageType.ToString)
                 oDamageTypeInfos.Add(viDamageType, loDamageTypeInfo)
             End If
             Return loDamageTypeInfo
@@ -1666,7 +1650,6 @@ Public Class Database
         Dim loSkills As StringCollection
         Dim loTextMatchArray As ArrayList
         Dim loReader As New XmlTextReader(_XmlPath() + DatabaseFileNameCharacterState)
-        Dim lsIsCondition As String
         oConditionList = New SortedList(40)
         ' Same pattern as the player loaders: the Read at the top skips the node after each
         ' ReadElementString. The default whitespace handling keeps an indentation node there,
@@ -1679,8 +1662,7 @@ Public Class Database
                             loCondition = New CharacterState
 
                         Case "IsCondition"
-                            lsIsCondition = loReader.ReadElementString
-                            loCondition.IsCondition = CBool(lsIsCondition)
+                            loCondition.IsCondition = CBool(loReader.ReadElementString)
                         Case "Skills"
                             ' An empty Skills element produces no closing node. Attaching the
                             ' collection for it would leave loSkills set, and the following
@@ -1881,14 +1863,12 @@ Public Class Database
     ''' </summary>
     Public Shared Function Runes(ByVal viPlayerClass As PlayerClassType) As Equipment()
         Dim loRuneArray() As Equipment
-        If loRuneArray Is Nothing Then
-            Dim laRune As New ArrayList
-            Dim loRune As Equipment
-            For Each loRune In RuneListing().Values
-                If loRune.IsValidForClass(viPlayerClass) Then laRune.Add(loRune)
-            Next
-            loRuneArray = DirectCast(laRune.ToArray(GetType(Equipment)), Equipment())
-        End If
+        Dim laRune As New ArrayList
+        Dim loRune As Equipment
+        For Each loRune In RuneListing().Values
+            If loRune.IsValidForClass(viPlayerClass) Then laRune.Add(loRune)
+        Next
+        loRuneArray = DirectCast(laRune.ToArray(GetType(Equipment)), Equipment())
 
         Return loRuneArray
     End Function
@@ -1913,14 +1893,12 @@ Public Class Database
     ''' </summary>
     Public Shared Function Upgrades(ByVal viWeaponType As WeaponType) As Equipment()
         Dim loUpgrade1Array() As Equipment
-        If loUpgrade1Array Is Nothing Then
-            Dim laUpgrade1 As New ArrayList
-            Dim loUpgrade1 As Equipment
-            For Each loUpgrade1 In UpgradeListing().Values
-                If loUpgrade1.IsValidForWeapon(viWeaponType) Then laUpgrade1.Add(loUpgrade1)
-            Next
-            loUpgrade1Array = DirectCast(laUpgrade1.ToArray(GetType(Equipment)), Equipment())
-        End If
+        Dim laUpgrade1 As New ArrayList
+        Dim loUpgrade1 As Equipment
+        For Each loUpgrade1 In UpgradeListing().Values
+            If loUpgrade1.IsValidForWeapon(viWeaponType) Then laUpgrade1.Add(loUpgrade1)
+        Next
+        loUpgrade1Array = DirectCast(laUpgrade1.ToArray(GetType(Equipment)), Equipment())
         Return loUpgrade1Array
     End Function
 
