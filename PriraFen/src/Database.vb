@@ -150,9 +150,6 @@ Public Class Database
                             Select Case loReader.NodeType
                                 Case XmlNodeType.Element
                                     Select Case loReader.Name
-                                        ' Enum.Parse throws on a name that is not a member.
-                                        ' CBool accepts the True and False that SaveConfig
-                                        ' writes.
                                         Case "CheckForUpdate" : oConfig.CheckForUpdate = CType(System.Enum.Parse(GetType(UpdateType), loReader.ReadElementString), UpdateType)
                                         Case "DisplayInfoMouseOver" : oConfig.DisplayInfoMouseOver = CBool(loReader.ReadElementString)
                                         Case "Export2ndToolbar" : oConfig.Export2ndToolbar = CBool(loReader.ReadElementString)
@@ -199,7 +196,6 @@ Public Class Database
         Dim loXmlWriter As New XmlTextWriter(Application.StartupPath + "\" + DatabaseFileNameConfig, System.Text.Encoding.UTF8)
         Try
             loXmlWriter.Formatting = Formatting.Indented
-            ' Passing True writes standalone="yes" in the declaration.
             loXmlWriter.WriteStartDocument(True)
             loXmlWriter.WriteStartElement("Config")
             ' The namespace is declared as a default rather than a prefix, so element names
@@ -293,8 +289,6 @@ Public Class Database
                             loPlayerClass = New PlayerClass
                             lsID = loReader.GetAttribute("ID")
                             If Not lsID Is Nothing Then
-                                ' ID is optional; when the attribute is absent, Id keeps its
-                                ' default.
                                 loPlayerClass.Id = CInt(lsID)
                             End If
                         Case "Type"
@@ -340,8 +334,6 @@ Public Class Database
     ''' </summary>
     Public Shared Sub PlayerClassListingSave()
         If Not oPlayerClassList Is Nothing Then
-            ' With an empty list the upper bound is -1, which gives a zero-length array, so an
-            ' empty file is written rather than raising an error.
             Dim loPlayerClassArray(oPlayerClassList.Count - 1) As PlayerClass
             oPlayerClassList.Values.CopyTo(loPlayerClassArray, 0)
             ' Both the data and the description file go to the xml folder here;
@@ -605,11 +597,9 @@ Public Class Database
                                 Dim lsAllConditionArray() As String
                                 Dim liIndex As Integer
                                 lsAllCondition = loReader.ReadElementString()
-                                ' Split with no arguments cuts on whitespace, which matches
-                                ' how XmlSerializer writes a flags enum. For example, "A B"
-                                ' ORs both A and B into AllCondition. An empty element yields
-                                ' one empty name, which Enum.Parse rejects, and the Catch then
-                                ' ends the whole skill load at that point.
+                                ' An empty element yields one empty name, which Enum.Parse
+                                ' rejects, and the Catch then ends the whole skill load at that
+                                ' point.
                                 lsAllConditionArray = lsAllCondition.Split()
                                 For liIndex = 0 To lsAllConditionArray.Length - 1
                                     loEffect.AllCondition = loEffect.AllCondition Or CType([Enum].Parse(GetType(CharacterStateType), lsAllConditionArray(liIndex)), CharacterStateType)
@@ -863,8 +853,6 @@ Public Class Database
     End Sub
     Public Shared Sub DeleteIfEmpty(ByVal voPlayer As Player)
         If Not voPlayer Is Nothing Then
-            ' File.Delete raises no error when the file is absent, so this also works for a
-            ' character that was never saved.
             If Not voPlayer.HasSkill Then File.Delete(FolderCharacter() + "\" + voPlayer.FileName)
         End If
     End Sub
@@ -946,7 +934,6 @@ Public Class Database
         Catch ex As Exception
             MessageBox.Show("An error occured while opening account " + vsTeamFileName + ". Please contact support@lorbenor.com with the template")
             LogFile.Log("An error occured while opening account " + vsTeamFileName + ". Please contact support@lorbenor.com with the template", ex)
-            ' The error is shown and logged, then passed on to the caller.
             Throw ex
         Finally
             loReader.Close()
@@ -981,7 +968,6 @@ Public Class Database
         Finally
             loWriter.Close()
         End Try
-        ' Reached only when the write finished without an exception.
         voTeam.Dirty = False
     End Sub
     Public Shared Function DeleteTeam(ByVal voTeam As Team) As Boolean
@@ -1253,7 +1239,6 @@ Public Class Database
         End Get
     End Property
     Public Shared Sub RemoveNpc(ByVal vsNpcCode As String)
-        ' Removing an absent code does nothing.
         oNpcList.Remove(vsNpcCode)
     End Sub
     Private Shared oNpcList As SortedList
@@ -1854,7 +1839,6 @@ Public Class Database
 #Region "Rune"
     Private Shared oRunes As SortedList
     Public Shared Function RuneListing() As SortedList
-        ' Loaded on the first call and kept for later calls.
         If oRunes Is Nothing Then oRunes = PriraFen.Rune.LoadRun()
         Return oRunes
     End Function
@@ -1881,7 +1865,6 @@ Public Class Database
     Private Shared oUpgrades1 As SortedList
     Private Shared oUpgrades2 As SortedList
     Public Shared Function UpgradeListing() As SortedList
-        ' Loaded on the first call and kept for later calls.
         If oUpgrades1 Is Nothing Then oUpgrades1 = Upgrade1.LoadRun
 
         Return oUpgrades1
@@ -1915,8 +1898,6 @@ Public Class Database
             Dim liRaretyType As RaretyType
             Dim loRarety As Rarety
 
-            ' Enum.GetValues orders the values by their underlying number, so the list follows
-            ' that order.
             For Each liRaretyType In System.Enum.GetValues(GetType(RaretyType))
 
                 loRarety = New Rarety
@@ -2032,8 +2013,7 @@ Public Class Database
         Implements IComparer
 
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
-            ' Negated so newer access times sort first: a file read today comes before one
-            ' read yesterday.
+            ' Negated so newer access times sort first.
             Return -(DirectCast(x, System.IO.FileInfo).LastAccessTime.CompareTo((DirectCast(y, System.IO.FileInfo).LastAccessTime)))
 
         End Function
