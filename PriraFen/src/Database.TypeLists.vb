@@ -9,7 +9,7 @@ Partial Public Class Database
 
   Public ReadOnly Property ModifierTypes() As ArrayList
     Get
-      If _oModifierTypes Is Nothing Then _oModifierTypes = Load_ModifierType()
+      If _oModifierTypes Is Nothing Then _oModifierTypes = _LoadModifierType()
       Return _oModifierTypes
     End Get
   End Property
@@ -18,7 +18,7 @@ Partial Public Class Database
   ''' The list is indexed by the integer value of ModifierType. Entries must be added in the enum's
   ''' declaration order starting with None, and a new type needs its entry at the matching position.
   ''' </summary>
-  Private Function Load_ModifierType() As ArrayList
+  Private Function _LoadModifierType() As ArrayList
     Dim loTypes As New ArrayList()
     Dim loInfo As ModifierTypeInfo
 
@@ -235,14 +235,13 @@ Partial Public Class Database
     Get
       If _oDamageTypes Is Nothing Then
         _oDamageTypes = New ArrayList()
-        ' GetValues sorts by value, so the bound is the largest member value. Example: members
-        ' valued 0 to 5 give lI from 0 to 5.
-        For lI As Integer = 0 To CInt([Enum].Parse(GetType(DamageType), [Enum].GetName(GetType(DamageType), [Enum].GetValues(GetType(DamageType)).Length - 1)))
-          ' GetName returns Nothing for a value with no member, and in VB Nothing equals
-          ' String.Empty, so gaps are skipped. DamageTypeInfo indexes by value, which matches list
+        ' The bound is the member count minus one, and a member with that value must exist, or
+        ' Enum.Parse throws.
+        For liValue As Integer = 0 To CInt([Enum].Parse(GetType(DamageType), [Enum].GetName(GetType(DamageType), [Enum].GetValues(GetType(DamageType)).Length - 1)))
+          ' Values with no member are skipped. DamageTypeInfo indexes by value, which matches list
           ' position only while the values have no gaps.
-          If [Enum].GetName(GetType(DamageType), lI) <> String.Empty Then
-            _oDamageTypes.Add(New DamageTypeInfo(CType([Enum].Parse(GetType(DamageType), [Enum].GetName(GetType(DamageType), lI)), DamageType)))
+          If [Enum].GetName(GetType(DamageType), liValue) <> String.Empty Then
+            _oDamageTypes.Add(New DamageTypeInfo(CType([Enum].Parse(GetType(DamageType), [Enum].GetName(GetType(DamageType), liValue)), DamageType)))
           End If
         Next
       End If
@@ -268,8 +267,8 @@ Partial Public Class Database
         _oCharacterStates = New ArrayList()
         ' Assumes values run from 0 to the largest with no gaps. A missing value makes GetName
         ' return Nothing and Enum.Parse throw.
-        For lI As Integer = 0 To CInt([Enum].Parse(GetType(CharacterStateType), [Enum].GetName(GetType(CharacterStateType), [Enum].GetValues(GetType(CharacterStateType)).Length - 1)))
-          _oCharacterStates.Add(New CharacterStateTypeInfo(CType([Enum].Parse(GetType(CharacterStateType), [Enum].GetName(GetType(CharacterStateType), lI)), CharacterStateType)))
+        For liValue As Integer = 0 To CInt([Enum].Parse(GetType(CharacterStateType), [Enum].GetName(GetType(CharacterStateType), [Enum].GetValues(GetType(CharacterStateType)).Length - 1)))
+          _oCharacterStates.Add(New CharacterStateTypeInfo(CType([Enum].Parse(GetType(CharacterStateType), [Enum].GetName(GetType(CharacterStateType), liValue)), CharacterStateType)))
         Next
       End If
       Return _oCharacterStates
