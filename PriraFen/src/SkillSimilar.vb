@@ -42,20 +42,19 @@ Public Class SkillSimilar
         ' SkillType is all-or-nothing: the full weight on an exact match, otherwise 0.
         result += _RankValue(oReference.SkillType, oCandidate.SkillType, 5)
         result += _RankValue(oReference.Duration, oCandidate.Duration, 2)
-        ' CDbl makes the Double overload of _RankValue the one chosen for Damage.
-        result += _RankValue(CDbl(oReference.Damage), CDbl(oCandidate.Damage), 3)
+        result += _RankValue(oReference.Damage, oCandidate.Damage, 3)
 
         'conditions
-        For Each viCondition As CharacterStateType In System.Enum.GetValues(GetType(CharacterStateType))
-            result += _RankCondition(oReference, oCandidate, viCondition, 10)
+        For Each iCondition As CharacterStateType In System.Enum.GetValues(GetType(CharacterStateType))
+            result += _RankCondition(oReference, oCandidate, iCondition, 10)
         Next
 
-        For Each vieffectType As EffectType In System.Enum.GetValues(GetType(EffectType))
-            result += _RankEffectType(oReference, oCandidate, vieffectType, 15)
+        For Each iEffectType As EffectType In System.Enum.GetValues(GetType(EffectType))
+            result += _RankEffectType(oReference, oCandidate, iEffectType, 15)
         Next
 
-        For Each vieffectValueType As EffectValueType In System.Enum.GetValues(GetType(EffectValueType))
-            result += _RankEffectValueType(oReference, oCandidate, vieffectValueType, 6)
+        For Each iEffectValueType As EffectValueType In System.Enum.GetValues(GetType(EffectValueType))
+            result += _RankEffectValueType(oReference, oCandidate, iEffectValueType, 6)
         Next
 
         'affectation
@@ -69,78 +68,76 @@ Public Class SkillSimilar
     End Function
 
     Private Shared Function _RankCondition(ByVal oReference As Skill, ByVal oCandidate As Skill, ByVal viCondition As CharacterStateType, ByVal factor As Double) As Double
-        Dim rb1 As Boolean, rb2 As Boolean
+        Dim bCandidate As Boolean, bReference As Boolean
 
         For Each ef As Effect In (oReference.Effects)
             ' Only presence counts: one effect touching the condition is enough, and how many
             ' effects do is ignored.
-            If ef.ConditionAffected(viCondition) Then rb2 = True : Exit For
+            If ef.ConditionAffected(viCondition) Then bReference = True : Exit For
         Next
         For Each ef As Effect In (oCandidate.Effects)
-            If ef.ConditionAffected(viCondition) Then rb1 = True : Exit For
+            If ef.ConditionAffected(viCondition) Then bCandidate = True : Exit For
         Next
 
-        ' The reference goes first because the Boolean ranking is asymmetric. Swapping rb2 and
-        ' rb1 changes the size of the penalty.
-        Return _RankValue(rb2, rb1, factor)
+        ' The reference goes first because the Boolean ranking is asymmetric. Swapping
+        ' bReference and bCandidate changes the size of the penalty.
+        Return _RankValue(bReference, bCandidate, factor)
 
     End Function
 
     Private Shared Function _RankEffectType(ByVal oReference As Skill, ByVal oCandidate As Skill, ByVal viEffectType As EffectType, ByVal factor As Double) As Double
-        Dim rb1 As Boolean, rb2 As Boolean
+        Dim bCandidate As Boolean, bReference As Boolean
 
         For Each ef As Effect In (oReference.Effects)
-            If ef.EffectAffected(viEffectType) Then rb2 = True : Exit For
+            If ef.EffectAffected(viEffectType) Then bReference = True : Exit For
         Next
         For Each ef As Effect In (oCandidate.Effects)
-            If ef.EffectAffected(viEffectType) Then rb1 = True : Exit For
+            If ef.EffectAffected(viEffectType) Then bCandidate = True : Exit For
         Next
 
-        Return _RankValue(rb2, rb1, factor)
+        Return _RankValue(bReference, bCandidate, factor)
 
     End Function
 
-    Private Shared Function _RankEffectValueType(ByVal oReference As Skill, ByVal oCandidate As Skill, ByVal viEffectType As EffectValueType, ByVal factor As Double) As Double
-        Dim r1 As Integer, r2 As Integer
+    Private Shared Function _RankEffectValueType(ByVal oReference As Skill, ByVal oCandidate As Skill, ByVal viEffectValueType As EffectValueType, ByVal factor As Double) As Double
+        Dim iCandidate As Integer, iReference As Integer
 
         ' Takes the first non-zero value across the effects. If none is non-zero the result is
         ' 0, which also covers a skill with no effects.
         For Each ef As Effect In (oReference.Effects)
-            r2 = ef.Value(viEffectType)
-            If r2 <> 0 Then Exit For
+            iReference = ef.Value(viEffectValueType)
+            If iReference <> 0 Then Exit For
         Next
         For Each ef As Effect In (oCandidate.Effects)
-            r1 = ef.Value(viEffectType)
-            If r1 <> 0 Then Exit For
+            iCandidate = ef.Value(viEffectValueType)
+            If iCandidate <> 0 Then Exit For
         Next
 
-        Return _RankValue(r2, r1, factor)
+        Return _RankValue(iReference, iCandidate, factor)
 
     End Function
 
     ''' <summary>
     ''' Averages target-times-area similarity over the effect pairs whose targets match at all.
-    ''' Example: pairs with target scores 1 and 0.5 and area scores 1 and 0.5 give s = 1.25 and
-    ''' tot = 2, so 0.625 × 10 = 6.25. A pair scoring 0 on target adds nothing to s and is left
-    ''' out of tot.
+    ''' A pair scoring 0 on target adds nothing to dScore and is left out of iPairCount.
     ''' </summary>
     Private Shared Function _RankAffectation(ByVal oReference As Skill, ByVal oCandidate As Skill, ByVal factor As Double) As Double
-        Dim tot As Integer
-        Dim s As Double
+        Dim iPairCount As Integer
+        Dim dScore As Double
         Dim res As Double
         For Each effRef As Effect In oReference.Effects
             For Each effCand As Effect In oCandidate.Effects
                 res = _RankAffectation(effRef.Affect, effCand.Affect)
-                If res <> 0 Then tot += 1
-                s += res * _RankAreaOfEffect(effRef.AreaOfEffects, effCand.AreaOfEffects)
+                If res <> 0 Then iPairCount += 1
+                dScore += res * _RankAreaOfEffect(effRef.AreaOfEffects, effCand.AreaOfEffects)
 
             Next
         Next
-        If tot > 0 Then
-            Return (s / tot) * factor
+        If iPairCount > 0 Then
+            Return (dScore / iPairCount) * factor
         Else
-            ' No matching target pair costs 0.2 × factor, which is -2 at the weight of 10.
-            ' This includes either skill having no effects.
+            ' No matching target pair costs 0.2 × factor. This includes either skill having no
+            ' effects.
             Return -0.2 * factor
         End If
 
@@ -270,14 +267,13 @@ Public Class SkillSimilar
     End Function
 
     ''' <summary>
-    ''' Scores the ratio of the smaller value to the larger. Example: cost 5 against 10 at
-    ''' factor 2 gives 0.5 × 2 = 1.
+    ''' Scores the ratio of the smaller value to the larger.
     ''' </summary>
     Private Shared Function _RankValue(ByVal refValue As Double, ByVal candidateValue As Double, ByVal factor As Double) As Double
         ' Both zero is neutral. Together with the next check, this ensures the division below
         ' never sees a zero.
         If refValue = 0 AndAlso candidateValue = 0 Then Return 0
-        ' Only one side being zero is a small penalty of -0.1 × factor, e.g. -0.2 at factor 2.
+        ' Only one side being zero is a small penalty of -0.1 × factor.
         If refValue = 0 OrElse candidateValue = 0 Then Return -0.1 * factor
         Dim x As Double = refValue / candidateValue
         If x > 1 Then x = 1 / x
@@ -294,8 +290,8 @@ Public Class SkillSimilar
         ' Both false means neither skill has the trait, so it adds nothing.
         If refValue = candidateValue AndAlso Not refValue Then Return 0
         If refValue = candidateValue Then Return factor
-        ' Reference has the trait and candidate lacks it: -0.1 × factor, e.g. -1.5 at factor
-        ' 15. The reverse case costs only -0.02 × factor, which is -0.3.
+        ' Reference has the trait and candidate lacks it: -0.1 × factor. The reverse case costs
+        ' only -0.02 × factor.
         If refValue And Not candidateValue Then Return factor * -0.1 'dégradé
         Return factor * -0.02
     End Function
