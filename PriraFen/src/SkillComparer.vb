@@ -3,13 +3,7 @@
 ''' </summary>
 Public Class SkillNameComparer
     Implements IComparer
-    ''' <summary>
-    ''' Orders by Name with String.Compare, which is culture-sensitive and puts Nothing before
-    ''' any string.
-    ''' </summary>
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-        ' CType throws InvalidCastException if the list holds anything other than a Skill. The
-        ' same holds for every comparer here.
         Dim sk1 As Skill = CType(x, Skill)
         Dim sk2 As Skill = CType(y, Skill)
         Return String.Compare(sk1.Name, sk2.Name)
@@ -19,8 +13,6 @@ End Class
 Public Class SkillNameComparerInverse
     Implements IComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-        ' Negating the whole result also reverses the tie-break, so this is the exact mirror
-        ' of the forward ordering.
         Return -New SkillNameComparer().Compare(x, y)
     End Function
 End Class
@@ -190,7 +182,6 @@ Public Class SkillDamageComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim sk1 As Skill = CType(x, Skill)
         Dim sk2 As Skill = CType(y, Skill)
-        ' Compares Damage with < and >, so equal damage falls back to Name.
         If sk1.Damage < sk2.Damage Then
             'x plus petit que y
             Return -1
@@ -216,7 +207,6 @@ Public Class SkillDurationComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim sk1 As Skill = CType(x, Skill)
         Dim sk2 As Skill = CType(y, Skill)
-        ' Ascending duration, with ties broken by Name.
         If sk1.Duration < sk2.Duration Then
             'x plus petit que y
             Return -1

@@ -1,5 +1,3 @@
-Imports System.Collections.Generic
-
 ''' <summary>
 ''' Return the skills (or not) according to the value of a specific parameter
 ''' </summary>
@@ -7,13 +5,12 @@ Public Class SkillFilter
 
     ''' <summary>
     ''' Keeps each skill whose LinkedAttribute.ToString text appears in the collection, in input
-    ''' order. StringCollection.Contains is case-sensitive, so the strings must match that text
-    ''' exactly. An empty collection yields an empty list.
+    ''' order. An empty collection yields an empty list.
     ''' </summary>
     Public Shared Function FilterAttributeType(ByVal voAllSkills As IEnumerable, ByVal voOnlyThoseAttribute As System.Collections.Specialized.StringCollection) As ArrayList
 
         Dim alResult As New ArrayList
-        ' Every item must be a Skill; anything else makes the loop's cast throw.
+        ' Every item must be a Skill.
         For Each sk As Skill In voAllSkills
             If voOnlyThoseAttribute.Contains(sk.LinkedAttribute.ToString) Then
                 alResult.Add(sk)

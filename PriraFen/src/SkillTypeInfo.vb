@@ -1,8 +1,6 @@
-Imports System.Globalization.CultureInfo
-
 Public Class SkillTypeInfo
     Public Shared Function Desc(ByVal viSkillType As SkillType) As String
-        ' Prepending String.Empty turns a missing text into "". The key looks like "SkillTypeHex".
+        ' The key looks like "SkillTypeHex".
         Return String.Empty & Language.GetText("SkillType" & viSkillType.ToString)
     End Function
 End Class

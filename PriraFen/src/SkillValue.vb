@@ -11,7 +11,6 @@ Public Class SkillValue
     Public Skill As Skill
     Public Value As Double
     Public Overrides Function ToString() As String
-        ' With the "##.##" format, 0.5 prints as ".5" and 0 prints as an empty string.
         Return Me.Value.ToString("##.##") & " - " & _
             Me.Skill.Name & " (" & Me.Skill.LinkedAttribute.ToString & ")"
     End Function
