@@ -1846,15 +1846,12 @@ Public Class Database
     ''' A new filtered array is built on every call from the cached rune list.
     ''' </summary>
     Public Shared Function Runes(ByVal viPlayerClass As PlayerClassType) As Equipment()
-        Dim loRuneArray() As Equipment
         Dim laRune As New ArrayList
         Dim loRune As Equipment
         For Each loRune In RuneListing().Values
             If loRune.IsValidForClass(viPlayerClass) Then laRune.Add(loRune)
         Next
-        loRuneArray = DirectCast(laRune.ToArray(GetType(Equipment)), Equipment())
-
-        Return loRuneArray
+        Return DirectCast(laRune.ToArray(GetType(Equipment)), Equipment())
     End Function
 
     Public Shared Function Rune(ByVal vsCode As String) As Equipment
@@ -1875,14 +1872,12 @@ Public Class Database
     ''' A new filtered array is built on every call from the cached upgrade list.
     ''' </summary>
     Public Shared Function Upgrades(ByVal viWeaponType As WeaponType) As Equipment()
-        Dim loUpgrade1Array() As Equipment
         Dim laUpgrade1 As New ArrayList
         Dim loUpgrade1 As Equipment
         For Each loUpgrade1 In UpgradeListing().Values
             If loUpgrade1.IsValidForWeapon(viWeaponType) Then laUpgrade1.Add(loUpgrade1)
         Next
-        loUpgrade1Array = DirectCast(laUpgrade1.ToArray(GetType(Equipment)), Equipment())
-        Return loUpgrade1Array
+        Return DirectCast(laUpgrade1.ToArray(GetType(Equipment)), Equipment())
     End Function
 
     Public Shared Function Upgrade(ByVal vsCode As String) As Equipment
